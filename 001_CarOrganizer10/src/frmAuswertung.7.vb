@@ -86,13 +86,13 @@ Partial Public Class frmAuswertung
             WinkelNeu = SummeWinkel + Absolut(i) / SummeWaehrung * 360
 
             'Sektor zeichnen:
-            Grafik.FillPie(OptionenBrush_Saeule, Rahmen.Left + (Rahmen.Width * 0.05), Rahmen.Top + (Rahmen.Height * 0.2), Rahmen.Height * 0.7, Rahmen.Height * 0.7, SummeWinkel, WinkelNeu - SummeWinkel)
+            Grafik.FillPie(OptionenBrush_Saeule, Rahmen.Left + (Rahmen.Width * 0.05F), Rahmen.Top + (Rahmen.Height * 0.2F), Rahmen.Height * 0.7F, Rahmen.Height * 0.7F, SummeWinkel, WinkelNeu - SummeWinkel)
             ' The outline is drawn after the fill so it stays visible. The pie is Rahmen.Height *
             ' 0.7 on both sides, which keeps it round. Each sector sweeps its share of 360
             ' degrees, clockwise from the x axis. For example, 100, 50, 50 and 0 out of 200 give 0
             ' to 180, 180 to 270 and 270 to 360, plus an empty sector. A total of 0 makes every
             ' angle NaN.
-            Grafik.DrawPie(OptionenPen, Rahmen.Left + (Rahmen.Width * 0.05), Rahmen.Top + (Rahmen.Height * 0.2), Rahmen.Height * 0.7, Rahmen.Height * 0.7, SummeWinkel, WinkelNeu - SummeWinkel)
+            Grafik.DrawPie(OptionenPen, Rahmen.Left + (Rahmen.Width * 0.05F), Rahmen.Top + (Rahmen.Height * 0.2F), Rahmen.Height * 0.7F, Rahmen.Height * 0.7F, SummeWinkel, WinkelNeu - SummeWinkel)
 
             ' The next sector starts where this one ended.
             SummeWinkel = WinkelNeu
@@ -112,18 +112,18 @@ Partial Public Class frmAuswertung
             OptionenBrush_Saeule.Color = Farbe(i)
 
             'Den Balken zeichnen
-            Grafik.FillRectangle(OptionenBrush_Saeule, AbsCord_x, AbsCord_y, Rahmen.Width * 0.05, Rahmen.Height * 0.03)
-            Grafik.DrawRectangle(OptionenPen, AbsCord_x, AbsCord_y, Rahmen.Width * 0.05, Rahmen.Height * 0.03)
+            Grafik.FillRectangle(OptionenBrush_Saeule, AbsCord_x, AbsCord_y, Rahmen.Width * 0.05F, Rahmen.Height * 0.03F)
+            Grafik.DrawRectangle(OptionenPen, AbsCord_x, AbsCord_y, Rahmen.Width * 0.05F, Rahmen.Height * 0.03F)
 
             'Die Beschriftung für den Balken schreiben
             Select Case mdlDateiInOut.Optionen.Sprache
                 Case "Deutsch"
                     ' The name lists need at least four items.
-                    Grafik.DrawString(mdlDateiInOut.Kostenarten_De.Item(i), OptionenFont, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.07), AbsCord_y)
+                    Grafik.DrawString(mdlDateiInOut.Kostenarten_De(i), OptionenFont, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.07), AbsCord_y)
                 Case "English"
-                    Grafik.DrawString(mdlDateiInOut.Kostenarten_Eng.Item(i), OptionenFont, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.07), AbsCord_y)
+                    Grafik.DrawString(mdlDateiInOut.Kostenarten_Eng(i), OptionenFont, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.07), AbsCord_y)
                 Case Else
-                    Grafik.DrawString(mdlDateiInOut.Kostenarten_De.Item(i), OptionenFont, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.07), AbsCord_y)
+                    Grafik.DrawString(mdlDateiInOut.Kostenarten_De(i), OptionenFont, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.07), AbsCord_y)
             End Select
 
             'Die Werte schreiben
@@ -134,7 +134,7 @@ Partial Public Class frmAuswertung
         Next
 
         'Eine Trennlinie:
-        Grafik.DrawLine(OptionenPen, AbsCord_x, AbsCord_y, AbsCord_x + (Rahmen.Width * 0.5), AbsCord_y)
+        Grafik.DrawLine(OptionenPen, AbsCord_x, AbsCord_y, AbsCord_x + (Rahmen.Width * 0.5F), AbsCord_y)
         AbsCord_y = AbsCord_y + Grafik.MeasureString("X", OptionenFont).Height
 
         'Summe

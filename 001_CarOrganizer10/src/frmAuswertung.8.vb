@@ -54,17 +54,17 @@ Partial Public Class frmAuswertung
 
         ' Zeichnen von Achsen und Linien
         g.DrawLine(FarbeLinie1, _
-                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.45, _
-                   Rahmen.Left + Rahmen.Width - yAbstand, Rahmen.Top + Rahmen.Height * 0.45)
+                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.45F, _
+                   Rahmen.Left + Rahmen.Width - yAbstand, Rahmen.Top + Rahmen.Height * 0.45F)
         g.DrawLine(FarbeLinie1, _
-                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.9, _
-                   Rahmen.Left + Rahmen.Width - yAbstand, Rahmen.Top + Rahmen.Height * 0.9)
+                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.9F, _
+                   Rahmen.Left + Rahmen.Width - yAbstand, Rahmen.Top + Rahmen.Height * 0.9F)
         g.DrawLine(FarbeLinie1, _
-                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.45, _
-                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.15)
+                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.45F, _
+                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.15F)
         g.DrawLine(FarbeLinie1, _
-                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.9, _
-                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.6)
+                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.9F, _
+                   Rahmen.Left + xAbstand, Rahmen.Top + Rahmen.Height * 0.6F)
 
         ' Without data, only the titles and empty axes are printed.
         If IsNothing(MonatVerbr) Then
@@ -100,7 +100,7 @@ Partial Public Class frmAuswertung
                 ' 80 above the baseline at 360.
                 PosY = Rahmen.Top + (Rahmen.Height * 0.45 - SaeulenRahmenHoehe / 5 * i)
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 ' The label is shifted left by the width of a sample string with as many
                 ' characters, so it ends near the axis.
                 g.DrawString(i, Schriftart_Achsen, FarbeSchrift, _
@@ -113,7 +113,7 @@ Partial Public Class frmAuswertung
                 Dim PosY As Single
                 PosY = Rahmen.Top + (Rahmen.Height * 0.45 - SaeulenRahmenHoehe / 10 * (i * 2.5))
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 g.DrawString(i * 2.5, Schriftart_Achsen, FarbeSchrift, _
                       Rahmen.Left + xAbstand - g.MeasureString("X.X", Schriftart_Achsen).Width, _
                       PosY - g.MeasureString("X", Schriftart_Achsen).Height / 2)
@@ -124,7 +124,7 @@ Partial Public Class frmAuswertung
                 Dim PosY As Single
                 PosY = Rahmen.Top + (Rahmen.Height * 0.45 - SaeulenRahmenHoehe / 15 * (i * 5))
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 g.DrawString(i * 5, Schriftart_Achsen, FarbeSchrift, _
                       Rahmen.Left + xAbstand - g.MeasureString("XX", Schriftart_Achsen).Width, _
                       PosY - g.MeasureString("X", Schriftart_Achsen).Height / 2)
@@ -135,7 +135,7 @@ Partial Public Class frmAuswertung
                 Dim PosY As Single
                 PosY = Rahmen.Top + (Rahmen.Height * 0.45 - SaeulenRahmenHoehe / 20 * (i * 5))
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 g.DrawString(i * 5, Schriftart_Achsen, FarbeSchrift, _
                       Rahmen.Left + xAbstand - g.MeasureString("XX", Schriftart_Achsen).Width, _
                       PosY - g.MeasureString("X", Schriftart_Achsen).Height / 2)
@@ -171,10 +171,10 @@ Partial Public Class frmAuswertung
                         ' and a full height of 200 the bar is 150 high, drawn up from the baseline
                         ' at 45%.
                         g.FillRectangle(FarbeSaeule, _
-                        PosX, Rahmen.Top + Rahmen.Height * 0.45 - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
+                        PosX, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
                         SaeulenRahmenX, SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe)
                         g.DrawRectangle(FarbeLinie1, _
-                        PosX, Rahmen.Top + Rahmen.Height * 0.45 - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
+                        PosX, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
                         SaeulenRahmenX, SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe)
                         ' Values are printed above a bar only when a two-digit value fits in two
                         ' slots. When values are switched on but do not fit, the month average is
@@ -203,10 +203,10 @@ Partial Public Class frmAuswertung
                         SaeulenHoehe = (100 * MonatVerbr(i).Liter / _
                         (MonatVerbr(i).KmStand - MonatVerbr(i - 1).KmStand))
                         g.FillRectangle(FarbeSaeule, _
-                        PosX, Rahmen.Top + Rahmen.Height * 0.45 - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
+                        PosX, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
                         SaeulenRahmenX, SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe)
                         g.DrawRectangle(FarbeLinie1, _
-                        PosX, Rahmen.Top + Rahmen.Height * 0.45 - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
+                        PosX, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe, _
                         SaeulenRahmenX, SaeulenHoehe / Faktor_Achse * SaeulenRahmenHoehe)
                         If GrafikOptionen.Check_WerteAnzeigen = True And _
                         g.MeasureString("XX.XX", Schriftart_Achsen).Width <= SaeulenRahmenX * 2 Then
@@ -228,12 +228,12 @@ Partial Public Class frmAuswertung
                 FarbeSaeule.Color = Color.White
                 ' A white box is filled first so the average text stays readable over bars and
                 ' axes.
-                g.FillRectangle(FarbeSaeule, Rahmen.Left + Rahmen.Width * 0.62, _
-                Rahmen.Top + Rahmen.Height * 0.43 - _
+                g.FillRectangle(FarbeSaeule, Rahmen.Left + Rahmen.Width * 0.62F, _
+                Rahmen.Top + Rahmen.Height * 0.43F - _
                 MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe - _
-                g.MeasureString("X", Schriftart_Achsen).Height * 0.75, _
+                g.MeasureString("X", Schriftart_Achsen).Height * 0.75F, _
                 g.MeasureString("Mittelwert: XX.XX l / 100 km", Schriftart_Achsen).Width, _
-                g.MeasureString("X", Schriftart_Achsen).Height * 1.5)
+                g.MeasureString("X", Schriftart_Achsen).Height * 1.5F)
                 If Optionen.Sprache = "Deutsch" Then
                     g.DrawString("Mittelwert: " & Format(MittelwVerbr, "0.00") & " l / 100 km", _
                     Schriftart_Achsen, FarbeSchrift, Rahmen.Left + Rahmen.Width * 0.62, _
@@ -283,7 +283,7 @@ Partial Public Class frmAuswertung
                 ' baseline.
                 PosY = Rahmen.Top + Rahmen.Height * 0.9 - SaeulenRahmenHoehe / 1 * i * 0.25
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 g.DrawString(i * 0.25, Schriftart_Achsen, FarbeSchrift, _
                       Rahmen.Left + xAbstand - g.MeasureString("X.XX", Schriftart_Achsen).Width, _
                       PosY - g.MeasureString("X", Schriftart_Achsen).Height / 2)
@@ -294,7 +294,7 @@ Partial Public Class frmAuswertung
                 Dim PosY As Single
                 PosY = Rahmen.Top + Rahmen.Height * 0.9 - SaeulenRahmenHoehe / 2 * (i * 0.5)
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 g.DrawString(i * 0.5, Schriftart_Achsen, FarbeSchrift, _
                       Rahmen.Left + xAbstand - g.MeasureString("X.X", Schriftart_Achsen).Width, _
                       PosY - g.MeasureString("X", Schriftart_Achsen).Height / 2)
@@ -305,7 +305,7 @@ Partial Public Class frmAuswertung
                 Dim PosY As Single
                 PosY = Rahmen.Top + Rahmen.Height * 0.9 - SaeulenRahmenHoehe / 3 * (i)
                 g.DrawLine(FarbeLinie1, Rahmen.Left + xAbstand, PosY, Rahmen.Left + xAbstand + _
-                           Rahmen.Width * 0.01, PosY)
+                           Rahmen.Width * 0.01F, PosY)
                 g.DrawString(i, Schriftart_Achsen, FarbeSchrift, _
                       Rahmen.Left + xAbstand - g.MeasureString("X", Schriftart_Achsen).Width, _
                       PosY - g.MeasureString("X", Schriftart_Achsen).Height / 2)
@@ -331,10 +331,10 @@ Partial Public Class frmAuswertung
                     Kosten_l = (MonatVerbr(i).Kosten) / MonatVerbr(i).Liter
                     Kosten_l /= Optionen.StdWaehrung.Faktor
                     g.FillEllipse(FarbeSaeule, PosX - KreisRadius / 2, _
-                       Rahmen.Top + Rahmen.Height * 0.9 - Kosten_l / Faktor_Achse * SaeulenRahmenHoehe - _
+                       Rahmen.Top + Rahmen.Height * 0.9F - Kosten_l / Faktor_Achse * SaeulenRahmenHoehe - _
                        KreisRadius / 2, KreisRadius, KreisRadius)
                     g.DrawEllipse(FarbeLinie2, PosX - KreisRadius / 2, _
-                       Rahmen.Top + Rahmen.Height * 0.9 - Kosten_l / Faktor_Achse * SaeulenRahmenHoehe - _
+                       Rahmen.Top + Rahmen.Height * 0.9F - Kosten_l / Faktor_Achse * SaeulenRahmenHoehe - _
                        KreisRadius / 2, KreisRadius, KreisRadius)
                     If GrafikOptionen.Check_WerteAnzeigen = True And _
                     g.MeasureString("X.XX", Schriftart_Achsen).Width <= SaeulenRahmenX * 2 Then
@@ -365,11 +365,11 @@ Partial Public Class frmAuswertung
                         ' Kosten / (Liter * Faktor) gives the same price as Kosten_l above, so the
                         ' segment ends meet the points.
                         g.DrawLine(FarbeLinie2, PosX, _
-                        Rahmen.Top + Rahmen.Height * 0.9 - _
+                        Rahmen.Top + Rahmen.Height * 0.9F - _
                         (MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor)) / _
                         Faktor_Achse * SaeulenRahmenHoehe, _
                         PosX + SaeulenRahmenX * 2, _
-                        Rahmen.Top + Rahmen.Height * 0.9 - _
+                        Rahmen.Top + Rahmen.Height * 0.9F - _
                         (MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor)) / _
                         Faktor_Achse * SaeulenRahmenHoehe)
                     End If
@@ -384,19 +384,19 @@ Partial Public Class frmAuswertung
                 ' earlier would dash them too.
                 FarbeLinie2.DashStyle = Drawing.Drawing2D.DashStyle.Dash
                 g.DrawLine(FarbeLinie2, _
-                Rahmen.Left + xAbstand + Rahmen.Width * 0.05, _
-                Rahmen.Top + Rahmen.Height * 0.9 - _
+                Rahmen.Left + xAbstand + Rahmen.Width * 0.05F, _
+                Rahmen.Top + Rahmen.Height * 0.9F - _
                 MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe, _
-                Rahmen.Left + Rahmen.Width - yAbstand - Rahmen.Width * 0.05, _
-                Rahmen.Top + Rahmen.Height * 0.9 - _
+                Rahmen.Left + Rahmen.Width - yAbstand - Rahmen.Width * 0.05F, _
+                Rahmen.Top + Rahmen.Height * 0.9F - _
                 MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe)
                 ' The same kind of white box, placed just below the dashed average line so the
                 ' line itself stays visible.
                 FarbeSaeule.Color = Color.White
-                g.FillRectangle(FarbeSaeule, Rahmen.Left + Rahmen.Width * 0.62, _
-                Rahmen.Top + Rahmen.Height * 0.9 - _
+                g.FillRectangle(FarbeSaeule, Rahmen.Left + Rahmen.Width * 0.62F, _
+                Rahmen.Top + Rahmen.Height * 0.9F - _
                 MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe + _
-                g.MeasureString("X", Schriftart_Achsen).Height * 0.3, _
+                g.MeasureString("X", Schriftart_Achsen).Height * 0.3F, _
                 g.MeasureString("Mittelwert: X.XX XXX/l", Schriftart_Achsen).Width, _
                 g.MeasureString("X", Schriftart_Achsen).Height)
                 If Optionen.Sprache = "Deutsch" Then

@@ -52,10 +52,10 @@ Partial Public Class frmAuswertung
         End Select
 
         'Achsen zeichnen
-        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.45), Rahmen.Left + Rahmen.Width - RabstandRechts, Rahmen.Top + (Rahmen.Height * 0.45))
-        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.9), Rahmen.Left + Rahmen.Width - RabstandRechts, Rahmen.Top + (Rahmen.Height * 0.9))
-        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.45), Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.15))
-        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.9), Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.6))
+        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.45F), Rahmen.Left + Rahmen.Width - RabstandRechts, Rahmen.Top + (Rahmen.Height * 0.45F))
+        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.9F), Rahmen.Left + Rahmen.Width - RabstandRechts, Rahmen.Top + (Rahmen.Height * 0.9F))
+        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.45F), Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.15F))
+        Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.9F), Rahmen.Left + RabstandLinks, Rahmen.Top + (Rahmen.Height * 0.6F))
 
         'Anzahl Eintraege ermitteln 1. Gesamtwert
         For i = 0 To 11 Step 1
@@ -94,7 +94,7 @@ Partial Public Class frmAuswertung
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe_Y / 5 * i)
                     ' Tick labels are right-aligned left of the axis by subtracting the width of a
                     ' placeholder with as many characters as the tick text.
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("X", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -103,7 +103,7 @@ Partial Public Class frmAuswertung
                 For i = 1 To 4 Step 1
                     'Striche
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe_Y / 10 * (i * 2.5))
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i * 2.5, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("X.X", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -112,7 +112,7 @@ Partial Public Class frmAuswertung
                 For i = 1 To 3 Step 1
                     'Striche
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe_Y / 15 * (i * 5))
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i * 5, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("XX", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -121,7 +121,7 @@ Partial Public Class frmAuswertung
                 For i = 1 To 4 Step 1
                     'Striche
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe_Y / 20 * (i * 5))
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i * 5, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("XX", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -157,8 +157,8 @@ Partial Public Class frmAuswertung
                                             Wert_Bz_KraftstVerbr = 100 * JahrVerbr(i).Liter(0) / (JahrVerbr(i).KmStand(0) - JahrVerbr(i - 1).KmStand(UBound(JahrVerbr(i - 1).KmStand)))
 
                                             'Balken zeichnen
-                                            Grafik.FillRectangle(SolidBrushSaeule, PosX, Rahmen.Top + (Rahmen.Height * 0.45 - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
-                                            Grafik.DrawRectangle(PenAchsen, PosX, Rahmen.Top + (Rahmen.Height * 0.45 - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
+                                            Grafik.FillRectangle(SolidBrushSaeule, PosX, Rahmen.Top + (Rahmen.Height * 0.45F - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
+                                            Grafik.DrawRectangle(PenAchsen, PosX, Rahmen.Top + (Rahmen.Height * 0.45F - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
 
                                             'Beschriftung Balken
                                             If GrafikOptionen.Check_WerteAnzeigen And Grafik.MeasureString("X.XX", fontSchriftArialRegular12).Width <= 2 * EinheitX Then
@@ -179,8 +179,8 @@ Partial Public Class frmAuswertung
                                     Wert_Bz_KraftstVerbr = 100 * JahrVerbr(i).Liter(j) / (JahrVerbr(i).KmStand(j) - JahrVerbr(i).KmStand(j - 1))
 
                                     'Balken zeichnen
-                                    Grafik.FillRectangle(SolidBrushSaeule, PosX, Rahmen.Top + (Rahmen.Height * 0.45 - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
-                                    Grafik.DrawRectangle(PenAchsen, PosX, Rahmen.Top + (Rahmen.Height * 0.45 - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
+                                    Grafik.FillRectangle(SolidBrushSaeule, PosX, Rahmen.Top + (Rahmen.Height * 0.45F - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
+                                    Grafik.DrawRectangle(PenAchsen, PosX, Rahmen.Top + (Rahmen.Height * 0.45F - Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y), EinheitX, Wert_Bz_KraftstVerbr / MaxBzWert * Hoehe_Y)
 
                                     'Beschriftung Balken
                                     If GrafikOptionen.Check_WerteAnzeigen And Grafik.MeasureString("X.XX", fontSchriftArialRegular12).Width <= 2 * EinheitX Then
@@ -205,7 +205,7 @@ Partial Public Class frmAuswertung
                     ' 0.43 instead of the 0.45 baseline lifts the text by 2 % of the frame height
                     ' above the average's level.
                     SolidBrushSaeule.Color = Color.White
-                    Grafik.FillRectangle(SolidBrushSaeule, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43 - Mittelwert_KraftstVerbr / MaxBzWert * Hoehe_Y) - Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 0.75, Grafik.MeasureString("Mittelwert: XX.XX l / 100 km", fontSchriftArialRegular12).Width, Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 1.5)
+                    Grafik.FillRectangle(SolidBrushSaeule, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F - Mittelwert_KraftstVerbr / MaxBzWert * Hoehe_Y) - Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 0.75F, Grafik.MeasureString("Mittelwert: XX.XX l / 100 km", fontSchriftArialRegular12).Width, Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 1.5F)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
                             Grafik.DrawString("Mittelwert: " & Format(Mittelwert_KraftstVerbr, "0.00") & " l / 100 km", fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43 - Mittelwert_KraftstVerbr / MaxBzWert * Hoehe_Y) - Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2)
@@ -244,7 +244,7 @@ Partial Public Class frmAuswertung
                 For i = 1 To 4 Step 1
                     'Striche
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.9 - Hoehe_Y / 1 * i * 0.25)
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i * 0.25, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("X.XX", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -253,7 +253,7 @@ Partial Public Class frmAuswertung
                 For i = 1 To 4 Step 1
                     'Striche
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.9 - Hoehe_Y / 2 * (i * 0.5))
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i * 0.5, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("X.X", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -262,7 +262,7 @@ Partial Public Class frmAuswertung
                 For i = 1 To 3 Step 1
                     'Striche
                     PositionY = Rahmen.Top + (Rahmen.Height * 0.9 - Hoehe_Y / 3 * i)
-                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01, PositionY)
+                    Grafik.DrawLine(PenAchsen, Rahmen.Left + RabstandLinks, PositionY, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.01F, PositionY)
                     'Beschriftung
                     Grafik.DrawString(i, fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + RabstandLinks - Grafik.MeasureString("X", fontSchriftArialRegular12).Width, PositionY - (Grafik.MeasureString("X", fontSchriftArialRegular12).Height / 2))
                 Next
@@ -289,10 +289,10 @@ Partial Public Class frmAuswertung
                                 Wert_Bz_KraftstKosten /= Optionen.StdWaehrung.Faktor
 
                                 'Ellipse zeichnen
-                                Grafik.FillEllipse(SolidBrushSaeule, PosX - (GrRadiusEllipse / 2), Rahmen.Top + (Rahmen.Height * 0.9 - Wert_Bz_KraftstKosten / MaxBzWert * Hoehe_Y) - GrRadiusEllipse / 2, GrRadiusEllipse, GrRadiusEllipse)
+                                Grafik.FillEllipse(SolidBrushSaeule, PosX - (GrRadiusEllipse / 2), Rahmen.Top + (Rahmen.Height * 0.9F - Wert_Bz_KraftstKosten / MaxBzWert * Hoehe_Y) - GrRadiusEllipse / 2, GrRadiusEllipse, GrRadiusEllipse)
                                 ' The circle is GrRadiusEllipse wide and shifted by half of that,
                                 ' so it is centred on the point.
-                                Grafik.DrawEllipse(PenMittelwert, PosX - (GrRadiusEllipse / 2), Rahmen.Top + (Rahmen.Height * 0.9 - Wert_Bz_KraftstKosten / MaxBzWert * Hoehe_Y) - GrRadiusEllipse / 2, GrRadiusEllipse, GrRadiusEllipse)
+                                Grafik.DrawEllipse(PenMittelwert, PosX - (GrRadiusEllipse / 2), Rahmen.Top + (Rahmen.Height * 0.9F - Wert_Bz_KraftstKosten / MaxBzWert * Hoehe_Y) - GrRadiusEllipse / 2, GrRadiusEllipse, GrRadiusEllipse)
 
                                 'Punktabweichung
                                 If GrafikOptionen.Check_WerteAnzeigen And Grafik.MeasureString("X.XX", fontSchriftArialRegular12).Width <= 2 * EinheitX Then
@@ -326,7 +326,7 @@ Partial Public Class frmAuswertung
                                             Punkt1 /= Optionen.StdWaehrung.Faktor
                                             Punkt2 = JahrVerbr(i).Kosten(0) / JahrVerbr(i).Liter(0)
                                             Punkt2 /= Optionen.StdWaehrung.Faktor
-                                            Grafik.DrawLine(PenMittelwert, PosX - 2 * EinheitX, Rahmen.Top + (Rahmen.Height * 0.9 - Punkt1 / MaxBzWert * Hoehe_Y), PosX, Rahmen.Top + (Rahmen.Height * 0.9 - Punkt2 / MaxBzWert * Hoehe_Y))
+                                            Grafik.DrawLine(PenMittelwert, PosX - 2 * EinheitX, Rahmen.Top + (Rahmen.Height * 0.9F - Punkt1 / MaxBzWert * Hoehe_Y), PosX, Rahmen.Top + (Rahmen.Height * 0.9F - Punkt2 / MaxBzWert * Hoehe_Y))
                                         End If
                                     End If
                                 End If
@@ -336,7 +336,7 @@ Partial Public Class frmAuswertung
                                     Punkt1 /= Optionen.StdWaehrung.Faktor
                                     Punkt2 = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
                                     Punkt2 /= Optionen.StdWaehrung.Faktor
-                                    Grafik.DrawLine(PenMittelwert, PosX - 2 * EinheitX, Rahmen.Top + (Rahmen.Height * 0.9 - Punkt1 / MaxBzWert * Hoehe_Y), PosX, Rahmen.Top + (Rahmen.Height * 0.9 - Punkt2 / MaxBzWert * Hoehe_Y))
+                                    Grafik.DrawLine(PenMittelwert, PosX - 2 * EinheitX, Rahmen.Top + (Rahmen.Height * 0.9F - Punkt1 / MaxBzWert * Hoehe_Y), PosX, Rahmen.Top + (Rahmen.Height * 0.9F - Punkt2 / MaxBzWert * Hoehe_Y))
                                 End If
                             End If
 
@@ -352,11 +352,11 @@ Partial Public Class frmAuswertung
                     ' well. Any average above -1, including 0, draws the line.
                     PenMittelwert.Color = GrafikOptionen.Farbe_Linie_Mittelwert
                     PenMittelwert.DashStyle = Drawing2D.DashStyle.Dash
-                    Grafik.DrawLine(PenMittelwert, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.05, Rahmen.Top + (Rahmen.Height * 0.9 - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y), Rahmen.Left + Rahmen.Width - RabstandRechts - Rahmen.Width * 0.05, Rahmen.Top + (Rahmen.Height * 0.9 - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y))
+                    Grafik.DrawLine(PenMittelwert, Rahmen.Left + RabstandLinks + Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y), Rahmen.Left + Rahmen.Width - RabstandRechts - Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y))
                     ' The white box is filled after the dashed line so the line is blanked under
                     ' the text, which sits just below the line (offset by 0.3 text height).
                     SolidBrushSaeule.Color = Color.White
-                    Grafik.FillRectangle(SolidBrushSaeule, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9 - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y) + Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 0.3, Grafik.MeasureString("Mittelwert: X.XX XXX/l", fontSchriftArialRegular12).Width, Grafik.MeasureString("X", fontSchriftArialRegular12).Height)
+                    Grafik.FillRectangle(SolidBrushSaeule, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.9F - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y) + Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 0.3F, Grafik.MeasureString("Mittelwert: X.XX XXX/l", fontSchriftArialRegular12).Width, Grafik.MeasureString("X", fontSchriftArialRegular12).Height)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
                             Grafik.DrawString("Mittelwert: " & Format(Mittelwert_KraftstKosten, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", fontSchriftArialRegular12, SolidBrushSchriftfarbe, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9 - Mittelwert_KraftstKosten / MaxBzWert * Hoehe_Y) + Grafik.MeasureString("X", fontSchriftArialRegular12).Height * 0.3)

@@ -1188,7 +1188,7 @@ Module mdlDateiInOut
                 ' The ID text is compared as a number, so a name starting "012_" also matches ID
                 ' 12.
                 If CDbl(Temp) = LoeschenFzgID(x) Then
-                    IO.File.Delete("Source\" & OrdnerName & "\" & DateiBezeichnung)
+                    Kill("Source\" & OrdnerName & "\" & DateiBezeichnung)
                 End If
             Next
 
@@ -1217,7 +1217,7 @@ Module mdlDateiInOut
                 'Vergleiche & ggf löschen
                 For x = 0 To (UBound(LoeschenFzgID))
                     If CDbl(Temp) = LoeschenFzgID(x) Then
-                        IO.File.Delete("Source\" & OrdnerName & "\" & DateiBezeichnung)
+                        Kill("Source\" & OrdnerName & "\" & DateiBezeichnung)
                     End If
                 Next
 
@@ -1253,11 +1253,11 @@ Module mdlDateiInOut
             ' closed before File.Delete because the open read handle would make the delete fail.
             If Zeile = "" Or Zeile = "#" Then
                 myStreamReader.Close()
-                IO.File.Delete("Source\" & Ordner & "\" & DateiBezeichnung)
+                Kill("Source\" & Ordner & "\" & DateiBezeichnung)
             End If
         Catch ex As EndOfStreamException
             myStreamReader.Close()
-            IO.File.Delete("Source\" & Ordner & "\" & DateiBezeichnung)
+            Kill("Source\" & Ordner & "\" & DateiBezeichnung)
         Finally
             myStreamReader.Close()
         End Try
@@ -1278,11 +1278,11 @@ Module mdlDateiInOut
             Try
                 If Zeile = "" Or Zeile = "#" Then
                     myStreamReader.Close()
-                    IO.File.Delete("Source\" & Ordner & "\" & DateiBezeichnung)
+                    Kill("Source\" & Ordner & "\" & DateiBezeichnung)
                 End If
             Catch ex As EndOfStreamException
                 myStreamReader.Close()
-                IO.File.Delete("Source\" & Ordner & "\" & DateiBezeichnung)
+                Kill("Source\" & Ordner & "\" & DateiBezeichnung)
             Finally
                 myStreamReader.Close()
             End Try

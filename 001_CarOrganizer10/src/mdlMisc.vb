@@ -19,6 +19,15 @@ Module mdlMisc
             Next
         End If
     End Function
+    'Erm_SelZeile_Grd gibt den Index der gewählten Zeile aus, bei mehreren die höchste, sonst -1.
+    Friend Function Erm_SelZeile_Grd(ByVal grid As DataGrid, ByVal table As DataTable) As Integer
+        Dim i As Integer
+
+        Erm_SelZeile_Grd = -1
+        For i = 0 To table.Rows.Count - 1
+            If grid.IsSelected(i) Then Erm_SelZeile_Grd = i
+        Next
+    End Function
     'Erm_FzgKM gibt für eine übergebene Identifizierungsnummer den zugehörigen Kilometerstand als Zeichenfolge aus.
     'Es wird vorausgesetzt, dass es keine zwei Fahrzeuge mit derselben ID gibt.
     Friend Function Erm_FzgKM(ByVal ident As Integer) As String

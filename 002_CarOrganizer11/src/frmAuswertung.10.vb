@@ -74,14 +74,14 @@ Partial Public Class frmAuswertung
                 meinPrint.DrawString("Kosten pro Liter", Schrift_Ueberschrift, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.5)
         End Select
         ' Waagrechte Achse oben
-        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.45, Rahmen.Left + Rahmen.Width - endPositionX, Rahmen.Top + Rahmen.Height * 0.45)
+        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.45F, Rahmen.Left + Rahmen.Width - endPositionX, Rahmen.Top + Rahmen.Height * 0.45F)
         ' Waagrechte Achse unten und senkrechte Achsen
-        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.9, Rahmen.Left + Rahmen.Width - endPositionX, Rahmen.Top + Rahmen.Height * 0.9)
+        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.9F, Rahmen.Left + Rahmen.Width - endPositionX, Rahmen.Top + Rahmen.Height * 0.9F)
         ' The vertical axes span 30 % of the height while the scale uses DiagrammHoehe, a quarter.
         ' A full-scale value therefore ends below the top of its axis, e.g. at 20 % rather than 15
         ' % in the upper chart.
-        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.45, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.15)
-        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.9, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.6)
+        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.45F, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.15F)
+        meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.9F, Rahmen.Left + StartPositionX, Rahmen.Top + Rahmen.Height * 0.6F)
         ' Anzahl der Daten berechnen
         For i = 0 To 11
             ' Months with Nothing in Datum add no entries here and take no slot below. KmStand,
@@ -116,7 +116,7 @@ Partial Public Class frmAuswertung
                 Differenz = 5
                 For j = 1 To 5
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / 5 * j
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     ' Labels sit one "X" width left of the axis and are centred vertically on
                     ' their tick.
                     meinPrint.DrawString(j, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
@@ -128,7 +128,7 @@ Partial Public Class frmAuswertung
                     ' Ticks are placed at 2.5, 5, 7.5 and 10, which is why the label is measured
                     ' as "X.X".
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / 10 * (j * 2.5)
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 2.5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X.X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 3:  10..15:
@@ -136,7 +136,7 @@ Partial Public Class frmAuswertung
                 Differenz = 15
                 For j = 1 To 3
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / 15 * (j * 5)
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("XX", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 4:  15..20:
@@ -144,7 +144,7 @@ Partial Public Class frmAuswertung
                 Differenz = 20
                 For j = 1 To 4
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / Differenz * (j * 5)
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("XX", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
             Else
@@ -168,8 +168,8 @@ Partial Public Class frmAuswertung
                                                 ' The first entry of month 0 has no earlier month in
                                                 ' JahrVerbr and never gets a bar.
                                                 DifferenzTemp = (100 * JahrVerbr(i).Liter(0)) / (JahrVerbr(i).KmStand(0) - JahrVerbr(k).KmStand(UBound(JahrVerbr(k).KmStand)))
-                                                meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
-                                                meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
+                                                meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
+                                                meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
                                                 ' A label may spill over the gap next to its bar, so
                                                 ' it is drawn only if "X.XX" fits into 2 * Abstand.
                                                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width <= 2 * Abstand Then
@@ -191,8 +191,8 @@ Partial Public Class frmAuswertung
                                     ' gives 7.50. Readings must be positive and rising, otherwise
                                     ' the slot stays empty.
                                     DifferenzTemp = (100 * JahrVerbr(i).Liter(j)) / (JahrVerbr(i).KmStand(j) - JahrVerbr(i).KmStand(j - 1))
-                                    meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
-                                    meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
+                                    meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
+                                    meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
                                     If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width <= 2 * Abstand Then
                                         meinPrint.DrawString(Format(DifferenzTemp, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height)
                                     End If
@@ -208,7 +208,7 @@ Partial Public Class frmAuswertung
                 ' rectangle clears bars and grid beneath it first.
                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width > 2 * Abstand Then
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
                             meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
@@ -247,7 +247,7 @@ Partial Public Class frmAuswertung
                 For j = 1 To 4
                     ' Ticks are placed at 0.25, 0.5, 0.75 and 1.
                     drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / 1 * j * 0.25
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 0.25, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X.XX", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 2:  1..2:
@@ -255,7 +255,7 @@ Partial Public Class frmAuswertung
                 Differenz = 2
                 For j = 1 To 4
                     drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / Differenz * (j * 0.5)
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 0.5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X.X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 3: 2..3:
@@ -263,7 +263,7 @@ Partial Public Class frmAuswertung
                 Differenz = 3
                 For j = 1 To 3
                     drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / Differenz * j
-                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01, drucky)
+                    meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
             Else
@@ -285,8 +285,8 @@ Partial Public Class frmAuswertung
                                 DifferenzTemp = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
                                 ' Umrechnen in Ausgabewährung:
                                 DifferenzTemp = DifferenzTemp / mdlDateiInOut.Optionen.StdWaehrung.Faktor
-                                meinPrint.FillEllipse(Pinsel_Punkte, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9) - (DifferenzTemp / Differenz * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
-                                meinPrint.DrawEllipse(Stift_Linie, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9) - (DifferenzTemp / Differenz * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
+                                meinPrint.FillEllipse(Pinsel_Punkte, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
+                                meinPrint.DrawEllipse(Stift_Linie, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
                                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width <= 2 * Abstand Then
                                     ' The label is centred on the point and lifted by one text
                                     ' height plus 2 px.
@@ -319,7 +319,7 @@ Partial Public Class frmAuswertung
                                                 ' Abstand to the left. Months with Nothing in Datum
                                                 ' take no slot, and k is the nearest earlier month
                                                 ' that has entries.
-                                                meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9) - (DifferenzTemp / Differenz * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9) - (Differenz2 / Differenz * DiagrammHoehe))
+                                                meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9F) - (Differenz2 / Differenz * DiagrammHoehe))
                                             End If
                                             Exit For
                                         End If
@@ -331,7 +331,7 @@ Partial Public Class frmAuswertung
                                     DifferenzTemp = DifferenzTemp / mdlDateiInOut.Optionen.StdWaehrung.Faktor
                                     Differenz2 = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
                                     Differenz2 = Differenz2 / mdlDateiInOut.Optionen.StdWaehrung.Faktor
-                                    meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9) - (DifferenzTemp / Differenz * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9) - (Differenz2 / Differenz * DiagrammHoehe))
+                                    meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9F) - (Differenz2 / Differenz * DiagrammHoehe))
                                 End If
                             End If ' j = 0
                             DruckPosX += 2 * Abstand
@@ -343,9 +343,9 @@ Partial Public Class frmAuswertung
                     ' The dash style is set only after all connecting lines are drawn, because
                     ' they share this pen.
                     Stift_Linie.DashStyle = DashStyle.Dash
-                    meinPrint.DrawLine(Stift_Linie, Rahmen.Left + StartPositionX + Rahmen.Width * 0.05, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe), Rahmen.Left + Rahmen.Width - endPositionX - Rahmen.Width * 0.05, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe))
+                    meinPrint.DrawLine(Stift_Linie, Rahmen.Left + StartPositionX + Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (SummeKosten / Differenz * DiagrammHoehe), Rahmen.Left + Rahmen.Width - endPositionX - Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (SummeKosten / Differenz * DiagrammHoehe))
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3, meinPrint.MeasureString("Mittelwert: X.XX XXX/l", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.9F) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3F, meinPrint.MeasureString("Mittelwert: X.XX XXX/l", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
                             meinPrint.DrawString("Mittelwert: " & Format(SummeKosten, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)

@@ -107,8 +107,8 @@ Partial Public Class frmAuswertung
                 Pos_Y = 20
                 For j = 0 To 3
                     Pinsel_Colored.Color = Farben(j)
-                    Graf.FillRectangle(Pinsel_Colored, pos_X, Pos_Y, 10, 3.5)
-                    Graf.DrawRectangle(Stift_Hell, pos_X, Pos_Y, 10, 3.5) 'Rahmen
+                    Graf.FillRectangle(Pinsel_Colored, pos_X, Pos_Y, 10, 3.5F)
+                    Graf.DrawRectangle(Stift_Hell, pos_X, Pos_Y, 10, 3.5F) 'Rahmen
 
                     Select Case Optionen.Sprache
                         Case "Deutsch"

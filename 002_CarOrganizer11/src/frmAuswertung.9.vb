@@ -63,11 +63,11 @@ Partial Public Class frmAuswertung
 
         'Rahmeneinteilung des Diagrammes zeichnen
         'unteren ABSCHNITT markieren 
-        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.45, Rahmen.Left + Rahmen.Width - sp_Y, Rahmen.Top + Rahmen.Height * 0.45)
-        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.9, Rahmen.Left + Rahmen.Width - sp_Y, Rahmen.Top + Rahmen.Height * 0.9)
+        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.45F, Rahmen.Left + Rahmen.Width - sp_Y, Rahmen.Top + Rahmen.Height * 0.45F)
+        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.9F, Rahmen.Left + Rahmen.Width - sp_Y, Rahmen.Top + Rahmen.Height * 0.9F)
         'linke Begrenzung des Unteren Teils
-        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.45, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.15)
-        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.9, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.6)
+        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.45F, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.15F)
+        G.DrawLine(Stift, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.9F, Rahmen.Left + sp_X, Rahmen.Top + Rahmen.Height * 0.6F)
 
         If Not IsNothing(MonatVerbr) Then
 
@@ -94,7 +94,7 @@ Partial Public Class frmAuswertung
                     ' The baseline is at 45 % of the height, and tick i lies i / 5 of Hoehe above
                     ' it. The top tick therefore reaches 20 %.
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 5 * i)
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 5 And MaxWert <= 10 Then
@@ -102,7 +102,7 @@ Partial Public Class frmAuswertung
                 m3 = 10
                 For i = 1 To 4
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 10 * (i * 2.5))
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i * 2.5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 10 And MaxWert <= 15 Then
@@ -110,7 +110,7 @@ Partial Public Class frmAuswertung
                 m3 = 15
                 For i = 1 To 3
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 15 * (i * 5))
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i * 5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("XX", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 15 And MaxWert <= 20 Then
@@ -118,7 +118,7 @@ Partial Public Class frmAuswertung
                 m3 = 20
                 For i = 1 To 4
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 20 * (i * 5))
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i * 5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("XX", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             Else
@@ -148,8 +148,8 @@ Partial Public Class frmAuswertung
                                 ' Litres per 100 km over the distance since the previous reading.
                                 ' Example: 45 l after 600 km gives 7.5.
                                 y = 100 * MonatVerbr(0).Liter / (MonatVerbr(0).KmStand - JahrVerbr(i).KmStand(UBound(JahrVerbr(i).KmStand)))
-                                G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe, Z, y / m3 * Hoehe)
-                                G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe, Z, y / m3 * Hoehe)
+                                G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
+                                G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
 
                                 ' Values are written on the bars only when a label like "XX.XX"
                                 ' fits within bar plus gap.
@@ -176,8 +176,8 @@ Partial Public Class frmAuswertung
                         If MonatVerbr(i).KmStand > 0 And MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).KmStand > 0 And MonatVerbr(i).KmStand > MonatVerbr(i - 1).KmStand Then
                             y = 100 * MonatVerbr(i).Liter / (MonatVerbr(i).KmStand - MonatVerbr(i - 1).KmStand)
 
-                            G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe, Z, y / m3 * Hoehe)
-                            G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe, Z, y / m3 * Hoehe)
+                            G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
+                            G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
                             If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width <= (2 * Z) Then
                                 G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe - G.MeasureString("X", FontStandard).Height)
                             End If
@@ -189,7 +189,7 @@ Partial Public Class frmAuswertung
                 ' printed once, on a white box, instead.
                 If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width > (2 * Z) Then
                     BrushGray.Color = Color.White
-                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height * 0.75, G.MeasureString("Mittelwert: XX.XX l / 100 km", FontStandard).Width, G.MeasureString("X", FontStandard).Height * 1.5)
+                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height * 0.75F, G.MeasureString("Mittelwert: XX.XX l / 100 km", FontStandard).Width, G.MeasureString("X", FontStandard).Height * 1.5F)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
                             G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
@@ -221,7 +221,7 @@ Partial Public Class frmAuswertung
                 m3 = 1
                 For i = 1 To 4
                     Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 1 * i * 0.25
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i * 0.25, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.XX", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 1 And MaxWert <= 2 Then
@@ -229,7 +229,7 @@ Partial Public Class frmAuswertung
                 m3 = 2
                 For i = 1 To 4
                     Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 2 * (i * 0.5)
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i * 0.5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 2 And MaxWert <= 3 Then
@@ -237,7 +237,7 @@ Partial Public Class frmAuswertung
                 m3 = 3
                 For i = 1 To 3
                     Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 3 * i
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01, Wert)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
                     G.DrawString(i, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             Else
@@ -259,8 +259,8 @@ Partial Public Class frmAuswertung
                     If MonatVerbr(i).Liter > 0 And MonatVerbr(i).Kosten > -1 Then
                         KostenWert = MonatVerbr(i).Kosten / MonatVerbr(i).Liter
                         KostenWert = KostenWert / Optionen.StdWaehrung.Faktor
-                        G.FillEllipse(BrushGray, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9 - KostenWert / m3 * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
-                        G.DrawEllipse(RedPen, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9 - KostenWert / m3 * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
+                        G.FillEllipse(BrushGray, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9F - KostenWert / m3 * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
+                        G.DrawEllipse(RedPen, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9F - KostenWert / m3 * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
                         If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("X.XX", FontStandard).Width <= (2 * Z) Then
                             G.DrawString(Format(KostenWert, "0.00"), FontStandard, BrushBlack, Startpunkt - G.MeasureString("X.XX", FontStandard).Width / 2, Rahmen.Top + Rahmen.Height * 0.9 - KostenWert / m3 * Hoehe - G.MeasureString("X", FontStandard).Height - 2)
                         End If
@@ -282,7 +282,7 @@ Partial Public Class frmAuswertung
                         If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 Then
                             ' The price is divided by the currency factor here as well, so the
                             ' segments meet the points drawn above.
-                            G.DrawLine(RedPen, Startpunkt, Rahmen.Top + Rahmen.Height * 0.9 - MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe, Startpunkt + (2 * Z), Rahmen.Top + Rahmen.Height * 0.9 - MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe)
+                            G.DrawLine(RedPen, Startpunkt, Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe, Startpunkt + (2 * Z), Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe)
                         End If
                         Startpunkt += (2 * Z)
                     Next
@@ -293,12 +293,12 @@ Partial Public Class frmAuswertung
                     ' The dash style is set only after the solid segments are drawn, because the
                     ' same pen is reused.
                     RedPen.DashStyle = Drawing2D.DashStyle.Dash
-                    G.DrawLine(RedPen, Rahmen.Left + sp_X + Rahmen.Width * 0.05, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe, Rahmen.Left + Rahmen.Width - sp_Y - (Rahmen.Width * 0.05), Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe)
+                    G.DrawLine(RedPen, Rahmen.Left + sp_X + Rahmen.Width * 0.05F, Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / m3 * Hoehe, Rahmen.Left + Rahmen.Width - sp_Y - (Rahmen.Width * 0.05F), Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / m3 * Hoehe)
 
                     BrushGray.Color = Color.White
                     ' The white box keeps the dashed average line from running through the label
                     ' text.
-                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3), G.MeasureString("Mittelwert: X.XX XXX/l", FontStandard).Width, G.MeasureString("X", FontStandard).Height)
+                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3F), G.MeasureString("Mittelwert: X.XX XXX/l", FontStandard).Width, G.MeasureString("X", FontStandard).Height)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
                             G.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))

@@ -6,12 +6,12 @@ Module mdlDateiInOut
     Public MsgTitle As String = "CarOrganizer 1.1"
 #Region "Konstanten und variablen definieren"
     ''' <summary>
-    ''' HomePfad ends with "\", and the paths below add another "\" before the subfolder; Windows
+    ''' HomePfad ends with the separator, and the paths below add a "\" before the subfolder; Windows
     ''' accepts the doubled separator. The folder is created as "Driverlog" but addressed as
     ''' "DriverLog", which works because Windows file names are case-insensitive.
     ''' </summary>
     Public HomePfad As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & _
-                          "\CarOrganizer\"
+                          IO.Path.DirectorySeparatorChar & "CarOrganizer" & IO.Path.DirectorySeparatorChar
     Public Optionen As StdEinst
     Public Waehrung() As Waehr
     Public Fahrzeuge() As Fzg
@@ -491,7 +491,7 @@ Module mdlDateiInOut
             For Zaehler = 0 To UBound(LoeschenFzgID)
                 If CDbl(SearchResult) = LoeschenFzgID(Zaehler) Then
                     _Filepfad = HomePfad & "\" & OrdnerName & "\" & _File
-                    IO.File.Delete(_Filepfad)
+                    Kill(_Filepfad)
                 End If
             Next
             Do
@@ -512,7 +512,7 @@ Module mdlDateiInOut
                 For Zaehler = 0 To UBound(LoeschenFzgID)
                     If CDbl(SearchResult) = LoeschenFzgID(Zaehler) Then
                         _Filepfad = HomePfad & "\" & OrdnerName & "\" & _File
-                        IO.File.Delete(_Filepfad)
+                        Kill(_Filepfad)
                     End If
                 Next
             Loop
@@ -1135,12 +1135,12 @@ Module mdlDateiInOut
                 ' the file locked.
                 D_Stream.Close()
                 D_Pfad = HomePfad & "\" & Ordner & "\" & _File
-                IO.File.Delete(D_Pfad)
+                Kill(D_Pfad)
             End If
         Catch E As IO.EndOfStreamException
             D_Stream.Close()
             D_Pfad = HomePfad & "\" & Ordner & "\" & _File
-            IO.File.Delete(D_Pfad)
+            Kill(D_Pfad)
             Exit Try
         Finally
             D_Stream.Close()
@@ -1163,12 +1163,12 @@ Module mdlDateiInOut
                 If Lesen = "" Or Lesen = "#" Then
                     D_Stream.Close()
                     D_Pfad = HomePfad & "\" & Ordner & "\" & _File
-                    IO.File.Delete(D_Pfad)
+                    Kill(D_Pfad)
                 End If
             Catch E As IO.EndOfStreamException
                 D_Stream.Close()
                 D_Pfad = HomePfad & "\" & Ordner & "\" & _File
-                IO.File.Delete(D_Pfad)
+                Kill(D_Pfad)
                 Exit Try
             Finally
                 D_Stream.Close()
