@@ -39,4 +39,13 @@ Friend Module TestUtil
         Return Function() text
     End Function
 
+    ' Clicks the first cell of a grid's row, as the user's left mouse button does.
+    Sub Klicke(ByVal grid As DataGrid, ByVal zeile As Integer)
+        Dim r As Drawing.Rectangle = grid.GetCellBounds(zeile, 0)
+        Dim m As New MouseEventArgs(MouseButtons.Left, 1, r.X + 2, r.Y + 2, 0)
+        For Each n As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(DataGrid).GetMethod(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {m})
+        Next
+    End Sub
+
 End Module

@@ -7,8 +7,7 @@ Module mdlDateiInOut
 #Region "Konstanten und variablen definieren"
     ''' <summary>
     ''' HomePfad ends with the separator, and the paths below add a "\" before the subfolder; Windows
-    ''' accepts the doubled separator. The folder is created as "Driverlog" but addressed as
-    ''' "DriverLog", which works because Windows file names are case-insensitive.
+    ''' accepts the doubled separator. The folder is created and addressed as "DriverLog".
     ''' </summary>
     Public HomePfad As String = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & _
                           IO.Path.DirectorySeparatorChar & "CarOrganizer" & IO.Path.DirectorySeparatorChar
@@ -132,15 +131,15 @@ Module mdlDateiInOut
             'Pruefen ob der Programmordner schon existiert
             IO.Directory.CreateDirectory(HomePfad)
             IO.Directory.CreateDirectory(HomePfad & "Costs")
-            IO.Directory.CreateDirectory(HomePfad & "Driverlog")
+            IO.Directory.CreateDirectory(HomePfad & "DriverLog")
             IO.Directory.CreateDirectory(HomePfad & "Preferences")
 
         Else
             If Not IO.Directory.Exists(HomePfad & "Costs") Then _
             IO.Directory.CreateDirectory(HomePfad & "Costs")
 
-            If Not IO.Directory.Exists(HomePfad & "Driverlog") Then _
-            IO.Directory.CreateDirectory(HomePfad & "Driverlog")
+            If Not IO.Directory.Exists(HomePfad & "DriverLog") Then _
+            IO.Directory.CreateDirectory(HomePfad & "DriverLog")
 
             If Not IO.Directory.Exists(HomePfad & "Preferences") Then _
             IO.Directory.CreateDirectory(HomePfad & "Preferences")
