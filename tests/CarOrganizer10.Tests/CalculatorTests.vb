@@ -1,10 +1,12 @@
 Public Class CalculatorTests
 
-    ' 12,5 × 4 = gives 50; 7 ÷ 0 = gives the error text.
+    ' Opened from the Extras menu: 12,5 × 4 = gives 50; 7 ÷ 0 = gives the error text.
     <Fact> Sub Taschenrechner_rechnet_und_meldet_Division_durch_0()
-        Optionen.Sprache = "Deutsch"
-        Dim f As New frmTaschenrechner
-        f.Show()
+        NeuerOrdner()
+        Dim h As New frmHaupt
+        h.Show()
+        h.mnuTaschenrechner.PerformClick()
+        Dim f As frmTaschenrechner = Application.OpenForms("frmTaschenrechner")
         For Each b As Button In {f.cmd1, f.cmd2, f.cmdKomma, f.cmd5, f.cmdMal, f.cmd4, f.cmdGleich}
             b.PerformClick()
         Next
@@ -14,18 +16,19 @@ Public Class CalculatorTests
         Next
         Assert.Equal("Fehler", f.txtAnzeige.Text)
         f.Close()
+        h.Close()
     End Sub
 
-    ' With USD at 0.8 EUR per dollar, 100 USD are 80,00 EUR and 100 EUR are 125,00 USD.
+    ' Opened from the Extras menu, with USD at 0.8 EUR per dollar: 100 USD are 80,00 EUR and 100 EUR are 125,00 USD.
     <Fact> Sub Waehrungsrechner_rechnet_ueber_die_Faktoren_um()
-        Optionen.StdWaehrung.Name = "EUR"
-        ReDim Waehrung(1)
-        Waehrung(0).Name = "EUR"
-        Waehrung(0).Faktor = 1
+        NeuerOrdner()
+        Dim h As New frmHaupt
+        h.Show()
+        ReDim Preserve Waehrung(1)
         Waehrung(1).Name = "USD"
         Waehrung(1).Faktor = 0.8
-        Dim f As New frmWaehrRechner
-        f.Show()
+        h.mnuWaehrungsrechner.PerformClick()
+        Dim f As frmWaehrRechner = Application.OpenForms("frmWaehrRechner")
         Assert.Equal("EUR", f.cmbNach.Text)
         f.txtBetrag.Text = "100"
         f.cmbVon.SelectedIndex = 1
@@ -36,6 +39,7 @@ Public Class CalculatorTests
         f.cmdUmrechnen.PerformClick()
         Assert.Equal("125,00", f.lblErgebnisWert.Text)
         f.Close()
+        h.Close()
     End Sub
 
 End Class
