@@ -8,6 +8,7 @@ Public Class frmOptionen
         Swap_Optionen(Optionen, TempOptionen)
         Swap_Fzg(Fahrzeuge, TempFahrzeuge)
         Swap_Waehrungen(Waehrung, TempWaehrungen)
+        Swap_LoeschenFzgID(LoeschenFzgID, TempLoeschenFzgID)
 
 
         'Sprache einstellen

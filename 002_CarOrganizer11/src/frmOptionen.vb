@@ -29,6 +29,7 @@ Public Class frmOptionen
         ' Waehrung must hold at least one entry, because Swap_Waehrungen calls UBound on it
         ' without a Nothing check.
         Swap_Waehrungen(Waehrung, TempWaehrungen)
+        Swap_LoeschenFzgID(LoeschenFzgID, TempLoeschenFzgID)
 
         'Sprache einstellen
         Sprache_Einstellen_Optionen()

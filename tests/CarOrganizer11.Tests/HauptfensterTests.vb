@@ -1,0 +1,374 @@
+Public Class HauptfensterTests
+
+    ' A main window on a fresh, not yet existing home folder (module state as in a new process), with vehicles added in the options.
+    Private Function Start(ParamArray namen() As String) As frmHaupt
+        HomePfad = IO.Path.Combine(NeuerOrdner(), "CarOrganizer") & IO.Path.DirectorySeparatorChar
+        Bemerkungen = New Bemerk
+        Dim f As New frmHaupt
+        f.Show()
+        InOptionen(f, Sub(o)
+                          For Each n As String In namen
+                              o.txtFzgName.Text = n
+                              o.txtKmStand.Text = "1000"
+                              o.cmbBaujahr.Text = "2005"
+                              o.cmdFzgHinzufuegen.PerformClick()
+                          Next
+                      End Sub)
+        Return f
+    End Function
+
+    ' Opens the options through the menu, lets a act on them and presses OK.
+    Private Sub InOptionen(ByVal f As frmHaupt, ByVal a As Action(Of frmOptionen))
+        Bei("frmOptionen", Sub(o)
+                               a(o)
+                               CType(o, frmOptionen).cmdOK.PerformClick()
+                           End Sub)
+        f.mnuOptionen.PerformClick()
+    End Sub
+
+    ' Adds USD at 0,5 EUR and makes it the default currency.
+    Private Sub Dollar(ByVal o As frmOptionen)
+        o.tabOptionen.SelectedTab = o.tabWaehrung
+        o.txtWaehrName.Text = "USD"
+        o.txtWaehrFaktor.Text = "0,5"
+        o.cmdWaehrHinzfuegen.PerformClick()
+        o.cmbStdWaehr.SelectedItem = "USD"
+    End Sub
+
+    Private Sub Eintrag(ByVal f As frmHaupt, ByVal art As Integer, ByVal text As String, ByVal betrag As String)
+        f.cmbKostenarten.SelectedIndex = art
+        If art = 0 Then f.txtKmStand.Text = text Else f.txtBemerkungen.Text = text
+        f.txtBetrag.Text = betrag
+        f.cmdHinzufuegen.PerformClick()
+    End Sub
+
+    ' Raises a key event on a box the way typing does, so the form's own handler runs.
+    Private Sub Taste(ByVal t As Control, ByVal n As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, New Object() {e})
+    End Sub
+
+    Private Function Monat(ByVal ordner As String, ByVal datei As String) As String
+        Return IO.Path.Combine(HomePfad, ordner, datei & Today.Year & "_" & Today.Month & ".km")
+    End Function
+
+    Private Function Dateien(ByVal ordner As String) As String()
+        Dim d As String() = IO.Directory.GetFiles(IO.Path.Combine(HomePfad, ordner))
+        For i As Integer = 0 To d.Length - 1
+            d(i) = IO.Path.GetFileName(d(i))
+        Next
+        Array.Sort(d)
+        Return d
+    End Function
+
+    Private Function Zellen(ByVal spalte As Integer) As String()
+        Dim l As New Collections.Generic.List(Of String)
+        For Each r As Data.DataRowView In ViewTabelleKostenAnzeige
+            l.Add(CStr(r(spalte)))
+        Next
+        Return l.ToArray()
+    End Function
+
+    ' Job 1 and issue 4: the start makes Costs, DriverLog and Preferences; a second window reads what the first saved: vehicle, costs, other month's overview, currency, language, remarks, log, hint flags.
+    <Fact> Sub Start_legt_Ordner_an_und_zeigt_gespeicherte_Daten()
+        Dim f As frmHaupt = Start("Golf")
+        For Each d As String In {"Costs", "DriverLog", "Preferences"}
+            Assert.True(IO.Directory.Exists(HomePfad & d), d)
+        Next
+        Dim anderer As Date = Today.AddMonths(If(Today.Month = 1, 1, -1))
+        f.dtpDatum.Value = anderer
+        Eintrag(f, 2, "Steuer", "30")
+        f.dtpDatum.Value = Today
+        Eintrag(f, 1, "Inspektion", "120")
+        InOptionen(f, Sub(o)
+                          Dollar(o)
+                          o.cmbSprache.SelectedItem = "English"
+                      End Sub)
+        TabelleFahrtenbuch.Rows.Add("01.01.2020 08:00", "01.01.2020 09:00", "1000", "1050", "50", "Berlin", "Kunde", "Meier")
+        HinwZeitGest = {True, True}
+        f.Close()
+        Fahrzeuge = Nothing : Bemerkungen = New Bemerk : Optionen = Nothing : HinwZeitGest = Nothing
+        Dim f2 As New frmHaupt
+        f2.Show()
+        Assert.Equal("Golf", f2.cmbFahrzeuge.Text)
+        Assert.Equal({"Inspektion"}, Zellen(2))
+        Assert.Equal("240,00", f2.lblSummeBetrag.Text)
+        Assert.Equal("USD", f2.lblSummeWaehr.Text)
+        Assert.Equal("File", f2.mnuDatei.Text)
+        Assert.Equal(30, JahresUebersicht(anderer.Month - 1).SummeFixKosten)
+        Assert.Equal({"Inspektion"}, Bemerkungen.Service)
+        Assert.Equal("Berlin", TabelleFahrtenbuch.Rows(0)(5))
+        Assert.Equal({Today.Month >= 5, Today.Month >= 5}, HinwZeitGest)
+        f2.Close()
+    End Sub
+
+    ' Job 2: File > Exit closes and saves; empty files in Costs and DriverLog are deleted, the month with entries stays.
+    <Fact> Sub Beenden_speichert_und_loescht_leere_Dateien()
+        Dim f As frmHaupt = Start("Golf")
+        IO.File.WriteAllText(IO.Path.Combine(HomePfad, "Costs", "9_Kosten_2000_1.km"), "")
+        Eintrag(f, 1, "Inspektion", "120")
+        f.mnuBeenden.PerformClick()
+        Assert.True(f.IsDisposed)
+        Assert.Contains("Inspektion", IO.File.ReadAllText(Monat("Costs", "1_Kosten_")))
+        Assert.Equal({"1_JahresUebers_" & Today.Year & ".km", IO.Path.GetFileName(Monat("Costs", "1_Kosten_"))}, Dateien("Costs"))
+        Assert.Empty(Dateien("DriverLog"))
+        Assert.Contains("Golf", IO.File.ReadAllText(IO.Path.Combine(HomePfad, "Preferences", "Fahrzeuge.km")))
+        Assert.Contains("Inspektion", IO.File.ReadAllText(IO.Path.Combine(HomePfad, "Preferences", "Bemerkungen.km")))
+        Assert.Equal({"Bemerkungen.km", "Fahrzeuge.km", "GrafikOptionen.km", "HinwZeitGest.km", "Optionen.km", "Waehrungen.km"}, Dateien("Preferences"))
+    End Sub
+
+    ' Job 3: Enter moves km > litres > amount and adds the fuel entry; fuel entries are kept in km order; the vehicle's km follows the last entry; an empty amount adds nothing.
+    <Fact> Sub Tankeintrag_mit_Enter()
+        Dim f As frmHaupt = Start("Golf")
+        f.cmbKostenarten.SelectedIndex = 0
+        f.txtKmStand.Text = "1500"
+        Taste(f.txtKmStand, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.True(f.txtKraftstMenge.Focused)
+        f.txtKraftstMenge.Text = "40"
+        Taste(f.txtKraftstMenge, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.True(f.txtBetrag.Focused)
+        f.txtBetrag.Text = "55,5"
+        Taste(f.txtBetrag, "OnKeyPress", New KeyPressEventArgs(ChrW(13)))
+        Assert.Equal({"1500 km (40 l)"}, Zellen(2))
+        Assert.Equal({"55,50"}, Zellen(3))
+        Assert.Equal(1500, Fahrzeuge(0).KmStand)
+        Assert.Equal("", f.txtKmStand.Text & f.txtKraftstMenge.Text & f.txtBetrag.Text)
+        Eintrag(f, 0, "1200", "30")
+        Assert.Equal({"1200", "1500"}, {TabelleKosten.Rows(0)(2), TabelleKosten.Rows(1)(2)})
+        Assert.Equal(1200, Fahrzeuge(0).KmStand)
+        f.txtKmStand.Text = "1600"
+        f.cmdHinzufuegen.PerformClick()
+        Assert.Equal(2, TabelleKosten.Rows.Count)
+        f.Close()
+    End Sub
+
+    ' Job 3: service, fixed costs and miscellaneous take remark and amount; without a vehicle a message comes and nothing is added.
+    <Fact> Sub Eintraege_mit_Bemerkung_und_ohne_Fahrzeug()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 3, "Wäsche", "8")
+        Eintrag(f, 2, "Steuer", "30")
+        Eintrag(f, 1, "Inspektion", "120")
+        Assert.Equal({"Fixe Kosten", "Service", "Sonstiges"}, Zellen(0))
+        Assert.Equal({"Steuer", "Inspektion", "Wäsche"}, Zellen(2))
+        Assert.Equal({"30,00", "120,00", "8,00"}, Zellen(3))
+        Assert.Equal(1000, Fahrzeuge(0).KmStand)
+        f.Close()
+        f = Start()
+        Dim text As Func(Of String) = Meldung(DialogResult.OK)
+        Eintrag(f, 1, "Inspektion", "120")
+        Assert.Equal("Bitte wählen Sie ein Fahrzeug für diese Eingabe aus!", text())
+        Assert.Equal(0, TabelleKosten.Rows.Count)
+        f.Close()
+    End Sub
+
+    ' Job 4: the selected entry stays after No (selection dropped); a selected entry is removed after Yes.
+    <Fact> Sub Entfernen_nach_Rueckfrage()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 1, "Inspektion", "120")
+        Eintrag(f, 3, "Wäsche", "8")
+        Klicke(f.grdKosten, 1)
+        Dim text As Func(Of String) = Meldung(DialogResult.No)
+        f.cmdEntfernen.PerformClick()
+        Assert.Equal("Möchten Sie die selektierten Daten wirklich löschen?", text())
+        Assert.Equal(2, TabelleKosten.Rows.Count)
+        Assert.False(f.grdKosten.IsSelected(1))
+        Klicke(f.grdKosten, 0)
+        Meldung(DialogResult.Yes)
+        f.cmdEntfernen.PerformClick()
+        Assert.Equal({"Wäsche"}, Zellen(2))
+        Assert.Equal("8,00", f.lblSummeBetrag.Text)
+        f.Close()
+    End Sub
+
+    ' Job 6: subtotal of the selected rows and month total, both in the default currency after it changes.
+    <Fact> Sub Zwischensumme_und_Summe_in_Standardwaehrung()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 1, "Inspektion", "100")
+        Eintrag(f, 3, "Wäsche", "20,5")
+        Eintrag(f, 2, "Steuer", "30")
+        Assert.Equal("150,50", f.lblSummeBetrag.Text)
+        Klicke(f.grdKosten, 1)
+        Klicke(f.grdKosten, 2)
+        Assert.Equal("120,50", f.lblZwischenSummeBetrag.Text)
+        InOptionen(f, AddressOf Dollar)
+        Eintrag(f, 1, "Öl", "10")
+        Assert.Equal("USD", f.lblSummeWaehr.Text)
+        Assert.Equal("311,00", f.lblSummeBetrag.Text)
+        Klicke(f.grdKosten, 3)
+        Assert.Equal("41,00", f.lblZwischenSummeBetrag.Text)
+        f.Close()
+    End Sub
+
+    ' Rules: an entry whose currency was removed makes GesamtSumme, ZwischenSumme and the overview (Berechne_Summe) give -1 ("Fehler").
+    <Fact> Sub Unbekannte_Waehrung_gibt_Fehler()
+        Dim f As frmHaupt = Start("Golf")
+        InOptionen(f, AddressOf Dollar)
+        Eintrag(f, 1, "Inspektion", "100")
+        InOptionen(f, Sub(o)
+                          o.tabOptionen.SelectedTab = o.tabWaehrung
+                          o.cmbStdWaehr.SelectedItem = "EUR"
+                          o.lstWaehrungen.SelectedIndex = 1
+                          o.cmdWaehrEntfernen.PerformClick()
+                      End Sub)
+        Assert.Equal("Fehler", f.lblSummeBetrag.Text)
+        Assert.Equal(-1, MonatsUebersicht.SummeService)
+        Eintrag(f, 3, "Wäsche", "8")
+        Klicke(f.grdKosten, 1)
+        Assert.Equal("8,00", f.lblZwischenSummeBetrag.Text)
+        Klicke(f.grdKosten, 0)
+        Assert.Equal("Fehler", f.lblZwischenSummeBetrag.Text)
+        f.Close()
+    End Sub
+
+    ' Rule: Uebersichten_Aktualisieren sums the month per category in EUR (German and English names) and lists fuel entries, empty km as 0; an empty month is reset.
+    <Fact> Sub Uebersichten_nach_Kostenart()
+        Datum = New Date(2020, 3, 10)
+        ReDim Waehrung(1)
+        Waehrung(0).Name = "EUR" : Waehrung(0).Faktor = 1
+        Waehrung(1).Name = "USD" : Waehrung(1).Faktor = 0.5
+        TabelleKosten = New Data.DataTable()
+        For i As Integer = 0 To 5
+            TabelleKosten.Columns.Add()
+        Next
+        For Each r As String() In {({"Tanken", "10000", "40", "60", "EUR"}), ({"Fuel", "", "30", "40", "USD"}), ({"Service", "x", "#", "100", "USD"}),
+                                    ({"Fix costs", "x", "#", "30", "EUR"}), ({"Fixe Kosten", "x", "#", "5", "EUR"}), ({"Sonstiges", "x", "#", "8", "EUR"})}
+            TabelleKosten.Rows.Add(r(0), "10.03.2020", r(1), r(2), r(3), r(4))
+        Next
+        Uebersichten_Aktualisieren()
+        Dim m As Uebers = JahresUebersicht(2)
+        Assert.Equal({80.0F, 50, 35, 8}, {m.SummeTanken, m.SummeService, m.SummeFixKosten, m.SummeSonstiges})
+        Assert.Equal(m, MonatsUebersicht)
+        Assert.Equal({10000, 0}, JahrVerbr(2).KmStand)
+        Assert.Equal({40.0F, 30}, JahrVerbr(2).Liter)
+        Assert.Equal({60.0F, 20}, JahrVerbr(2).Kosten)
+        TabelleKosten.Rows.Clear()
+        Uebersichten_Aktualisieren()
+        Assert.Equal(0, JahresUebersicht(2).SummeTanken)
+        Assert.Null(JahrVerbr(2).Datum)
+    End Sub
+
+    ' Job 7: another month in the date picker saves the old month and loads the new one; coming back shows the old entries.
+    <Fact> Sub Anderer_Monat_speichert_und_laedt()
+        Dim f As frmHaupt = Start("Golf")
+        Dim anderer As Date = Today.AddMonths(If(Today.Month = 1, 1, -1))
+        Eintrag(f, 1, "Inspektion", "120")
+        f.dtpDatum.Value = anderer
+        Assert.Contains("Inspektion", IO.File.ReadAllText(Monat("Costs", "1_Kosten_")))
+        Assert.Empty(Zellen(2))
+        Eintrag(f, 3, "Wäsche", "8")
+        Assert.Equal(anderer.Date, CDate(TabelleKosten.Rows(0)(1)))
+        f.dtpDatum.Value = Today
+        Assert.Equal({"Inspektion"}, Zellen(2))
+        Assert.Equal(8, JahresUebersicht(anderer.Month - 1).SummeSonstiges)
+        f.Close()
+    End Sub
+
+    ' Job 8: another vehicle in the combo saves the shown one's entries and loads its own.
+    <Fact> Sub Anderes_Fahrzeug_speichert_und_laedt()
+        Dim f As frmHaupt = Start("Golf", "Polo")
+        Eintrag(f, 1, "Inspektion", "120")
+        f.cmbFahrzeuge.SelectedItem = "Polo"
+        Assert.Equal(2, Optionen.DefFzgID)
+        Assert.Contains("Inspektion", IO.File.ReadAllText(Monat("Costs", "1_Kosten_")))
+        Assert.Empty(Zellen(2))
+        Eintrag(f, 3, "Wäsche", "8")
+        f.cmbFahrzeuge.SelectedItem = "Golf"
+        Assert.Equal({"Inspektion"}, Zellen(2))
+        f.cmbFahrzeuge.SelectedItem = "Polo"
+        Assert.Equal({"Wäsche"}, Zellen(2))
+        f.Close()
+    End Sub
+
+    ' Job 9: fuel shows km and litres, other categories the remarks box; remarks are offered per category while typing, not after Backspace (until the next entry) nor when the option is off.
+    <Fact> Sub Kostenart_und_Bemerkungsvorschlag()
+        Dim f As frmHaupt = Start("Golf")
+        f.cmbKostenarten.SelectedIndex = 0
+        Assert.Equal({True, True, False}, {f.txtKmStand.Visible, f.txtKraftstMenge.Visible, f.txtBemerkungen.Visible})
+        f.cmbKostenarten.SelectedIndex = 1
+        Assert.Equal({False, False, True}, {f.txtKmStand.Visible, f.txtKraftstMenge.Visible, f.txtBemerkungen.Visible})
+        Eintrag(f, 1, "Ölwechsel", "80")
+        Dim tippe As Func(Of Integer, String) = Function(art As Integer) As String
+                                                    f.cmbKostenarten.SelectedIndex = art
+                                                    f.txtBemerkungen.Text = "Öl"
+                                                    Taste(f.txtBemerkungen, "OnKeyUp", New KeyEventArgs(Keys.L))
+                                                    Return f.txtBemerkungen.Text
+                                                End Function
+        Assert.Equal("Öl", tippe(3))
+        Assert.Equal("Ölwechsel", tippe(1))
+        Assert.Equal({2, 7}, {f.txtBemerkungen.SelectionStart, f.txtBemerkungen.SelectionLength})
+        Taste(f.txtBemerkungen, "OnKeyPress", New KeyPressEventArgs(ChrW(8)))
+        Assert.Equal("Öl", tippe(1))
+        Eintrag(f, 1, "Öl", "5")
+        Assert.Equal("Ölwechsel", tippe(1))
+        InOptionen(f, Sub(o) o.chkBemSpeichern.Checked = False)
+        Assert.Equal("Öl", tippe(1))
+        f.Close()
+    End Sub
+
+    ' Job 10: mdlHinweise reads Today, so only today's branch runs: in its season (winter 15-31 Oct, summer May) the hint shows once and "show at start" off is kept; otherwise none shows.
+    <Fact> Sub Reifenhinweis_beim_Start()
+        Dim winter As Boolean = Today.Month = 10 And Today.Day >= 15, sommer As Boolean = Today.Month = 5
+        Dim texte As New Collections.Generic.List(Of String)
+        If winter Or sommer Then Bei("frmHinweise", Sub(h)
+                                                        Dim d As frmHinweise = h
+                                                        texte.Add(d.lblHinweisText.Text)
+                                                        d.chkHinweiseAnzeigen.Checked = False
+                                                        d.cmdOK.PerformClick()
+                                                    End Sub)
+        Dim f As frmHaupt = Start()
+        Hinweise_Anzeigen()
+        Assert.Equal(If(winter Or sommer, 1, 0), texte.Count)
+        Assert.All(texte, Sub(t) Assert.Contains(If(winter, "Winterreifen", "Sommerreifen"), t))
+        Assert.Equal({winter, sommer}, HinwZeitGest)
+        Assert.Equal(Not (winter Or sommer), Optionen.HinwAnz)
+        f.Close()
+        Assert.Equal({CStr(winter), CStr(sommer)}, IO.File.ReadAllLines(IO.Path.Combine(HomePfad, "Preferences", "HinwZeitGest.km")))
+    End Sub
+
+    ' Issue 4: a vehicle removed in the options loses its Costs and DriverLog files after OK; an emptied month leaves no file after close.
+    <Fact> Sub Entferntes_Fahrzeug_und_leerer_Monat_ohne_Dateien()
+        Dim f As frmHaupt = Start("Golf", "Polo")
+        Eintrag(f, 1, "Inspektion", "120")
+        f.cmbFahrzeuge.SelectedItem = "Polo"
+        Eintrag(f, 3, "Wäsche", "8")
+        Eintrag(f, 1, "Öl", "5")
+        f.cmbFahrzeuge.SelectedItem = "Golf"
+        f.cmbFahrzeuge.SelectedItem = "Polo"
+        Assert.True(IO.File.Exists(Monat("Costs", "1_Kosten_")))
+        Assert.True(IO.File.Exists(Monat("DriverLog", "1_Fahrtenbuch_")))
+        Assert.True(IO.File.Exists(Monat("Costs", "2_Kosten_")))
+        Klicke(f.grdKosten, 1)
+        Klicke(f.grdKosten, 0)
+        Meldung(DialogResult.Yes)
+        f.cmdEntfernen.PerformClick()
+        Assert.Empty(Zellen(2))
+        InOptionen(f, Sub(o)
+                          o.lstFzg.SelectedIndex = 0
+                          Meldung(DialogResult.Yes)
+                          o.cmdFzgEntfernen.PerformClick()
+                      End Sub)
+        Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(HomePfad, "Costs"), "1_*"))
+        Assert.Empty(IO.Directory.GetFiles(IO.Path.Combine(HomePfad, "DriverLog"), "1_*"))
+        f.Close()
+        Assert.Empty(Dateien("Costs"))
+        Assert.Empty(Dateien("DriverLog"))
+    End Sub
+
+    ' A vehicle removed in cancelled options keeps its files at the next OK.
+    <Fact> Sub Abgebrochenes_Entfernen_behaelt_Dateien()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 1, "Inspektion", "120")
+        Bei("frmOptionen", Sub(o)
+                               Dim opt As frmOptionen = o
+                               opt.lstFzg.SelectedIndex = 0
+                               Meldung(DialogResult.Yes)
+                               opt.cmdFzgEntfernen.PerformClick()
+                               opt.cmdAbbrechen.PerformClick()
+                           End Sub)
+        f.mnuOptionen.PerformClick()
+        InOptionen(f, Sub(o)
+                      End Sub)
+        Assert.True(IO.File.Exists(Monat("Costs", "1_Kosten_")))
+        f.Close()
+    End Sub
+
+End Class
