@@ -223,6 +223,9 @@ Partial Public Class frmAuswertung
 					' language branch and must stay in step.
 					grpUebersicht.Height = 304
 					
+					lblKostDurchSchn.Visible = True
+					lblKostDurchSchnWert.Visible = True
+					lblKostDurchSchnWaehr.Visible = True
 					lblDurchSchnVerbr.Visible = True
 					lblDurchSchnVerbrWert.Visible = True
 					lblDurchSchnVerbrEinheit.Visible = True
@@ -332,6 +335,9 @@ Partial Public Class frmAuswertung
 					
 					grpUebersicht.Height = 304
 					
+					lblKostDurchSchn.Visible = True
+					lblKostDurchSchnWert.Visible = True
+					lblKostDurchSchnWaehr.Visible = True
 					lblDurchSchnVerbr.Visible = True
 					lblDurchSchnVerbrWert.Visible = True
 					lblDurchSchnVerbrEinheit.Visible = True
@@ -438,6 +444,9 @@ Partial Public Class frmAuswertung
 					
 					grpUebersicht.Height = 304
 					
+					lblKostDurchSchn.Visible = True
+					lblKostDurchSchnWert.Visible = True
+					lblKostDurchSchnWaehr.Visible = True
 					lblDurchSchnVerbr.Visible = True
 					lblDurchSchnVerbrWert.Visible = True
 					lblDurchSchnVerbrEinheit.Visible = True

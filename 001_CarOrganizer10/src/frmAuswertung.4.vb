@@ -65,7 +65,7 @@ Partial Public Class frmAuswertung
 
             'Zeichne Kuchendiagramm
             'Gesamtkosten gleich 360 Grad 
-            GesamtKosten = MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges
+            GesamtKosten = (MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
 
             'Organisiere die Kosten in einem Werte-Feld
             Werte(0) = CSng(MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor)

@@ -399,6 +399,7 @@ Partial Public Class frmAuswertung
         If NeuesBlatt Then
             'zurücksetzen
             AuswSeite = 0
+            MonatsSeite = 0
             ' Resetting the counters makes a later print start with the overview again.
             GesamtSeite = 0
             e.HasMorePages = False

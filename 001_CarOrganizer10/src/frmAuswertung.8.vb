@@ -230,7 +230,7 @@ Partial Public Class frmAuswertung
                 ' axes.
                 g.FillRectangle(FarbeSaeule, Rahmen.Left + Rahmen.Width * 0.62F, _
                 Rahmen.Top + Rahmen.Height * 0.43F - _
-                MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe - _
+                MittelwVerbr / Faktor_Achse * SaeulenRahmenHoehe - _
                 g.MeasureString("X", Schriftart_Achsen).Height * 0.75F, _
                 g.MeasureString("Mittelwert: XX.XX l / 100 km", Schriftart_Achsen).Width, _
                 g.MeasureString("X", Schriftart_Achsen).Height * 1.5F)
@@ -238,19 +238,19 @@ Partial Public Class frmAuswertung
                     g.DrawString("Mittelwert: " & Format(MittelwVerbr, "0.00") & " l / 100 km", _
                     Schriftart_Achsen, FarbeSchrift, Rahmen.Left + Rahmen.Width * 0.62, _
                     Rahmen.Top + Rahmen.Height * 0.43 - _
-                    MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe - _
+                    MittelwVerbr / Faktor_Achse * SaeulenRahmenHoehe - _
                     g.MeasureString("X", Schriftart_Achsen).Height / 2)
                 ElseIf Optionen.Sprache = "English" Then
                     g.DrawString("Average: " & Format(MittelwVerbr, "0.00") & " l / 100 km", _
                     Schriftart_Achsen, FarbeSchrift, Rahmen.Left + Rahmen.Width * 0.62, _
                     Rahmen.Top + Rahmen.Height * 0.43 - _
-                    MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe - _
+                    MittelwVerbr / Faktor_Achse * SaeulenRahmenHoehe - _
                     g.MeasureString("X", Schriftart_Achsen).Height / 2)
                 Else
                     g.DrawString("Mittelwert: " & Format(MittelwVerbr, "0.00") & " l / 100 km", _
                     Schriftart_Achsen, FarbeSchrift, Rahmen.Left + Rahmen.Width * 0.62, _
                     Rahmen.Top + Rahmen.Height * 0.43 - _
-                    MittelwVerbrKosten / Faktor_Achse * SaeulenRahmenHoehe - _
+                    MittelwVerbr / Faktor_Achse * SaeulenRahmenHoehe - _
                     g.MeasureString("X", Schriftart_Achsen).Height / 2)
                 End If
             End If

@@ -206,9 +206,8 @@ Public Class frmFahrtenbuch
                 mdlDateiInOut.TabelleFahrtenbuch.Rows.InsertAt(Zeile, SelZeile + 1)
             End If
 
-            ' After an insert behind row SelZeile, SelZeile now indexes the new row, which is then
-            ' highlighted in the rebuilt grid.
-            SelZeile += 1
+            ' SelZeile now indexes the new row, which is then highlighted in the rebuilt grid.
+            SelZeile = TabelleFahrtenbuch.Rows.IndexOf(Zeile)
 
             Call Update_TabelleAnzeigen_Fahrtenbuch()
 
@@ -538,16 +537,16 @@ Public Class frmFahrtenbuch
         ' The header printed later uses the captions of TabelleFahrtenbuchAnzeige.
         ZeilenHoeheSeite = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_12Std, sender, e)
 
+        SeitenNum = 1
         For I = 0 To TabelleFahrtenbuch.Rows.Count - 1
             For J = 0 To 7
                 Druckzeile(J) = TabelleFahrtenbuch.Rows(I).Item(J)
             Next
             ZeilenHoeheTotal += Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
+            ' Pages are counted as the loop below fills them: a row that does not fit starts the
+            ' next page. The end-of-page check below stops on this value.
+            If ZeilenHoeheTotal >= ZelleAnDruckbereich.Height - ZeilenHoeheSeite Then SeitenNum += 1 : ZeilenHoeheTotal = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
         Next
-
-        ' Example: total row height 1500, body 900 and header 40 give 1 + Floor(1500 / 860) = 2
-        ' pages. The end-of-page check below stops on this value, not on the number of rows left.
-        SeitenNum = 1 + Math.Floor(ZeilenHoeheTotal / (ZelleAnDruckbereich.Height - ZeilenHoeheSeite))
 
         Select Case Optionen.Sprache
 

@@ -208,14 +208,14 @@ Partial Public Class frmAuswertung
                 ' rectangle clears bars and grid beneath it first.
                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width > 2 * Abstand Then
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
-                            meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                         Case "English"
-                            meinPrint.DrawString("Average: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Average: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                         Case Else
-                            meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKosten / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                     End Select
                 End If
             End If

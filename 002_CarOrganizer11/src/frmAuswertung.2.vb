@@ -140,7 +140,7 @@ Partial Public Class frmAuswertung
                     ' The average is divided by the default currency factor after averaging. For
                     ' example, 1200 over 12 months with Faktor 2 gives 100 / 2 = 50.00.
                     monatlKostDscht2 = monatlKostDscht2 / Optionen.StdWaehrung.Faktor
-                    lblGesamtKostWert.Text = Format(Gesamtkosten, "0.00")
+                    lblGesamtKostWert.Text = Format(Gesamtkosten / Optionen.StdWaehrung.Faktor, "0.00")
                     lblKostDurchSchnWert.Text = Format(monatlKostDscht2, "0.00")
                 Else
                     Select Case Optionen.Sprache
@@ -210,6 +210,9 @@ Partial Public Class frmAuswertung
                     ' A height of 304 leaves room for the cost rows and all three consumption
                     ' rows, which are made visible below.
                     grpUebersicht.Height = 304
+                    lblKostDurchSchn.Visible = True
+                    lblKostDurchSchnWert.Visible = True
+                    lblKostDurchSchnWaehr.Visible = True
                     lblDurchSchnVerbr.Visible = True
                     lblDurchSchnVerbrWert.Visible = True
                     lblDurchSchnVerbrEinheit.Visible = True
@@ -298,6 +301,9 @@ Partial Public Class frmAuswertung
                     lblKostDurchSchn.Text = "Cost per Liter (average)"
                     lblKostDurchSchnWaehr.Text = Optionen.StdWaehrung.Name
                     grpUebersicht.Height = 304
+                    lblKostDurchSchn.Visible = True
+                    lblKostDurchSchnWert.Visible = True
+                    lblKostDurchSchnWaehr.Visible = True
                     lblDurchSchnVerbr.Visible = True
                     lblDurchSchnVerbrWert.Visible = True
                     lblDurchSchnVerbrEinheit.Visible = True
@@ -382,6 +388,9 @@ Partial Public Class frmAuswertung
                     lblKostDurchSchn.Text = "Kosten pro Liter (Durchschnitt)"
                     lblKostDurchSchnWaehr.Text = Optionen.StdWaehrung.Name
                     grpUebersicht.Height = 304
+                    lblKostDurchSchn.Visible = True
+                    lblKostDurchSchnWert.Visible = True
+                    lblKostDurchSchnWaehr.Visible = True
                     lblDurchSchnVerbr.Visible = True
                     lblDurchSchnVerbrWert.Visible = True
                     lblDurchSchnVerbrEinheit.Visible = True

@@ -54,8 +54,8 @@ Partial Public Class frmAuswertung
             Pinsel(1) = GrafikOptionen.Farbe_Saeule_Service
             Pinsel(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
             Pinsel(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
-            GesamtWert = MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + _
-                            MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges
+            GesamtWert = (MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + _
+                            MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             ' Amounts are shown in the chosen currency by dividing by its factor.
             BalkenHoehe(0) = MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
             BalkenHoehe(1) = MonatsUebersicht.SummeService / Optionen.StdWaehrung.Faktor

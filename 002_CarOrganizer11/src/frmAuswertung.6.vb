@@ -69,11 +69,12 @@ Partial Public Class frmAuswertung
                 Exit Sub
             End If
         Next
-        ' Only the category sums are converted into the chosen currency.
+        ' The sums are converted into the chosen currency.
         Kat_Summen(0) = Kat_Summen(0) / Optionen.StdWaehrung.Faktor
         Kat_Summen(1) = Kat_Summen(1) / Optionen.StdWaehrung.Faktor
         Kat_Summen(2) = Kat_Summen(2) / Optionen.StdWaehrung.Faktor
         Kat_Summen(3) = Kat_Summen(3) / Optionen.StdWaehrung.Faktor
+        Summe_Gesamt /= Optionen.StdWaehrung.Faktor
         'Höchsten wert ermitteln
         Summe_Oben = Kat_Summen(0)
         ' The largest category sets the full bar height and also guards both charts, so nothing is

@@ -482,6 +482,7 @@ Partial Public Class frmAuswertung
             ' Resetting these lets the next print job start again at the summary page.
             Monat_aktuell = 0
             Page_aktuell = 0
+            Zeile_aktuell = 0
             e.HasMorePages = False
         Else
             Page_aktuell = Page_aktuell + 1

@@ -69,8 +69,8 @@ Partial Public Class frmAuswertung
             ausgefuellteFarben(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
             ausgefuellteFarben(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
 
-            ' Summe stays in raw units, while the four parts are divided by the currency factor.
-            Summe = MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges
+            ' Summe and the four parts are divided by the currency factor.
+            Summe = (MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             summen_art(0) = (MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor)
             summen_art(1) = (MonatsUebersicht.SummeService / Optionen.StdWaehrung.Faktor)
             summen_art(2) = (MonatsUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor)
@@ -147,7 +147,7 @@ Partial Public Class frmAuswertung
                         Case Else
                             grafik.DrawString("Summe:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
                     End Select
-                    grafik.DrawString(Format(Summe / Optionen.StdWaehrung.Faktor, "0.00"), schrBold, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe / Optionen.StdWaehrung.Faktor, "0.00"), schrBold).Width, dicke)
+                    grafik.DrawString(Format(Summe, "0.00"), schrBold, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe, "0.00"), schrBold).Width, dicke)
                     grafik.DrawString(Optionen.StdWaehrung.Name, schrBold, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
                 End If
             Else
@@ -279,6 +279,7 @@ Partial Public Class frmAuswertung
         summen_art(1) = summen_art(1) / Optionen.StdWaehrung.Faktor
         summen_art(2) = summen_art(2) / Optionen.StdWaehrung.Faktor
         summen_art(3) = summen_art(3) / Optionen.StdWaehrung.Faktor
+        Summe /= Optionen.StdWaehrung.Faktor
 
         ' The largest part scales the bars and, when it is zero, suppresses the chart.
         maxHoehe = summen_art(0)
@@ -340,7 +341,7 @@ Partial Public Class frmAuswertung
                     Case Else
                         grafik.DrawString("Summe:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
                 End Select
-                grafik.DrawString(Format(Summe / Optionen.StdWaehrung.Faktor, "0.00"), schrBold, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe / Optionen.StdWaehrung.Faktor, "0.00"), schrBold).Width, dicke)
+                grafik.DrawString(Format(Summe, "0.00"), schrBold, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe, "0.00"), schrBold).Width, dicke)
                 grafik.DrawString(Optionen.StdWaehrung.Name, schrBold, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
 
             End If

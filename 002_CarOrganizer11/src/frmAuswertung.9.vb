@@ -189,14 +189,14 @@ Partial Public Class frmAuswertung
                 ' printed once, on a white box, instead.
                 If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width > (2 * Z) Then
                     BrushGray.Color = Color.White
-                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height * 0.75F, G.MeasureString("Mittelwert: XX.XX l / 100 km", FontStandard).Width, G.MeasureString("X", FontStandard).Height * 1.5F)
+                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height * 0.75F, G.MeasureString("Mittelwert: XX.XX l / 100 km", FontStandard).Width, G.MeasureString("X", FontStandard).Height * 1.5F)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
+                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
                         Case "English"
-                            G.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
+                            G.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
                         Case Else
-                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KostenMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
+                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
                     End Select
                 End If
             End If

@@ -229,7 +229,7 @@ Public Class frmFahrtenbuch
             End If
 
             'Ladedaten aktualisieren
-            iSelZeile = iSelZeile + 1
+            iSelZeile = If(iSelZeile = -1, TabelleFahrtenbuch.Rows.Count - 1, iSelZeile + 1)
             ' The display table is rebuilt from scratch, so every change to TabelleFahrtenbuch
             ' needs this call before it shows.
             Update_TabelleAnzeigen_Fahrtenbuch()
@@ -643,17 +643,16 @@ Public Class frmFahrtenbuch
         TitleLine = Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFontGr, sender, e)
 
         'Höhe des Tabellenrestes ermitteln
+        pSeitenMax = 1
         For j = 0 To TabelleFahrtenbuch.Rows.Count - 1
             For i = 0 To 7
                 cols(i) = TabelleFahrtenbuch.Rows(j)(i)
             Next
-            ' The page count uses the summed height of all rows, not whole rows per page. Example:
-            ' 1500 total with 700 available per page gives 1 + Int(2.14) = 3 pages.
+            ' Pages are counted as the loop below fills them: a row that reaches the available
+            ' height starts the next page.
             rowHeightContent = rowHeightContent + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFont, sender, e)
+            If rowHeightContent >= rect_Inhalt.Height - TitleLine Then pSeitenMax += 1 : rowHeightContent = Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFont, sender, e)
         Next
-
-        'Seiten zählen
-        pSeitenMax = 1 + Int(rowHeightContent / (rect_Inhalt.Height - TitleLine))
 
         Select Case Optionen.Sprache
 
@@ -777,7 +776,7 @@ Public Class frmFahrtenbuch
 
         'Zahl der Seiten checken
         If pAktSeite >= pSeitenMax - 1 Then
-            ' The end of the job is decided by the estimated page count, not by iDruckZeile;
+            ' The end of the job is decided by the counted pages, not by iDruckZeile;
             ' resetting here lets the next print job start at row 0, page 1.
             iDruckZeile = 0
             pAktSeite = 0
