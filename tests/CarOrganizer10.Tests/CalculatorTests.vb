@@ -2,9 +2,7 @@ Public Class CalculatorTests
 
     ' Opened from the Extras menu: 12,5 × 4 = gives 50; 7 ÷ 0 = gives the error text.
     <Fact> Sub Taschenrechner_rechnet_und_meldet_Division_durch_0()
-        NeuerOrdner()
-        Dim h As New frmHaupt
-        h.Show()
+        Dim h As frmHaupt = Start()
         h.mnuTaschenrechner.PerformClick()
         Dim f As frmTaschenrechner = Application.OpenForms("frmTaschenrechner")
         For Each b As Button In {f.cmd1, f.cmd2, f.cmdKomma, f.cmd5, f.cmdMal, f.cmd4, f.cmdGleich}
@@ -21,9 +19,7 @@ Public Class CalculatorTests
 
     ' Opened from the Extras menu, with USD at 0.8 EUR per dollar: 100 USD are 80,00 EUR and 100 EUR are 125,00 USD.
     <Fact> Sub Waehrungsrechner_rechnet_ueber_die_Faktoren_um()
-        NeuerOrdner()
-        Dim h As New frmHaupt
-        h.Show()
+        Dim h As frmHaupt = Start()
         ReDim Preserve Waehrung(1)
         Waehrung(1).Name = "USD"
         Waehrung(1).Faktor = 0.8

@@ -2,10 +2,6 @@ Imports System.IO
 
 Public Class DateiTests
 
-    Private Function Text(ParamArray teile() As String) As String
-        Return File.ReadAllText(Path.Combine(teile)).Replace(vbCr, "")
-    End Function
-
     ' Options, chart options, currencies (binary, EUR not stored) and hint flags come back as written.
     <Fact> Sub Einstellungen_Rundlauf()
         NeuerOrdner()

@@ -1,79 +1,5 @@
 Public Class HauptfensterTests
 
-    ' A main window on a fresh folder (module state as in a new process), with vehicles added in the options.
-    Private Function Start(ParamArray namen() As String) As frmHaupt
-        NeuerOrdner()
-        Bemerkungen = New Bemerk
-        Dim f As New frmHaupt
-        f.Show()
-        InOptionen(f, Sub(o)
-                          For Each n As String In namen
-                              o.txtFzgName.Text = n
-                              o.txtKmStand.Text = "1000"
-                              o.cmbBaujahr.Text = "2005"
-                              o.cmdFzgHinzufuegen.PerformClick()
-                          Next
-                      End Sub)
-        Return f
-    End Function
-
-    ' Opens the options through the menu, lets a act on them and presses OK.
-    Private Sub InOptionen(ByVal f As frmHaupt, ByVal a As Action(Of frmOptionen))
-        Bei("frmOptionen", Sub(o)
-                               a(o)
-                               CType(o, frmOptionen).cmdOK.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
-    End Sub
-
-    ' Adds USD at 0,5 EUR and makes it the default currency.
-    Private Sub Dollar(ByVal o As frmOptionen)
-        o.tabOptionen.SelectedTab = o.tabWaehrung
-        o.txtWaehrName.Text = "USD"
-        o.txtWaehrFaktor.Text = "0,5"
-        o.cmdWaehrHinzfuegen.PerformClick()
-        o.cmbStdWaehr.SelectedItem = "USD"
-    End Sub
-
-    Private Sub Eintrag(ByVal f As frmHaupt, ByVal art As Integer, ByVal text As String, ByVal betrag As String)
-        f.cmbKostenarten.SelectedIndex = art
-        If art = 0 Then f.txtKmStand.Text = text Else f.txtBemerkungen.Text = text
-        f.txtBetrag.Text = betrag
-        f.cmdHinzufuegen.PerformClick()
-    End Sub
-
-    ' Raises a key event on a box the way typing does, so the form's own handler runs.
-    Private Sub Taste(ByVal t As Control, ByVal n As String, ByVal e As EventArgs)
-        GetType(Control).GetMethod(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(t, New Object() {e})
-    End Sub
-
-    ' Right-clicks a grid row, which in 1.0 adds it to the selection.
-    Private Sub Rechtsklick(ByVal g As DataGrid, ByVal zeile As Integer)
-        Dim r As Drawing.Rectangle = g.GetCellBounds(zeile, 0)
-        Taste(g, "OnMouseDown", New MouseEventArgs(MouseButtons.Right, 1, r.X + 2, r.Y + 2, 0))
-    End Sub
-
-    Private Function Monat(ByVal ordner As String, ByVal datei As String) As String
-        Return IO.Path.Combine("Source", ordner, datei & Today.Year & "_" & Today.Month & ".km")
-    End Function
-
-    Private Function Dateien(ByVal ordner As String) As String()
-        Dim d As String() = IO.Directory.GetFiles(IO.Path.Combine("Source", ordner))
-        For i As Integer = 0 To d.Length - 1
-            d(i) = IO.Path.GetFileName(d(i))
-        Next
-        Array.Sort(d)
-        Return d
-    End Function
-
-    Private Function Zellen(ByVal spalte As Integer) As String()
-        Dim l As New Collections.Generic.List(Of String)
-        For Each r As Data.DataRowView In ViewTabelleKostenAnzeige
-            l.Add(CStr(r(spalte)))
-        Next
-        Return l.ToArray()
-    End Function
-
     ' Job 1: a second window reads what the first one saved: vehicle, costs, other month's overview, currency, language, remarks, log, hint flags.
     <Fact> Sub Start_zeigt_gespeicherte_Daten()
         Dim f As frmHaupt = Start("Golf")
@@ -351,14 +277,11 @@ Public Class HauptfensterTests
     <Fact> Sub Abgebrochenes_Entfernen_behaelt_Dateien()
         Dim f As frmHaupt = Start("Golf")
         Eintrag(f, 1, "Inspektion", "120")
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.lstFzg.SelectedIndex = 0
-                               Meldung(DialogResult.Yes)
-                               opt.cmdFzgEntfernen.PerformClick()
-                               opt.cmdAbbrechen.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
+        InOptionen(f, Sub(o)
+                          o.lstFzg.SelectedIndex = 0
+                          Meldung(DialogResult.Yes)
+                          o.cmdFzgEntfernen.PerformClick()
+                      End Sub, False)
         InOptionen(f, Sub(o)
                       End Sub)
         Assert.True(IO.File.Exists(Monat("Costs", "1_Kosten_")))

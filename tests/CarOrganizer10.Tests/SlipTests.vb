@@ -4,100 +4,26 @@ Imports System.Drawing.Printing
 
 Public Class SlipTests
 
-    ' A fresh folder, a vehicle added through the options and the given costs ("type|km|litres|amount") entered in the main window.
-    Private Function Haupt(ByVal ParamArray kosten() As String) As frmHaupt
-        NeuerOrdner()
-        Dim f As New frmHaupt
-        f.Show()
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.txtFzgName.Text = "Golf"
-                               opt.txtKmStand.Text = "1000"
-                               opt.cmbBaujahr.Text = "2005"
-                               opt.cmdFzgHinzufuegen.PerformClick()
-                               opt.cmdOK.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
-        For Each k As String In kosten
-            Dim t() As String = k.Split("|"c)
-            f.cmbKostenarten.SelectedIndex = CInt(t(0))
-            If t(0) = "0" Then f.txtKmStand.Text = t(1) : f.txtKraftstMenge.Text = t(2) Else f.txtBemerkungen.Text = "x"
-            f.txtBetrag.Text = t(3)
-            f.cmdHinzufuegen.PerformClick()
-        Next
-        Optionen.HinwFahrtBuchAnz = False
-        Return f
-    End Function
-
-    ' Runs action on the dialog of type T that oeffnen opens, then closes it; a failed check is passed on.
-    Private Sub Im(Of T As Form)(ByVal oeffnen As Action, ByVal action As Action(Of T))
-        Dim fehler As Exception = Nothing
-        Bei(GetType(T).Name, Sub(d)
-                                 Try
-                                     action(CType(d, T))
-                                 Catch ex As Exception
-                                     fehler = ex
-                                 End Try
-                                 d.Close()
-                             End Sub)
-        oeffnen()
-        If fehler IsNot Nothing Then Throw fehler
-    End Sub
-
-    ' Prints through the form's print button into page images, answering the print dialog with OK.
-    Private Function Drucke(ByVal doc As PrintDocument, ByVal knopf As Button) As PreviewPageInfo()
-        Dim v As New PreviewPrintController
-        doc.PrintController = v
-        Bei("DialogForm", Sub(d) d.AcceptButton.PerformClick())
-        knopf.PerformClick()
-        Return v.GetPreviewPageInfo()
-    End Function
-
-    ' The number of dark pixels in a rectangle of an image.
-    Private Function Dunkel(ByVal b As Bitmap, ByVal x0 As Integer, ByVal y0 As Integer, ByVal x1 As Integer, ByVal y1 As Integer) As Integer
-        For x As Integer = x0 To x1
-            For y As Integer = y0 To y1
-                If b.GetPixel(x, y).GetBrightness() < 0.3 Then Dunkel += 1
-            Next
-        Next
-    End Function
-
-    ' Enters a trip on the 10th of the month, 10:00 to 11:00, 10 km on from the last reading.
-    Private Sub Fahrt(ByVal a As frmFahrtenbuch, ByVal ziel As String)
-        a.dtpStart.Value = New Date(Datum.Year, Datum.Month, 10)
-        a.dtpEnde.Value = a.dtpStart.Value
-        a.txtStartZeit.Text = "10:00"
-        a.txtEndeZeit.Text = "11:00"
-        a.txtKmEnde.Text = CStr(CInt(a.txtKmStart.Text) + 10)
-        a.txtReiseZiel.Text = ziel
-        a.cmdHinzufuegen.PerformClick()
-    End Sub
-
     ' Default currency USD (factor 0.8), 100 EUR fuel and 100 EUR service: the month pie on screen shows two halves.
     <Fact> Sub Kuchen_in_anderer_Waehrung()
-        Dim f As frmHaupt = Haupt("0|1500|40|100", "1||0|100")
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 0, "1500", "100", "40")
+        Eintrag(f, 1, "x", "100")
         Optionen.StdWaehrung.Name = "USD"
         Optionen.StdWaehrung.Faktor = 0.8
         Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
             Sub(a)
                 a.mnuGesamt.PerformClick()
-                ' The window is moved fully onto the screen and redrawn, then the chart box is read from the screen.
-                a.Location = Point.Empty
-                Application.DoEvents()
-                a.Refresh()
-                Dim r As Rectangle = a.picGrafik.RectangleToScreen(a.picGrafik.ClientRectangle), b As New Bitmap(r.Width, r.Height)
-                Graphics.FromImage(b).CopyFromScreen(r.Location, Point.Empty, r.Size)
-                ' The pie's centre is at (40, 50) of 135 x 100 units, radius 30; fuel (gray) fills 0-180° clockwise from 3 o'clock, service (green) 180-360°.
-                Dim s As Single = a.picGrafik.Width / 135, y As Single = 50 * a.picGrafik.Height / 100
-                Assert.Equal(Color.Gray.ToArgb(), b.GetPixel(CInt(50 * s), CInt(y + 10 * s)).ToArgb())
-                Assert.Equal(Color.Green.ToArgb(), b.GetPixel(CInt(26 * s), CInt(y - 5 * s)).ToArgb())
+                ' The pie's centre is at (40, 50) of 135 x 100 units, radius 30.
+                Halbe(Grafik(a), 40 * a.picGrafik.Width / 135, 50 * a.picGrafik.Height / 100, 30 * a.picGrafik.Width / 135)
             End Sub)
         f.Close()
     End Sub
 
     ' Fuel view, then overall view, then fuel view again: the cost-per-litre row is shown again.
     <Fact> Sub Kosten_pro_Liter_nach_Gesamtuebersicht()
-        Dim f As frmHaupt = Haupt("0|1500|40|60")
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 0, "1500", "60", "40")
         Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
             Sub(a)
                 a.mnuGesamt.PerformClick()
@@ -110,7 +36,8 @@ Public Class SlipTests
 
     ' Prints the yearly overview twice from one evaluation window: both jobs end after the same two pages.
     <Fact> Sub Zweiter_Jahresdruck_endet()
-        Dim f As frmHaupt = Haupt("0|1500|40|60")
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 0, "1500", "60", "40")
         Optionen.Vollversion = True
         Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
             Sub(a)
@@ -128,11 +55,10 @@ Public Class SlipTests
 
     ' 20 fill-ups, the first four at 8 l/100 km: the printed average mark sits at 8 on the consumption scale.
     <Fact> Sub Mittelwert_Verbrauch_im_Druck()
-        Dim k As New List(Of String)
+        Dim f As frmHaupt = Start("Golf")
         For i As Integer = 0 To 19
-            k.Add("0|" & If(i < 4, CStr(1100 + 100 * i), "") & "|8|12")
+            Eintrag(f, 0, If(i < 4, CStr(1100 + 100 * i), ""), "12", "8")
         Next
-        Dim f As frmHaupt = Haupt(k.ToArray())
         Optionen.Vollversion = True
         Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
             Sub(a)
@@ -147,25 +73,14 @@ Public Class SlipTests
 
     ' 39 trips of two-line rows (19 fit on a page): every row is printed, counted by the ruled lines of each page.
     <Fact> Sub Fahrtenbuchdruck_mit_allen_Zeilen()
-        Dim f As frmHaupt = Haupt(), zeilen As Integer
-        Im(Of frmFahrtenbuch)(AddressOf f.mnuFahrtenbuch.PerformClick,
+        Dim f As frmHaupt = Start("Golf"), zeilen As Integer
+        Fahrtenbuch(f,
             Sub(a)
                 For i As Integer = 1 To 39
                     Fahrt(a, "Ziel " & i)
                 Next
-                Dim p As PageSettings = a.prtDocHaupt.DefaultPageSettings
                 For Each s As PreviewPageInfo In Drucke(a.prtDocHaupt, a.cmdDrucken)
-                    ' A line is a pixel row dark across the whole table: title box (2), header (2) and one per row.
-                    Dim b As Bitmap = s.Image, vorher As Boolean = False
-                    For y As Integer = 0 To b.Height - 1
-                        Dim voll As Boolean = True
-                        For x As Integer = p.Margins.Left + 2 To p.PaperSize.Width - p.Margins.Right - 2 Step 20
-                            voll = voll And b.GetPixel(x, y).GetBrightness() < 0.3
-                        Next
-                        If voll And Not vorher Then zeilen += 1
-                        vorher = voll
-                    Next
-                    zeilen -= 4
+                    zeilen += TestUtil.Zeilen(s.Image)
                 Next
             End Sub)
         f.Close()
@@ -174,9 +89,9 @@ Public Class SlipTests
 
     ' A month with one trip; three trips added later with nothing selected stay in the order added.
     <Fact> Sub Fahrten_in_Reihenfolge()
-        Dim f As frmHaupt = Haupt(), ziele As String = ""
-        Im(Of frmFahrtenbuch)(AddressOf f.mnuFahrtenbuch.PerformClick, Sub(a) Fahrt(a, "A"))
-        Im(Of frmFahrtenbuch)(AddressOf f.mnuFahrtenbuch.PerformClick,
+        Dim f As frmHaupt = Start("Golf"), ziele As String = ""
+        Fahrtenbuch(f, Sub(a) Fahrt(a, "A"))
+        Fahrtenbuch(f,
             Sub(a)
                 For Each z As String In {"B", "C", "D"}
                     Fahrt(a, z)

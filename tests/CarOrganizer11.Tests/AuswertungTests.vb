@@ -1,81 +1,29 @@
 Imports System.Drawing
-Imports System.Drawing.Printing
 
 ' The evaluation window (jobs 17-20) and the fuel consumption rules it shows.
 Public Class AuswertungTests
 
-    ' A fresh folder, frmHaupt with one vehicle at 1000 km, showing the month of tag.
-    Private Function Haupt(ByVal tag As Date) As frmHaupt
-        HomePfad = IO.Path.Combine(NeuerOrdner(), "CarOrganizer") & IO.Path.DirectorySeparatorChar
-        Dim f As New frmHaupt
-        f.Show()
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.txtFzgName.Text = "Golf"
-                               opt.txtKmStand.Text = "1000"
-                               opt.cmbBaujahr.Text = "2005"
-                               opt.cmdFzgHinzufuegen.PerformClick()
-                               opt.cmdOK.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
-        f.dtpDatum.Value = tag
-        Return f
-    End Function
-
-    ' Adds an entry of category art (0 fuel, 1 service) through the main window.
-    Private Sub Eintrag(ByVal f As frmHaupt, ByVal art As Integer, ByVal km As String, ByVal liter As String, ByVal betrag As String)
-        f.cmbKostenarten.SelectedIndex = art
-        If art = 0 Then f.txtKmStand.Text = km : f.txtKraftstMenge.Text = liter Else f.txtBemerkungen.Text = km
-        f.txtBetrag.Text = betrag
-        f.cmdHinzufuegen.PerformClick()
-    End Sub
-
-    ' Opens the evaluation from the main menu, runs act on it and closes it.
-    Private Sub Auswertung(ByVal f As frmHaupt, ByVal act As Action(Of frmAuswertung))
-        Dim fehler As Exception = Nothing
-        Bei("frmAuswertung", Sub(a)
-                                 Try
-                                     act(a)
-                                 Catch ex As Exception
-                                     fehler = ex
-                                 End Try
-                                 a.Close()
-                             End Sub)
-        f.mnuAuswertung.PerformClick()
-        If fehler IsNot Nothing Then Throw New Exception("in frmAuswertung", fehler)
-    End Sub
-
-    ' The labels a view shows: total, cost per litre or month, average, max, min consumption.
-    Private Function Werte(ByVal a As frmAuswertung) As String
-        Return String.Join(" ", a.lblGesamtKostWert.Text, a.lblKostDurchSchnWert.Text, a.lblDurchSchnVerbrWert.Text, a.lblMaxVerbrWert.Text, a.lblMinVerbrWert.Text)
-    End Function
-
-    ' The screen colour at point (x, y) of the chart's 135 x 100 units.
-    Private Function Punkt(ByVal a As frmAuswertung, ByVal x As Single, ByVal y As Single) As Integer
-        Dim bmp As New Bitmap(1, 1)
-        Graphics.FromImage(bmp).CopyFromScreen(a.picGrafik.PointToScreen(New Point(CInt(a.picGrafik.Width * x / 135), CInt(a.picGrafik.Height * y / 100))), Point.Empty, New Size(1, 1))
-        Return bmp.GetPixel(0, 0).ToArgb()
-    End Function
-
     ' Month view: fuel figures of three fill-ups, then the overall total; the year view and printing stay off.
     <Fact> Sub Monatsauswertung()
-        Dim f As frmHaupt = Haupt(New Date(2025, 3, 10))
-        Eintrag(f, 0, "1500", "40", "60")
-        Eintrag(f, 0, "2000", "30", "48")
-        Eintrag(f, 0, "2400", "36", "54")
-        Eintrag(f, 1, "Inspektion", "", "100")
+        Dim f As frmHaupt = Start("Golf")
+        f.dtpDatum.Value = New Date(2025, 3, 10)
+        Eintrag(f, 0, "1500", "60", "40")
+        Eintrag(f, 0, "2000", "48", "30")
+        Eintrag(f, 0, "2400", "54", "36")
+        Eintrag(f, 1, "Inspektion", "100")
         Dim kraftst, gesamt As String
         Dim gesperrt As Boolean
         Dim tanken, service As Integer
-        Auswertung(f, Sub(a)
-                          kraftst = Werte(a)
-                          gesperrt = Not (a.mnuJahr.Enabled Or a.mnuDrucken.Enabled Or a.cmdDrucken.Enabled)
-                          a.mnuGesamt.PerformClick()
-                          gesamt = a.lblGesamtKostWert.Text & " " & a.lblKostDurchSchnWert.Visible
-                          ' Slices run clockwise from 3 o'clock: fuel 0-223 degrees, service 223-360.
-                          tanken = Punkt(a, 40, 65)
-                          service = Punkt(a, 47.5, 37)
-                      End Sub)
+        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
+            Sub(a)
+                kraftst = Werte(a)
+                gesperrt = Not (a.mnuJahr.Enabled Or a.mnuDrucken.Enabled Or a.cmdDrucken.Enabled)
+                a.mnuGesamt.PerformClick()
+                gesamt = a.lblGesamtKostWert.Text & " " & a.lblKostDurchSchnWert.Visible
+                ' Slices run clockwise from 3 o'clock: fuel 0-223 degrees, service 223-360.
+                tanken = Punkt(a, 40, 65)
+                service = Punkt(a, 47.5, 37)
+            End Sub)
         f.Close()
         Assert.Equal("162,00 1,53 7,50 9,00 6,00", kraftst)
         Assert.Equal("262,00 False", gesamt)
@@ -86,22 +34,24 @@ Public Class AuswertungTests
 
     ' Year view (full version): fuel figures across two months and the overall total with monthly average.
     <Fact> Sub Jahresauswertung()
-        Dim f As frmHaupt = Haupt(New Date(2025, 3, 10))
-        Eintrag(f, 0, "1500", "40", "60")
-        Eintrag(f, 0, "2000", "30", "45")
+        Dim f As frmHaupt = Start("Golf")
+        f.dtpDatum.Value = New Date(2025, 3, 10)
+        Eintrag(f, 0, "1500", "60", "40")
+        Eintrag(f, 0, "2000", "45", "30")
         f.dtpDatum.Value = New Date(2025, 4, 10)
-        Eintrag(f, 0, "2400", "36", "54")
-        Eintrag(f, 1, "Inspektion", "", "100")
+        Eintrag(f, 0, "2400", "54", "36")
+        Eintrag(f, 1, "Inspektion", "100")
         Optionen.Vollversion = True
         Dim kraftst, gesamt As String
         Dim frei As Boolean
-        Auswertung(f, Sub(a)
-                          frei = a.mnuJahr.Enabled And a.mnuDrucken.Enabled And a.cmdDrucken.Enabled
-                          a.mnuJahr.PerformClick()
-                          kraftst = Werte(a)
-                          a.mnuGesamt.PerformClick()
-                          gesamt = a.lblGesamtKostWert.Text & " " & a.lblKostDurchSchnWert.Text
-                      End Sub)
+        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
+            Sub(a)
+                frei = a.mnuJahr.Enabled And a.mnuDrucken.Enabled And a.cmdDrucken.Enabled
+                a.mnuJahr.PerformClick()
+                kraftst = Werte(a)
+                a.mnuGesamt.PerformClick()
+                gesamt = a.lblGesamtKostWert.Text & " " & a.lblKostDurchSchnWert.Text
+            End Sub)
         f.Close()
         Assert.True(frei)
         Assert.Equal("159,00 1,50 7,50 9,00 6,00", kraftst)
@@ -110,38 +60,38 @@ Public Class AuswertungTests
 
     ' Chart options: OK writes colours, "show values" and bars, and the chart is redrawn with them; Cancel discards.
     <Fact> Sub Diagrammoptionen()
-        Dim f As frmHaupt = Haupt(New Date(2025, 3, 10))
-        Eintrag(f, 1, "Inspektion", "", "100")
+        Dim f As frmHaupt = Start("Golf")
+        f.dtpDatum.Value = New Date(2025, 3, 10)
+        Eintrag(f, 1, "Inspektion", "100")
         Dim vorher, nachOK, nachAbbruch As String
         Dim grund As Color
-        Auswertung(f, Sub(a)
-                          a.mnuGesamt.PerformClick()
-                          vorher = Punkt(a, 40, 50) & " " & Punkt(a, 56, 60)
-                          Bei("frmAuswertungOptionen", Sub(o)
-                                                           Dim ao As frmAuswertungOptionen = o
-                                                           Bei("DialogForm", Sub(d)
-                                                                                 ao.dlgColAusw.Color = Color.Azure
-                                                                                 d.DialogResult = DialogResult.OK
-                                                                             End Sub)
-                                                           ao.cmdHintergrFarbeGesamt.PerformClick()
-                                                           ao.lblDiagrFarben_02.BackColor = Color.Magenta
-                                                           ao.chkWerteAnzGesamt.Checked = False
-                                                           ao.rdbSaeulendiagramm.Checked = True
-                                                           ao.cmdOK.PerformClick()
-                                                       End Sub)
-                          a.mnuOptionen.PerformClick()
-                          grund = a.picGrafik.BackColor
-                          nachOK = Punkt(a, 40, 50) & " " & Punkt(a, 56, 60)
-                          Bei("frmAuswertungOptionen", Sub(o)
-                                                           Dim ao As frmAuswertungOptionen = o
-                                                           ao.lblHintergrFarbeGesamtWert.BackColor = Color.Black
-                                                           ao.lblDiagrFarben_02.BackColor = Color.Black
-                                                           ao.rdbKreisdiagramm.Checked = True
-                                                           ao.cmdAbbrechen.PerformClick()
-                                                       End Sub)
-                          a.mnuOptionen.PerformClick()
-                          nachAbbruch = Punkt(a, 40, 50) & " " & Punkt(a, 56, 60)
-                      End Sub)
+        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
+            Sub(a)
+                a.mnuGesamt.PerformClick()
+                vorher = Punkt(a, 40, 50) & " " & Punkt(a, 56, 60)
+                Im(Of frmAuswertungOptionen)(AddressOf a.mnuOptionen.PerformClick,
+                    Sub(ao)
+                        Bei("DialogForm", Sub(d)
+                                              ao.dlgColAusw.Color = Color.Azure
+                                              d.DialogResult = DialogResult.OK
+                                          End Sub)
+                        ao.cmdHintergrFarbeGesamt.PerformClick()
+                        ao.lblDiagrFarben_02.BackColor = Color.Magenta
+                        ao.chkWerteAnzGesamt.Checked = False
+                        ao.rdbSaeulendiagramm.Checked = True
+                        ao.cmdOK.PerformClick()
+                    End Sub)
+                grund = a.picGrafik.BackColor
+                nachOK = Punkt(a, 40, 50) & " " & Punkt(a, 56, 60)
+                Im(Of frmAuswertungOptionen)(AddressOf a.mnuOptionen.PerformClick,
+                    Sub(ao)
+                        ao.lblHintergrFarbeGesamtWert.BackColor = Color.Black
+                        ao.lblDiagrFarben_02.BackColor = Color.Black
+                        ao.rdbKreisdiagramm.Checked = True
+                        ao.cmdAbbrechen.PerformClick()
+                    End Sub)
+                nachAbbruch = Punkt(a, 40, 50) & " " & Punkt(a, 56, 60)
+            End Sub)
         f.Close()
         ' Points (40, 50) and (56, 60): both in the green pie first, then azure ground and the magenta service bar.
         Assert.Equal(Color.Green.ToArgb() & " " & Color.Green.ToArgb(), vorher)
@@ -157,27 +107,17 @@ Public Class AuswertungTests
 
     ' Printing the month (full version) after the print dialog: the overview page, then the cost list.
     <Fact> Sub Drucken()
-        Dim f As frmHaupt = Haupt(New Date(2025, 3, 10))
-        Eintrag(f, 0, "1500", "40", "60")
-        Eintrag(f, 0, "2000", "30", "48")
-        Eintrag(f, 1, "Inspektion", "", "100")
+        Dim f As frmHaupt = Start("Golf")
+        f.dtpDatum.Value = New Date(2025, 3, 10)
+        Eintrag(f, 0, "1500", "60", "40")
+        Eintrag(f, 0, "2000", "48", "30")
+        Eintrag(f, 1, "Inspektion", "100")
         Optionen.Vollversion = True
         Dim seiten As Integer
-        Auswertung(f, Sub(a)
-                          Dim vorschau As New PreviewPrintController
-                          a.prtDocAusw.PrintController = vorschau
-                          Bei("DialogForm", Sub(d) d.DialogResult = DialogResult.OK)
-                          a.cmdDrucken.PerformClick()
-                          seiten = vorschau.GetPreviewPageInfo().Length
-                      End Sub)
+        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick, Sub(a) seiten = Drucke(a.prtDocAusw, a.cmdDrucken).Length)
         f.Close()
         Assert.Equal(2, seiten)
     End Sub
-
-    ' Costs, cost per litre, average, max and min of a result as the labels show them.
-    Private Function Ergebnis(ByVal k As Single, ByVal p As Single, ByVal d As Single, ByVal max As Single, ByVal min As Single) As String
-        Return String.Join(" ", Format(k, "0.00"), Format(p, "0.00"), Format(d, "0.00"), Format(max, "0.00"), Format(min, "0.00"))
-    End Function
 
     ' Month rule: first fill-up from the last km of the nearest earlier month with data, a row without litres adds to the costs only, a cost of -1 gives -1.
     <Fact> Sub Kraftstoffmonatsverbrauch_Regeln()

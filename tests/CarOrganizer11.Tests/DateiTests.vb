@@ -2,19 +2,9 @@ Imports System.IO
 
 Public Class DateiTests
 
-    ' Points the data folder at a fresh place and makes its folders, as frmHaupt's Load does.
-    Private Sub Neu()
-        HomePfad = Path.Combine(NeuerOrdner(), "CarOrganizer") & Path.DirectorySeparatorChar
-        Create_Ordner()
-    End Sub
-
-    Private Function Text(ParamArray teile() As String) As String
-        Return File.ReadAllText(Path.Combine(teile)).Replace(vbCr, "")
-    End Function
-
     ' Options, chart options, currencies (binary, EUR not stored) and hint flags come back as written.
     <Fact> Sub Einstellungen_Rundlauf()
-        Neu()
+        NeuerOrdner() : Create_Ordner()
         Optionen = New StdEinst With {.DefFzgID = 4, .Sprache = "English", .BemSpeichern = False, .HinwAnz = True, .HinwFahrtBuchAnz = False, .Vollversion = True}
         Optionen.StdWaehrung = New Waehr With {.Name = "USD", .Faktor = 0.75F, .Datum = #3/2/2020#}
         Dim o As StdEinst = Optionen
@@ -38,7 +28,7 @@ Public Class DateiTests
 
     ' The vehicle list is five lines per vehicle closed by "#", and reads back in order.
     <Fact> Sub Fahrzeugliste_Rundlauf()
-        Neu()
+        NeuerOrdner() : Create_Ordner()
         Optionen.DefFzgID = 7
         Fahrzeuge = {New Fzg With {.Name = "Golf", .Kraftstoff = "Diesel", .KmStand = 1000, .Baujahr = 2005, .ID = 7},
                      New Fzg With {.Name = "Polo", .Kraftstoff = "Super", .KmStand = 20, .Baujahr = 2019, .ID = 9}}
@@ -54,7 +44,7 @@ Public Class DateiTests
     ' A cost record is "$", type, date, remark lines up to "#", remark 2, amount, currency; a remark
     ' over several lines is joined with "; " and saved on one line; Read_TempKosten reads the same.
     <Fact> Sub Kosten_Rundlauf_mit_mehrzeiliger_Bemerkung()
-        Neu()
+        NeuerOrdner() : Create_Ordner()
         Optionen.DefFzgID = 3 : Datum = #3/15/2020#
         Dim datei As String = Path.Combine(HomePfad, "Costs", "3_Kosten_2020_3.km")
         File.WriteAllText(datei, "$" & vbLf & "Service" & vbLf & "14.03.2020" & vbLf & "Öl" & vbLf & "Filter" & vbLf & "#" & vbLf & "#" & vbLf & "12,5" & vbLf & "EUR" & vbLf &
@@ -79,7 +69,7 @@ Public Class DateiTests
     ' The year overview (12 blocks of 4 sums) and fuel records (entries, "$" after each of 12
     ' months) read back; an all-zero or empty year leaves an empty file.
     <Fact> Sub Jahresdateien_Rundlauf()
-        Neu()
+        NeuerOrdner() : Create_Ordner()
         Optionen.DefFzgID = 2 : Datum = #6/1/2021#
         For i As Integer = 0 To 11
             JahresUebersicht(i) = New Uebers With {.SummeTanken = i + 0.5F, .SummeService = i * 2, .SummeFixKosten = i * 3, .SummeSonstiges = 100 + i}
@@ -114,7 +104,7 @@ Public Class DateiTests
     ' Remarks are three sections each closed by "#" (also when empty); the driver's log is eight
     ' lines per trip closed by "#"; both read back.
     <Fact> Sub Bemerkungen_und_Fahrtenbuch_Rundlauf()
-        Neu()
+        NeuerOrdner() : Create_Ordner()
         Optionen.DefFzgID = 5 : Datum = #7/10/2022#
         Bemerkungen = New Bemerk With {.Service = {"Öl", "Reifen"}, .Sonstiges = {"Wäsche"}}
         Write_Bemerkungen()
@@ -140,7 +130,7 @@ Public Class DateiTests
     ' Without their files the readers give the defaults: EUR options, default colours, only EUR,
     ' no vehicle (ID -1), empty tables and years, untouched remarks, no hint flags.
     <Fact> Sub Fehlende_Dateien_Vorgaben()
-        Neu()
+        NeuerOrdner() : Create_Ordner()
         Optionen = New StdEinst With {.DefFzgID = 5, .Sprache = "English", .Vollversion = True}
         Read_Optionen()
         Assert.Equal(New StdEinst With {.StdWaehrung = New Waehr With {.Name = "EUR", .Faktor = 1, .Datum = Today}, .DefFzgID = -1, .Sprache = "Deutsch",

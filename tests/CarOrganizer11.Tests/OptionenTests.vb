@@ -1,34 +1,28 @@
-Imports System.IO
-
 Public Class OptionenTests
 
     ' "Neues Fzg..." opens the options: two vehicles added, the second edited in frmOptFzgBearb.
     <Fact> Sub Fahrzeuge_hinzufuegen_bearbeiten_und_entfernen()
-        HomePfad = Path.Combine(NeuerOrdner(), "CarOrganizer") & Path.DirectorySeparatorChar
-        Dim f As New frmHaupt
-        f.Show()
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.txtFzgName.Text = "Golf"
-                               opt.txtKmStand.Text = "1500"
-                               opt.cmbBaujahr.Text = "2005"
-                               opt.cmdFzgHinzufuegen.PerformClick()
-                               opt.txtFzgName.Text = "Passat"
-                               opt.rdbDiesel.Checked = True
-                               opt.txtKmStand.Text = "2000"
-                               opt.cmbBaujahr.Text = "2010"
-                               opt.cmdFzgHinzufuegen.PerformClick()
-                               opt.lstFzg.SelectedIndex = 1
-                               Bei("frmOptFzgBearb", Sub(b)
-                                                         Dim fb As frmOptFzgBearb = b
-                                                         fb.txtFzgBearbName.Text = "Passat B6"
-                                                         fb.txtFzgBearbKmStand.Text = "2500"
-                                                         fb.cmdFzgBearbOK.PerformClick()
-                                                     End Sub)
-                               opt.cmdFzgBearbeiten.PerformClick()
-                               opt.cmdOK.PerformClick()
-                           End Sub)
-        f.cmdNeuesFzg.PerformClick()
+        Dim f As frmHaupt = Start()
+        Im(Of frmOptionen)(AddressOf f.cmdNeuesFzg.PerformClick,
+            Sub(opt)
+                opt.txtFzgName.Text = "Golf"
+                opt.txtKmStand.Text = "1500"
+                opt.cmbBaujahr.Text = "2005"
+                opt.cmdFzgHinzufuegen.PerformClick()
+                opt.txtFzgName.Text = "Passat"
+                opt.rdbDiesel.Checked = True
+                opt.txtKmStand.Text = "2000"
+                opt.cmbBaujahr.Text = "2010"
+                opt.cmdFzgHinzufuegen.PerformClick()
+                opt.lstFzg.SelectedIndex = 1
+                Im(Of frmOptFzgBearb)(AddressOf opt.cmdFzgBearbeiten.PerformClick,
+                    Sub(fb)
+                        fb.txtFzgBearbName.Text = "Passat B6"
+                        fb.txtFzgBearbKmStand.Text = "2500"
+                        fb.cmdFzgBearbOK.PerformClick()
+                    End Sub)
+                opt.cmdOK.PerformClick()
+            End Sub)
         Assert.Equal(1500, Fahrzeuge(0).KmStand)
         Assert.Equal({"Passat B6", "Diesel", "2500", "2010"}, {Fahrzeuge(1).Name, Fahrzeuge(1).Kraftstoff, CStr(Fahrzeuge(1).KmStand), CStr(Fahrzeuge(1).Baujahr)})
         Assert.Equal(2, f.cmbFahrzeuge.Items.Count)
@@ -36,17 +30,14 @@ Public Class OptionenTests
         ' Removing asks first: No keeps the vehicle, Yes removes it.
         Dim frage As Func(Of String) = Nothing
         Dim nachNein As Integer
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.lstFzg.SelectedIndex = 0
-                               Meldung(DialogResult.No)
-                               opt.cmdFzgEntfernen.PerformClick()
-                               nachNein = opt.lstFzg.Items.Count
-                               frage = Meldung(DialogResult.Yes)
-                               opt.cmdFzgEntfernen.PerformClick()
-                               opt.cmdOK.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
+        InOptionen(f, Sub(opt)
+                          opt.lstFzg.SelectedIndex = 0
+                          Meldung(DialogResult.No)
+                          opt.cmdFzgEntfernen.PerformClick()
+                          nachNein = opt.lstFzg.Items.Count
+                          frage = Meldung(DialogResult.Yes)
+                          opt.cmdFzgEntfernen.PerformClick()
+                      End Sub)
         Assert.Contains("wirklich", frage())
         Assert.Equal(2, nachNein)
         Assert.Equal(0, UBound(Fahrzeuge))
@@ -56,23 +47,18 @@ Public Class OptionenTests
 
     ' Adds USD and CHF, changes CHF's factor, makes CHF the default and removes USD; OK hands it to the main window.
     <Fact> Sub Waehrungen_hinzufuegen_aendern_entfernen_und_Standard()
-        HomePfad = Path.Combine(NeuerOrdner(), "CarOrganizer") & Path.DirectorySeparatorChar
-        Dim f As New frmHaupt
-        f.Show()
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.tabOptionen.SelectedIndex = 1
-                               For Each w As String() In {New String() {"USD", "0,8"}, New String() {"CHF", "0,5"}, New String() {"CHF", "0,6"}}
-                                   opt.txtWaehrName.Text = w(0)
-                                   opt.txtWaehrFaktor.Text = w(1)
-                                   opt.cmdWaehrHinzfuegen.PerformClick()
-                               Next
-                               opt.cmbStdWaehr.SelectedItem = "CHF"
-                               opt.lstWaehrungen.SelectedIndex = 1
-                               opt.cmdWaehrEntfernen.PerformClick()
-                               opt.cmdOK.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
+        Dim f As frmHaupt = Start()
+        InOptionen(f, Sub(opt)
+                          opt.tabOptionen.SelectedIndex = 1
+                          For Each w As String() In {New String() {"USD", "0,8"}, New String() {"CHF", "0,5"}, New String() {"CHF", "0,6"}}
+                              opt.txtWaehrName.Text = w(0)
+                              opt.txtWaehrFaktor.Text = w(1)
+                              opt.cmdWaehrHinzfuegen.PerformClick()
+                          Next
+                          opt.cmbStdWaehr.SelectedItem = "CHF"
+                          opt.lstWaehrungen.SelectedIndex = 1
+                          opt.cmdWaehrEntfernen.PerformClick()
+                      End Sub)
         Assert.Equal(1, UBound(Waehrung))
         Assert.Equal("CHF", Waehrung(1).Name)
         Assert.Equal(0.6F, Waehrung(1).Faktor)
@@ -84,33 +70,28 @@ Public Class OptionenTests
 
     ' Refusals: EUR as a new currency, a name without factor, removing the default currency; EUR at the top is never removed.
     <Fact> Sub Waehrungen_Verweigerungen()
-        HomePfad = Path.Combine(NeuerOrdner(), "CarOrganizer") & Path.DirectorySeparatorChar
-        Dim f As New frmHaupt
-        f.Show()
+        Dim f As frmHaupt = Start()
         Dim eur, unvollst, std As Func(Of String)
         Dim anzahl As Integer
-        Bei("frmOptionen", Sub(o)
-                               Dim opt As frmOptionen = o
-                               opt.tabOptionen.SelectedIndex = 1
-                               opt.txtWaehrName.Text = "EUR"
-                               opt.txtWaehrFaktor.Text = "2"
-                               eur = Meldung(DialogResult.OK)
-                               opt.cmdWaehrHinzfuegen.PerformClick()
-                               opt.txtWaehrName.Text = "USD"
-                               unvollst = Meldung(DialogResult.OK)
-                               opt.cmdWaehrHinzfuegen.PerformClick()
-                               opt.txtWaehrFaktor.Text = "0,8"
-                               opt.cmdWaehrHinzfuegen.PerformClick()
-                               opt.cmbStdWaehr.SelectedItem = "USD"
-                               opt.lstWaehrungen.SelectedIndex = 1
-                               std = Meldung(DialogResult.OK)
-                               opt.cmdWaehrEntfernen.PerformClick()
-                               opt.lstWaehrungen.SelectedIndex = 0
-                               opt.cmdWaehrEntfernen.PerformClick()
-                               anzahl = opt.lstWaehrungen.Items.Count
-                               opt.cmdAbbrechen.PerformClick()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
+        InOptionen(f, Sub(opt)
+                          opt.tabOptionen.SelectedIndex = 1
+                          opt.txtWaehrName.Text = "EUR"
+                          opt.txtWaehrFaktor.Text = "2"
+                          eur = Meldung(DialogResult.OK)
+                          opt.cmdWaehrHinzfuegen.PerformClick()
+                          opt.txtWaehrName.Text = "USD"
+                          unvollst = Meldung(DialogResult.OK)
+                          opt.cmdWaehrHinzfuegen.PerformClick()
+                          opt.txtWaehrFaktor.Text = "0,8"
+                          opt.cmdWaehrHinzfuegen.PerformClick()
+                          opt.cmbStdWaehr.SelectedItem = "USD"
+                          opt.lstWaehrungen.SelectedIndex = 1
+                          std = Meldung(DialogResult.OK)
+                          opt.cmdWaehrEntfernen.PerformClick()
+                          opt.lstWaehrungen.SelectedIndex = 0
+                          opt.cmdWaehrEntfernen.PerformClick()
+                          anzahl = opt.lstWaehrungen.Items.Count
+                      End Sub, False)
         f.Close()
         Assert.Equal("EUR ist die Grundwährung und kann nicht ersetzt werden!", eur())
         Assert.Equal("Eingabe für die neue Währung ist unvollständig!", unvollst())
@@ -120,21 +101,16 @@ Public Class OptionenTests
 
     ' English, remarks off, hints off and "clear history": Cancel discards them, OK keeps them and the windows turn English.
     <Fact> Sub Sprache_Bemerkungen_Hinweise_OK_und_Abbrechen()
-        HomePfad = Path.Combine(NeuerOrdner(), "CarOrganizer") & Path.DirectorySeparatorChar
-        Dim f As New frmHaupt
-        f.Show()
+        Dim f As frmHaupt = Start()
         Bemerkungen.Service = New String() {"Inspektion"}
         Dim optionen_aendern = Sub(ok As Boolean)
-                                   Bei("frmOptionen", Sub(o)
-                                                          Dim opt As frmOptionen = o
-                                                          opt.tabOptionen.SelectedIndex = 2
-                                                          opt.cmbSprache.SelectedItem = "English"
-                                                          opt.chkBemSpeichern.Checked = False
-                                                          opt.chkHinweise.Checked = False
-                                                          opt.cmdBemLoeschen.PerformClick()
-                                                          If ok Then opt.cmdOK.PerformClick() Else opt.cmdAbbrechen.PerformClick()
-                                                      End Sub)
-                                   f.mnuOptionen.PerformClick()
+                                   InOptionen(f, Sub(opt)
+                                                     opt.tabOptionen.SelectedIndex = 2
+                                                     opt.cmbSprache.SelectedItem = "English"
+                                                     opt.chkBemSpeichern.Checked = False
+                                                     opt.chkHinweise.Checked = False
+                                                     opt.cmdBemLoeschen.PerformClick()
+                                                 End Sub, ok)
                                End Sub
         optionen_aendern(False)
         Assert.Equal({"Deutsch", "Optionen", "True", "True", "Inspektion"}, {Optionen.Sprache, f.mnuOptionen.Text, CStr(Optionen.BemSpeichern), CStr(Optionen.HinwAnz), Bemerkungen.Service(0)})
@@ -142,16 +118,8 @@ Public Class OptionenTests
         Assert.Equal({"English", "Options", "Change", "False", "False"}, {Optionen.Sprache, f.mnuOptionen.Text, f.cmdAendern.Text, CStr(Optionen.BemSpeichern), CStr(Optionen.HinwAnz)})
         Assert.Null(Bemerkungen.Service)
         Dim titel(1) As String
-        Bei("frmOptionen", Sub(o)
-                               titel(0) = o.Text
-                               o.Close()
-                           End Sub)
-        f.mnuOptionen.PerformClick()
-        Bei("frmAnmeldung", Sub(a)
-                                titel(1) = a.Text
-                                a.Close()
-                            End Sub)
-        f.mnuKaufen.PerformClick()
+        Im(Of frmOptionen)(AddressOf f.mnuOptionen.PerformClick, Sub(o) titel(0) = o.Text)
+        Im(Of frmAnmeldung)(AddressOf f.mnuKaufen.PerformClick, Sub(a) titel(1) = a.Text)
         f.mnuTaschenrechner.PerformClick()
         Dim tr As Form = Application.OpenForms("frmTaschenrechner")
         Assert.Equal({"Options", "Purchase / activate fullversion", "Calculator"}, {titel(0), titel(1), tr.Text})
