@@ -115,7 +115,11 @@ Public Class OptionenTests
         optionen_aendern(False)
         Assert.Equal({"Deutsch", "Optionen", "True", "True", "Inspektion"}, {Optionen.Sprache, f.mnuOptionen.Text, CStr(Optionen.BemSpeichern), CStr(Optionen.HinwAnz), Bemerkungen.Service(0)})
         optionen_aendern(True)
+#If TEIL11 Then
+        Assert.Equal({"English", "Options", "Change", "False", "False"}, {Optionen.Sprache, f.mnuOptionen.Text, f.cmdAendern.Text, CStr(Optionen.BemSpeichern), CStr(Optionen.HinwAnz)})
+#Else
         Assert.Equal({"English", "Options", "New Vehicle...", "False", "False"}, {Optionen.Sprache, f.mnuOptionen.Text, f.cmdNeuesFzg.Text, CStr(Optionen.BemSpeichern), CStr(Optionen.HinwAnz)})
+#End If
         Assert.Null(Bemerkungen.Service)
         Dim titel(1) As String
         Im(Of frmOptionen)(AddressOf f.mnuOptionen.PerformClick, Sub(o) titel(0) = o.Text)
