@@ -150,7 +150,7 @@ Public Class frmFahrtenbuch
                 Fehlermeldungen(3) = "Zeitangabe ist falsch! Die Startzeit muss kleiner sein als die Endzeit."
             Case "English"
                 Fehlermeldungen(0) = "Input is incomplete!"
-                Fehlermeldungen(1) = "Mileageinput is false! The mileage at the beginning of the drive must be greater than that at the end."
+                Fehlermeldungen(1) = "Mileageinput is false! The mileage at the beginning of the drive must be less than that at the end."
                 Fehlermeldungen(2) = "Dateinput ist false! The date at the beginning of the drive must be earlier than that at the end."
                 Fehlermeldungen(3) = "Timeinput is false! The time at the beginning of the drive must be earlier than that at the end."
             Case Else
