@@ -461,6 +461,7 @@ Partial Public Class frmAuswertung
 
         'Form modal anzeigen
         frmAuswertung.ShowDialog()
+        frmAuswertung.Dispose()
 
         'Zeichnet das Diagramm
         Zeichne_Diagramm()

@@ -110,6 +110,7 @@ Partial Public Class frmAuswertung
                 ly += ax.MeasureString("X", SmallFont).Height * 2
             Next
         End If
+        ax.Dispose() : myPen.Dispose() : myTextPen.Dispose() : BigFont.Dispose() : SmallFont.Dispose() : BlackBrush.Dispose() : SecBrush.Dispose()
     End Sub
 
     ''' <summary>
@@ -440,6 +441,7 @@ Partial Public Class frmAuswertung
 
             End If
         End If
+        ax.Dispose() : myPen.Dispose() : myTextPen.Dispose() : BigFont.Dispose() : SmallFont.Dispose() : BlackBrush.Dispose() : SecBrush.Dispose()
     End Sub
 #End Region
 End Class

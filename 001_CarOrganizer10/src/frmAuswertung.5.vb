@@ -337,6 +337,7 @@ Partial Public Class frmAuswertung
         End If
 
 
+        g.Dispose() : hStiftRahmen_Saeulen.Dispose() : hStiftRahmen_Punkte.Dispose() : HFontUeberschr.Dispose() : FontNormal.Dispose() : hPinsel.Dispose() : hPinselhintergrund.Dispose()
     End Sub
 
     Private Sub Zeichne_Jahr_Gesamt()
@@ -434,6 +435,7 @@ Partial Public Class frmAuswertung
         Next
 
 
+        g.Dispose() : Rahmenstift_Saeule.Dispose() : Rahmenstift_Punkte.Dispose() : Font_NL.Dispose() : Font_Norm.Dispose() : FarbePinsel.Dispose() : FarbePinsel_Gesamt.Dispose()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -409,6 +409,7 @@ Partial Public Class frmAuswertung
             ' The next call continues from the row and month saved in the fields.
             e.HasMorePages = True
         End If
+        FontDrucken.Dispose() : FontDruckenFett.Dispose() : FontUeberschrift.Dispose() : FontUntertitel.Dispose() : FontTitel.Dispose() : SBrushSchwarz.Dispose() : SBrushHell.Dispose() : Stift.Dispose()
     End Sub
 
     ''' <summary>
@@ -518,6 +519,7 @@ Partial Public Class frmAuswertung
 
             gr.DrawString(Format(KostenSumme / Optionen.StdWaehrung.Faktor, "0.00") & " " & Optionen.StdWaehrung.Name, FontFett, SBrushSchwarz, aktX + Rahmen.Width * 0.26, aktY)
         End If
+        Stift.Dispose() : FontTitel.Dispose() : FontUntertitel.Dispose() : FontFett.Dispose() : SBrushSchwarz.Dispose() : SBrushHell.Dispose()
     End Sub
 
 End Class

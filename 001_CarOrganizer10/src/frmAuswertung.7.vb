@@ -63,6 +63,7 @@ Partial Public Class frmAuswertung
                 Absolut(2) = Absolut(2) + mdlDateiInOut.JahresUebersicht(i).SummeFixKosten
                 Absolut(3) = Absolut(3) + mdlDateiInOut.JahresUebersicht(i).SummeSonstiges
             Else
+                OptionenPen.Dispose() : OptionenFont_Titel.Dispose() : OptionenFont.Dispose() : OptionenFont_Bold.Dispose() : OptionenBrush.Dispose() : OptionenBrush_Saeule.Dispose()
                 Exit Sub
             End If
         Next
@@ -152,6 +153,7 @@ Partial Public Class frmAuswertung
         Grafik.DrawString(Format(SummeAbsolut / mdlDateiInOut.Optionen.StdWaehrung.Faktor, "0.00") + " " + mdlDateiInOut.Optionen.StdWaehrung.Name, OptionenFont_Bold, OptionenBrush, AbsCord_x + (Rahmen.Width * 0.26), AbsCord_y)
         '============================================================================
 
+        OptionenPen.Dispose() : OptionenFont_Titel.Dispose() : OptionenFont.Dispose() : OptionenFont_Bold.Dispose() : OptionenBrush.Dispose() : OptionenBrush_Saeule.Dispose()
     End Sub
 
 End Class

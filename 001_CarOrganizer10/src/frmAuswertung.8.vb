@@ -68,6 +68,7 @@ Partial Public Class frmAuswertung
 
         ' Without data, only the titles and empty axes are printed.
         If IsNothing(MonatVerbr) Then
+            FarbeLinie1.Dispose() : FarbeLinie2.Dispose() : Schriftart_Titel.Dispose() : Schriftart_Achsen.Dispose() : Schriftart_Werte.Dispose() : FarbeSchrift.Dispose() : FarbeSaeule.Dispose()
             Exit Sub
         End If
 
@@ -423,6 +424,7 @@ Partial Public Class frmAuswertung
 
         End If
 
+        FarbeLinie1.Dispose() : FarbeLinie2.Dispose() : Schriftart_Titel.Dispose() : Schriftart_Achsen.Dispose() : Schriftart_Werte.Dispose() : FarbeSchrift.Dispose() : FarbeSaeule.Dispose()
     End Sub
 
 #End Region

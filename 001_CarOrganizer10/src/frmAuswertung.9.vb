@@ -369,6 +369,7 @@ Partial Public Class frmAuswertung
                 End If
             End If
         End If
+        PenAchsen.Dispose() : PenMittelwert.Dispose() : fontSchriftgroesseTitel.Dispose() : fontSchriftArialRegular12.Dispose() : fontSchriftArialBold12.Dispose() : SolidBrushSchriftfarbe.Dispose() : SolidBrushSaeule.Dispose()
     End Sub
 
 End Class

@@ -675,6 +675,7 @@ Public Class frmFahrtenbuch
             e.HasMorePages = True
         End If
 
+        Schriftf_10.Dispose() : Schriftf_12Std.Dispose() : Schriftf_12Fett.Dispose() : Schriftf_14.Dispose() : Schriftf_16.Dispose() : SchwarzerBrush.Dispose() : GrauerBrush.Dispose() : StiftSchwarz.Dispose() : DruckLayout.Dispose()
     End Sub
     
 #End Region

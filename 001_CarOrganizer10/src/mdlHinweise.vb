@@ -37,6 +37,7 @@ Module mdlHinweise
             frmDialog.ShowDialog()
             HinwZeitGest(1) = True
         End If
+        frmDialog.Dispose()
     End Sub
 
 

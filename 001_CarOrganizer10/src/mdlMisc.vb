@@ -174,6 +174,7 @@ Module mdlMisc
         ' Y_Start is ByRef. Moving it down by the row height lets the caller print the next row
         ' directly below.
         Y_Start = Y_Start + ZeilenHoehe
+        b.Dispose() : WriteBrush.Dispose() : penRechteck.Dispose()
     End Sub
 
 

@@ -357,6 +357,7 @@ Partial Public Class frmAuswertung
                 End If 'Mittelwert
             End If 'Differenz
         End If 'Datenanzahl
+        Stift_Gitter.Dispose() : Stift_Linie.Dispose() : Schrift_Ueberschrift.Dispose() : Schrift_Normal.Dispose() : Schrift_Gross.Dispose() : Pinsel_Ueberschrift_Werte.Dispose() : Pinsel_Punkte.Dispose()
     End Sub
 
 #End Region

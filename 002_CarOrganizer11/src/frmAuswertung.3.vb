@@ -262,6 +262,7 @@ Partial Public Class frmAuswertung
                 End If
             End If
         End If
+        objGraphic.Dispose() : pnAchse.Dispose() : pnSaeule.Dispose() : frFettSchrift.Dispose() : frSchrift.Dispose() : bsSchwarz.Dispose() : bsGrauTransp.Dispose()
     End Sub
 
 End Class

@@ -168,6 +168,7 @@ Partial Public Class frmAuswertung
                 End If
             End If
         End If
+        grafik.Dispose() : Stift_Schwarz.Dispose() : Stift_Kreis.Dispose() : f_Zeichnen.Dispose() : f_SaeulenBeschriftung.Dispose() : Pinsel_Schwarz.Dispose() : Pinsel_Gray.Dispose()
     End Sub
 
 #End Region

@@ -358,5 +358,6 @@ Partial Public Class frmAuswertung
                 End If
             End If
         End If
+        grafik.Dispose() : penAchse.Dispose() : penKostenMittelw.Dispose() : fontTitel.Dispose() : fontText.Dispose() : Brush_text.Dispose() : Brush_Linie.Dispose()
     End Sub
 End Class

@@ -66,6 +66,7 @@ Partial Public Class frmAuswertung
                 Kat_Summen(2) = Kat_Summen(2) + JahresUebersicht(j).SummeFixKosten
                 Kat_Summen(3) = Kat_Summen(3) + JahresUebersicht(j).SummeSonstiges
             Else
+                Graf.Dispose() : Stift_Hell.Dispose() : Stift_Colored.Dispose() : FontTitel.Dispose() : FontKosten.Dispose() : BrushText.Dispose() : Pinsel_Colored.Dispose()
                 Exit Sub
             End If
         Next
@@ -177,6 +178,7 @@ Partial Public Class frmAuswertung
                 Next
             End If
         End If
+        Graf.Dispose() : Stift_Hell.Dispose() : Stift_Colored.Dispose() : FontTitel.Dispose() : FontKosten.Dispose() : BrushText.Dispose() : Pinsel_Colored.Dispose()
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)

@@ -490,6 +490,7 @@ Partial Public Class frmAuswertung
             e.HasMorePages = True
         End If
 
+        Text_Font.Dispose() : FirmenText_Font.Dispose() : Fett_Font.Dispose() : KopfText_Font.Dispose() : Bold_font.Dispose() : Pen_Punktfarbe.Dispose() : Pen_Punktfarbe1.Dispose() : Pen_Farbe_rand.Dispose()
     End Sub
 
 #End Region

@@ -199,6 +199,7 @@ Partial Public Class frmAuswertung
                 End If
             End If
         End If
+        stift.Dispose() : schrUeberschrift.Dispose() : schr.Dispose() : schrBold.Dispose() : pinsel.Dispose() : pinselFuellen.Dispose()
     End Sub
 
 #End Region
@@ -271,6 +272,7 @@ Partial Public Class frmAuswertung
             Else
                 ' A single month with a sum of -1 or below ends the printout. The page then keeps
                 ' only the heading, even if other months have data.
+                stift.Dispose() : schrUeberschrift.Dispose() : schr.Dispose() : schrBold.Dispose() : pinsel.Dispose() : pinselFuellen.Dispose()
                 Exit Sub
             End If
         Next
@@ -384,6 +386,7 @@ Partial Public Class frmAuswertung
                 Next
             End If
         End If
+        stift.Dispose() : schrUeberschrift.Dispose() : schr.Dispose() : schrBold.Dispose() : pinsel.Dispose() : pinselFuellen.Dispose()
     End Sub
 
 #End Region

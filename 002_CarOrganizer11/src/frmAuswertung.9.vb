@@ -311,6 +311,7 @@ Partial Public Class frmAuswertung
             End If
 
         End If
+        Stift.Dispose() : RedPen.Dispose() : FontKopf.Dispose() : FontStandard.Dispose() : FontFett.Dispose() : BrushBlack.Dispose() : BrushGray.Dispose()
     End Sub
 
 End Class

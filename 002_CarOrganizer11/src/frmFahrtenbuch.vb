@@ -282,6 +282,7 @@ Public Class frmFahrtenbuch
 
         End If
 
+        frm.Dispose()
     End Sub
 
     Private Sub cmdEntfernen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdEntfernen.Click
@@ -788,6 +789,7 @@ Public Class frmFahrtenbuch
 
         End If
 
+        HeadingFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : RowsFontB.Dispose() : Color_Grau.Dispose() : Color_Schwarz.Dispose() : PenSchwarz.Dispose() : CountTXT.Dispose()
     End Sub
 
 #End Region
