@@ -13,7 +13,7 @@ Public Class frmInfo
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         ' Process.Start passes the string to the Windows shell, which opens it with the registered
         ' handler, usually the default browser.
-        System.Diagnostics.Process.Start("http:\\www.talmera-software.example")
+        System.Diagnostics.Process.Start("http://www.talmera-software.example")
     End Sub
 
     Private Sub frmInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

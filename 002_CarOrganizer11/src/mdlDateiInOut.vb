@@ -731,6 +731,8 @@ Module mdlDateiInOut
 
             Catch e As IO.FileNotFoundException
                 Exit Sub
+            Finally
+                If Not IsNothing(D_Stream) Then D_Stream.Close()
             End Try
         End If
     End Sub
