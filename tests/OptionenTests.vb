@@ -45,6 +45,24 @@ Public Class OptionenTests
         f.Close()
     End Sub
 
+    ' The only vehicle removed and a new one added in the same options: the new vehicle starts without the removed one's costs.
+    <Fact> Sub Neues_Fahrzeug_ohne_Kosten_des_entfernten()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 1, "Inspektion", "120")
+        InOptionen(f, Sub(o)
+                          o.lstFzg.SelectedIndex = 0
+                          Meldung(DialogResult.Yes)
+                          o.cmdFzgEntfernen.PerformClick()
+                          o.txtFzgName.Text = "Polo"
+                          o.txtKmStand.Text = "500"
+                          o.cmbBaujahr.Text = "2010"
+                          o.cmdFzgHinzufuegen.PerformClick()
+                      End Sub)
+        Dim kosten As Integer = TabelleKosten.Rows.Count
+        f.Close()
+        Assert.Equal(0, kosten)
+    End Sub
+
     ' Adds USD and CHF, changes CHF's factor, makes CHF the default and removes USD; OK hands it to the main window.
     <Fact> Sub Waehrungen_hinzufuegen_aendern_entfernen_und_Standard()
         Dim f As frmHaupt = Start()

@@ -117,6 +117,14 @@ Friend Module TestUtil
         o.cmbStdWaehr.SelectedItem = "USD"
     End Sub
 
+    ' Makes EUR the default currency again and removes USD, so that entries in USD have an unknown currency.
+    Sub OhneDollar(ByVal o As frmOptionen)
+        o.tabOptionen.SelectedTab = o.tabWaehrung
+        o.cmbStdWaehr.SelectedItem = "EUR"
+        o.lstWaehrungen.SelectedIndex = 1
+        o.cmdWaehrEntfernen.PerformClick()
+    End Sub
+
     ' Adds a cost of category art through the main window: for fuel (0) text is the km reading, with liter litres; else it is the remark.
     Sub Eintrag(ByVal f As frmHaupt, ByVal art As Integer, ByVal text As String, ByVal betrag As String, Optional ByVal liter As String = "")
         f.cmbKostenarten.SelectedIndex = art
@@ -222,16 +230,20 @@ Friend Module TestUtil
 
     ' Rows of the table on a printed page: lines black across the whole width, less title and header lines.
     Function Zeilen(ByVal seite As Drawing.Bitmap) As Integer
-        Dim n As Integer, vorher As Boolean
-        For y As Integer = 0 To seite.Height - 1
+        Return Linien(seite, 0, seite.Height - 1) - 4
+    End Function
+
+    ' The lines black across the whole width of a printed page between the pixel rows y0 and y1.
+    Function Linien(ByVal seite As Drawing.Bitmap, ByVal y0 As Integer, ByVal y1 As Integer) As Integer
+        Dim vorher As Boolean
+        For y As Integer = y0 To y1
             Dim linie As Boolean = True
             For x As Integer = 110 To seite.Width - 110 Step 5
                 If seite.GetPixel(x, y).R > 100 Then linie = False : Exit For
             Next
-            If linie And Not vorher Then n += 1
+            If linie And Not vorher Then Linien += 1
             vorher = linie
         Next
-        Return n - 4
     End Function
 
     ' The number of dark pixels in a rectangle of an image.

@@ -55,9 +55,9 @@ Partial Public Class frmAuswertung
             ax.DrawString("Übersicht aller Ausgaben", BigFont, BlackBrush, 10.0!, 5.0!)
         End If
 
-        ' The chart and legend are drawn only when none of the four sums is negative; otherwise
-        ' only the heading appears.
-        If MonatsUebersicht.SummeTanken > -1 And MonatsUebersicht.SummeService > -1 And MonatsUebersicht.SummeFixKosten > -1 And MonatsUebersicht.SummeSonstiges > -1 Then
+        ' The chart and legend are drawn only when none of the four sums is negative and their
+        ' total is above zero; otherwise only the heading appears.
+        If MonatsUebersicht.SummeTanken > -1 And MonatsUebersicht.SummeService > -1 And MonatsUebersicht.SummeFixKosten > -1 And MonatsUebersicht.SummeSonstiges > -1 And MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges > 0 Then
             Farbe(0) = GrafikOptionen.Farbe_Saeule_KraftstVerbr
             Farbe(1) = GrafikOptionen.Farbe_Saeule_Service
             Farbe(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
@@ -403,9 +403,9 @@ Partial Public Class frmAuswertung
                 StartZumSaeulenanfang_x = Links + SaeulenBreit * 1.5
                 If UBound(MonatVerbr) > 0 Then
                     For i = 1 To UBound(MonatVerbr)
-                        ' A segment is drawn only when both neighbouring entries have litres, so
-                        ' gaps appear around entries without a point.
-                        If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 Then
+                        ' A segment is drawn only when both neighbouring entries have litres and
+                        ' known costs, so gaps appear around entries without a point.
+                        If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 And MonatVerbr(i - 1).Kosten > -1 Then
                             ax.DrawLine(myTextPen, CSng(StartZumSaeulenanfang_x), CSng(90 - ((MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor)) / MaxWert_kosten * SaeulenHoehe)) _
                                 , CSng(StartZumSaeulenanfang_x + 2 * SaeulenBreit), CSng(90 - (MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor)) / MaxWert_kosten * SaeulenHoehe))
                         End If

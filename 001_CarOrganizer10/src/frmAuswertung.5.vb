@@ -398,6 +398,8 @@ Partial Public Class frmAuswertung
         SummeAusgaben(2) /= Optionen.StdWaehrung.Faktor
         SummeAusgaben(3) /= Optionen.StdWaehrung.Faktor
         Summe /= Optionen.StdWaehrung.Faktor
+        ' A year without costs keeps just its title as well, as its shares would divide by zero.
+        If Summe <= 0 Then g.Dispose() : Rahmenstift_Saeule.Dispose() : Rahmenstift_Punkte.Dispose() : Font_NL.Dispose() : Font_Norm.Dispose() : FarbePinsel.Dispose() : FarbePinsel_Gesamt.Dispose() : Exit Sub
 
         For Art = 0 To 3
             FarbePinsel_Gesamt.Color = Farbe(Art)

@@ -50,6 +50,13 @@ Partial Public Class frmAuswertung
         ORand = prtDocAusw.DefaultPageSettings.Margins.Top
         URand = prtDocAusw.DefaultPageSettings.Margins.Bottom
 
+        ' In landscape, width and height are swapped before the layout below is built from them.
+        If prtDocAusw.DefaultPageSettings.Landscape Then
+            Zwischen = SeitenBreite
+            SeitenBreite = SeitenHoehe
+            SeitenHoehe = Zwischen
+        End If
+
         Titel = New Rectangle(LRand, ORand, SeitenBreite - LRand - RRand, SeitenHoehe * 0.05)
         Gesamt = New Rectangle(LRand, Titel.Bottom + SeitenHoehe * 0.02, Titel.Width, SeitenHoehe * 0.3)
         ' The footer keeps 5% of the page height above the bottom margin. Example with height 1100
@@ -68,12 +75,6 @@ Partial Public Class frmAuswertung
         SBrushSchwarz = New SolidBrush(Color.Black)
         SBrushHell = New SolidBrush(Color.Gray)
         Stift = New Pen(Color.Black)
-
-        If prtDocAusw.DefaultPageSettings.Landscape Then
-            Zwischen = SeitenBreite
-            SeitenBreite = SeitenHoehe
-            SeitenHoehe = Zwischen
-        End If
 
         ' The four shares add up to 100%, so the columns fill the printable width exactly.
         MaxSpaltBreite(0) = (SeitenBreite - LRand - RRand) * 0.25
@@ -154,6 +155,8 @@ Partial Public Class frmAuswertung
                 'restliche Liste drucken
                 aktX = Monat.Left
                 aktY = Monat.Top + ZeilenHoehe
+                ' The header row counts towards the height used on this page.
+                aktPos1 = ZeilenHoehe
 
                 Select Case Optionen.Sprache
                     Case "Deutsch"
@@ -263,11 +266,6 @@ Partial Public Class frmAuswertung
                             Else
                                 'wenn alle Kosten bereits gedruckt sind, die Summe ausgeben, den nächsten Monat anzeigen und die Schleife am Ende abbrechen)
                                 If AuswSeite >= Tabelle.Rows.Count Then
-                                    If MonatsSeite >= 11 Then
-                                        ' December's total marks the last page.
-                                        NeuesBlatt = True
-                                    End If
-
                                     'Summe ausrechnen
                                     Summe = 0
                                     ' Berechne_Summe signals failure with a negative Summe. The
@@ -281,6 +279,11 @@ Partial Public Class frmAuswertung
                                     'drucken
                                     aktPos1 += ZeilenHoehe
                                     If aktPos1 <= Monat.Height Then
+                                        If MonatsSeite >= 11 Then
+                                            ' December's total, once printed, marks the last page.
+                                            NeuesBlatt = True
+                                        End If
+
                                         'Summentext drucken
                                         Select Case Optionen.Sprache
                                             Case "Deutsch"
@@ -445,12 +448,12 @@ Partial Public Class frmAuswertung
         End Select
 
         'zeichnen, wenn Werte vorhanden sind
-        If MonatsUebersicht.SummeTanken > -1 And MonatsUebersicht.SummeService > -1 And MonatsUebersicht.SummeFixKosten > -1 And MonatsUebersicht.SummeSonstiges > -1 Then
+        If MonatsUebersicht.SummeTanken > -1 And MonatsUebersicht.SummeService > -1 And MonatsUebersicht.SummeFixKosten > -1 And MonatsUebersicht.SummeSonstiges > -1 And MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges > 0 Then
             'Farben der Kostenarten für den Kuchen setzen
             SBrush(0) = GrafikOptionen.Farbe_Saeule_KraftstVerbr
             ' Colours, Werte and Kostenarten_De/Kostenarten_Eng must share one index order: fuel,
             ' service, fixed costs, other. The chart is drawn only when all four sums are above
-            ' -1, and a sum of 0 gives an empty slice.
+            ' -1 and their total above 0, and a sum of 0 gives an empty slice.
             SBrush(1) = GrafikOptionen.Farbe_Saeule_Service
             SBrush(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
             SBrush(3) = GrafikOptionen.Farbe_Saeule_Sonstiges

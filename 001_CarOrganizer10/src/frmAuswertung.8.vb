@@ -362,7 +362,7 @@ Partial Public Class frmAuswertung
             If UBound(MonatVerbr) > 0 Then
                 For i = 1 To UBound(MonatVerbr)
                     If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And _
-                    MonatVerbr(i).Kosten > -1 Then
+                    MonatVerbr(i).Kosten > -1 And MonatVerbr(i - 1).Kosten > -1 Then
                         ' Kosten / (Liter * Faktor) gives the same price as Kosten_l above, so the
                         ' segment ends meet the points.
                         g.DrawLine(FarbeLinie2, PosX, _

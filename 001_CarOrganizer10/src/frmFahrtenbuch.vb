@@ -37,15 +37,14 @@ Public Class frmFahrtenbuch
         Me.dtpEnde.Value = Datum
 
         ' Both pickers are limited to the month of Datum, from the 1st to its last day. Example: a
-        ' Datum in February 2024 gives "29.02.2024". These strings are turned into Date values by
-        ' implicit conversion.
-        Me.dtpStart.MaxDate = Format(DateTime.DaysInMonth(Datum.Year, Datum.Month), "00") & "." & Format(Datum.Month, "00") & "." & CStr(Datum.Year)
+        ' Datum in February 2024 gives 29.02.2024.
+        Me.dtpStart.MaxDate = New Date(Datum.Year, Datum.Month, DateTime.DaysInMonth(Datum.Year, Datum.Month))
 
-        Me.dtpStart.MinDate = "01." & Format(Datum.Month, "00") & "." & CStr(Datum.Year)
+        Me.dtpStart.MinDate = New Date(Datum.Year, Datum.Month, 1)
 
-        Me.dtpEnde.MaxDate = Format(DateTime.DaysInMonth(Datum.Year, Datum.Month), "00") & "." & Format(Datum.Month, "00") & "." & CStr(Datum.Year)
+        Me.dtpEnde.MaxDate = New Date(Datum.Year, Datum.Month, DateTime.DaysInMonth(Datum.Year, Datum.Month))
 
-        Me.dtpEnde.MinDate = "01." & Format(Datum.Month, "00") & "." & CStr(Datum.Year)
+        Me.dtpEnde.MinDate = New Date(Datum.Year, Datum.Month, 1)
 
         Me.txtStartZeit.Text = Format(Now.Hour, "00") & ":" & Format(Now.Minute, "00")
 
@@ -494,6 +493,14 @@ Public Class frmFahrtenbuch
         Oben = prtDocHaupt.DefaultPageSettings.Margins.Top
         Unten = prtDocHaupt.DefaultPageSettings.Margins.Bottom
 
+        ' In landscape, width and height are swapped first, so that every value below is built
+        ' from the landscape width and height.
+        If prtDocHaupt.DefaultPageSettings.Landscape = True Then
+            Auflösung_breit = Blattbreite
+            Blattbreite = BlattHoehe
+            BlattHoehe = Auflösung_breit
+        End If
+
         ' The title band is 5% of the paper height. The body starts 2% below it and ends 13% above
         ' the bottom margin, which leaves room for the page number and the tax office note.
         ' Example: height 1100 with margins of 100 gives a title of 55 and a body from 177 to 857.
@@ -509,14 +516,6 @@ Public Class frmFahrtenbuch
         GrauerBrush = New SolidBrush(Color.Gray)
         StiftSchwarz = New Pen(Color.Black)
         DruckLayout = New StringFormat(StringFormatFlags.LineLimit)
-
-        ' Only values computed after this swap see the landscape width and height. TitelBereich
-        ' and ZelleAnDruckbereich above use the paper size as given.
-        If prtDocHaupt.DefaultPageSettings.Landscape = True Then
-            Auflösung_breit = Blattbreite
-            Blattbreite = BlattHoehe
-            BlattHoehe = Auflösung_breit
-        End If
 
         ' The eight fractions add up to 1.0 (2 × 0.0875 + 3 × 0.1 + 3 × 0.175), so the columns
         ' fill the width between the margins exactly. Changing one of them means changing another.

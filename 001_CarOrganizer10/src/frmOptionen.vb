@@ -89,6 +89,8 @@ Public Class frmOptionen
                 'es trifft noch eine Vorgabe beim Starten des Programms über das Standard-Fahrzeug ein 
                 'deshalb hier schon die richtige Initialisierung vornehmen
                 TempFahrzeuge(0).ID = 1
+                ' A new vehicle never takes the ID of one removed in this dialog, whose files are deleted after OK.
+                If Not IsNothing(TempLoeschenFzgID) Then TempFahrzeuge(0).ID = Linq.Enumerable.Max(TempLoeschenFzgID) + 1
                 ' The first vehicle added to an empty list becomes the default vehicle.
                 TempOptionen.DefFzgID = TempFahrzeuge(0).ID
 
@@ -109,6 +111,7 @@ Public Class frmOptionen
                 ' The new ID is the last entry's ID plus one, so IDs rise along the array. Entries
                 ' with IDs 1, 2 and 5 give the new vehicle 6.
                 TempFahrzeuge(UBound(TempFahrzeuge)).ID = TempFahrzeuge(UBound(TempFahrzeuge) - 1).ID + 1
+                If Not IsNothing(TempLoeschenFzgID) Then TempFahrzeuge(UBound(TempFahrzeuge)).ID = Math.Max(TempFahrzeuge(UBound(TempFahrzeuge)).ID, Linq.Enumerable.Max(TempLoeschenFzgID) + 1)
             End If
 
             'hinzugefügtes Fahrzeug anzeigen 

@@ -68,8 +68,9 @@ Module mdlMisc
                     Exit Do
                 Else
                     ' The last space or hyphen is remembered as the preferred break point, and the
-                    ' line then ends after that character.
-                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then AktStrNextLine_InStrResult = z
+                    ' line then ends after that character. The position counts within the current
+                    ' line, where the character is about to be appended.
+                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then AktStrNextLine_InStrResult = Len(AktStr) + 1
 
                     If AktStr = "" Then
                         AktStr = Mid(Daten(i), z, 1)
@@ -144,7 +145,7 @@ Module mdlMisc
                     e.Graphics.DrawString(AktStr, Font, WriteBrush, X_Start + aktLeftPos, Y_Start + (newRow * ZeilenAbstand) * e.Graphics.MeasureString("XX", Font).Height)
                     Exit Do
                 Else
-                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then AktStrNextLine_InStrResult = z
+                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then AktStrNextLine_InStrResult = Len(AktStr) + 1
 
                     If AktStr = "" Then
                         AktStr = Mid(Daten(i), z, 1)

@@ -232,9 +232,9 @@ Partial Public Class frmAuswertung
                 sng_Pos_DatumY = sng_PosX_Saeulen + sng_wSaeule * 1.5
                 If UBound(MonatVerbr) > 0 Then
                     For int_Index = 1 To UBound(MonatVerbr)
-                        ' Lines only join neighbours that both have litres; the value is computed
-                        ' inline and has to match the formula used for the points.
-                        If MonatVerbr(int_Index).Liter > 0 And MonatVerbr(int_Index - 1).Liter > 0 And MonatVerbr(int_Index).Kosten > -1 Then objGraphic.DrawLine(pnSaeule, sng_Pos_DatumY, sng_Einheit_y * 3 - (MonatVerbr(int_Index - 1).Kosten / (MonatVerbr(int_Index - 1).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y), sng_Pos_DatumY + 2 * sng_wSaeule, sng_Einheit_y * 3 - (MonatVerbr(int_Index).Kosten / (MonatVerbr(int_Index).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y))
+                        ' Lines only join neighbours that both have litres and known costs; the value
+                        ' is computed inline and has to match the formula used for the points.
+                        If MonatVerbr(int_Index).Liter > 0 And MonatVerbr(int_Index - 1).Liter > 0 And MonatVerbr(int_Index).Kosten > -1 And MonatVerbr(int_Index - 1).Kosten > -1 Then objGraphic.DrawLine(pnSaeule, sng_Pos_DatumY, sng_Einheit_y * 3 - (MonatVerbr(int_Index - 1).Kosten / (MonatVerbr(int_Index - 1).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y), sng_Pos_DatumY + 2 * sng_wSaeule, sng_Einheit_y * 3 - (MonatVerbr(int_Index).Kosten / (MonatVerbr(int_Index).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y))
                         sng_Pos_DatumY += 2 * sng_wSaeule
                     Next
                 End If

@@ -67,6 +67,19 @@ Partial Public Class frmAuswertung
         Rand_oben = prtDocAusw.DefaultPageSettings.Margins.Top
         Rand_unten = prtDocAusw.DefaultPageSettings.Margins.Bottom
 
+        ' Schauen ob Druck Hoch- oder Querformat.
+        b_Querformat = prtDocAusw.DefaultPageSettings.Landscape
+
+        ' TEST Seite hat Querformat
+        If b_Querformat Then
+            ' Tauschen der Seitengröße.
+            temp_i = Breite_Seite
+            ' Width and height are exchanged for landscape before the rectangles below are built
+            ' from them.
+            Breite_Seite = Hoehe_Seite
+            Hoehe_Seite = temp_i
+        End If
+
         ' Kopfzeile 5% der Höhe des Papieres bezogen.
         Rect_Kopfzeile = New Rectangle(Rand_links, Rand_oben, Breite_Seite - Rand_links - Rand_rechts, Hoehe_Seite * 0.05)
 
@@ -96,20 +109,6 @@ Partial Public Class frmAuswertung
         Pen_Punktfarbe1 = New SolidBrush(Color.Gray)
         ' Farbe der Rahmen.
         Pen_Farbe_rand = New Pen(Color.Black)
-
-        ' Schauen ob Druck Hoch- oder Querformat.
-        b_Querformat = prtDocAusw.DefaultPageSettings.Landscape
-
-        ' TEST Seite hat Querformat
-        If b_Querformat Then
-            ' Tauschen der Seitengröße.
-            temp_i = Breite_Seite
-            ' Width and height are exchanged for landscape. The rectangles above were built before
-            ' this, so only the column widths, the title centring and the footer address use the
-            ' swapped values.
-            Breite_Seite = Hoehe_Seite
-            Hoehe_Seite = temp_i
-        End If
 
         'Errechnung Spaltenbreite
         Tabellen_Kaltstart(0) = (Breite_Seite - Rand_links - Rand_rechts) * 0.25
@@ -208,6 +207,8 @@ Partial Public Class frmAuswertung
 
                 ' weitere Punktverschiebung Druck
                 Zeile_Y_Folgezeile = Rect_Druckbereich1.Top + Zeilen_Hoehe
+                ' The header row counts towards the height used on this page.
+                Folgezeile_Y = Zeilen_Hoehe
 
                 ' The sort column name depends on the language. Other languages fall back to the
                 ' German name.
@@ -331,12 +332,6 @@ Partial Public Class frmAuswertung
                                 ' line and a blank gap row, then leaves for the next month.
                                 If Monat_aktuell >= tmp_TabelleKosten.Rows.Count Then
 
-                                    ' Month 11 is the last one. Setting the flag here lets the
-                                    ' outer loop stop after its total.
-                                    If Zeile_aktuell >= 11 Then
-                                        Zeile_fertig = True
-                                    End If
-
                                     Dim colTanken As Single = 0.0F
 
                                     For i = 0 To tmp_TabelleKosten.Rows.Count - 1
@@ -353,6 +348,12 @@ Partial Public Class frmAuswertung
                                     ' the last row, so the next page prints only this month's
                                     ' total.
                                     If Folgezeile_Y <= Rect_Druckbereich1.Height Then
+                                        ' Month 11 is the last one. Setting the flag once its total
+                                        ' is printed lets the outer loop stop after it.
+                                        If Zeile_aktuell >= 11 Then
+                                            Zeile_fertig = True
+                                        End If
+
                                         Select Case Optionen.Sprache
                                             Case "Deutsch"
                                                 str_Monat = "Summe: "

@@ -277,9 +277,9 @@ Partial Public Class frmAuswertung
                 Startpunkt = Rahmen.Left + sp_X + Z * 1.5
                 If UBound(MonatVerbr) > 0 Then
                     For i = 1 To UBound(MonatVerbr)
-                        ' A segment is drawn only when both neighbouring entries have litres. A
-                        ' gap in the data therefore breaks the line.
-                        If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 Then
+                        ' A segment is drawn only when both neighbouring entries have litres and
+                        ' known costs. A gap in the data therefore breaks the line.
+                        If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 And MonatVerbr(i - 1).Kosten > -1 Then
                             ' The price is divided by the currency factor here as well, so the
                             ' segments meet the points drawn above.
                             G.DrawLine(RedPen, Startpunkt, Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe, Startpunkt + (2 * Z), Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe)

@@ -111,6 +111,8 @@ Public Class frmEintragAendern
         Dim NewEintrag As Integer = -1
         Dim i As Integer
 
+        ' Without a number as amount nothing is changed and the window stays open.
+        If Not IsNumeric(txtBetrag.Text) Then Exit Sub
 
         If TabelleKosten.Rows(SelTabelleZeile)(0) = "Tanken" Or _
           TabelleKosten.Rows(SelTabelleZeile)(0) = "Fuel" Then
@@ -126,8 +128,7 @@ Public Class frmEintragAendern
                 NewKostenRow(1) = CStr(dtpDatum.Value)
                 NewKostenRow(2) = txtKmStand.Text
                 NewKostenRow(3) = txtKraftstMenge.Text
-                ' An empty or non-numeric amount makes CSng throw. For example, 12.5 is stored as
-                ' "12.50", with the culture's decimal separator.
+                ' For example, 12.5 is stored as "12.50", with the culture's decimal separator.
                 NewKostenRow(4) = Format(CSng(txtBetrag.Text), "0.00")
                 NewKostenRow(5) = lblWaehr.Text
 

@@ -602,24 +602,23 @@ Public Class frmFahrtenbuch
         M_Top = prtDocHaupt.DefaultPageSettings.Margins.Top
         M_Bottom = prtDocHaupt.DefaultPageSettings.Margins.Bottom
 
-        'Rechteck für die Überschrift definieren
-        rect_Titel = New Rectangle(M_Left, M_Top, PaperHeight - M_Left - M_Right, PaperWidth * 0.05)
-
-        'Rechteck für den Inhalt definieren
-        rect_Inhalt = New Rectangle(M_Left, M_Top + rect_Titel.Height + PaperWidth * 0.02, rect_Titel.Width, PaperWidth - M_Top - rect_Titel.Height - PaperWidth * 0.02 - M_Bottom - PaperWidth * 0.13)
-
         'Querformat?
         With prtDocHaupt.DefaultPageSettings
-            ' The title and content rectangles above were built from the unswapped measures; this
-            ' swap only affects the column widths and the centring of the title. Example: A4
-            ' portrait (827 x 1169) with 100 margins gives a title of 627 x 58 and a content
-            ' height of about 736.
+            ' The measures are swapped before the title and content rectangles below are built
+            ' from them. Example: A4 portrait (827 x 1169) with 100 margins gives a title of
+            ' 627 x 58 and a content height of about 736.
             If .Landscape Then
                 w = PaperHeight
                 PaperHeight = PaperWidth
                 PaperWidth = w
             End If
         End With
+
+        'Rechteck für die Überschrift definieren
+        rect_Titel = New Rectangle(M_Left, M_Top, PaperHeight - M_Left - M_Right, PaperWidth * 0.05)
+
+        'Rechteck für den Inhalt definieren
+        rect_Inhalt = New Rectangle(M_Left, M_Top + rect_Titel.Height + PaperWidth * 0.02, rect_Titel.Width, PaperWidth - M_Top - rect_Titel.Height - PaperWidth * 0.02 - M_Bottom - PaperWidth * 0.13)
 
         'Spaltenbreiten festlegen
         ColWidths(0) = (PaperHeight - M_Left - M_Right) * 0.0875

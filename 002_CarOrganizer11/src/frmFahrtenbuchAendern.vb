@@ -64,6 +64,8 @@ Public Class frmFahrtenbuchAendern
     ''' shape, so both must change together.
     ''' </summary>
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
+        ' Without a number in both km fields nothing is changed and the window stays open.
+        If Not IsNumeric(txtKmStart.Text) Or Not IsNumeric(txtKmEnde.Text) Then Exit Sub
         'Änderungen werden gespeichert
         With TabelleFahrtenbuch.Rows(SelFahrtenbuchZeile)
             'Datum
@@ -78,9 +80,7 @@ Public Class frmFahrtenbuchAendern
             'Km
             .Item(2) = txtKmStart.Text
             .Item(3) = txtKmEnde.Text
-            ' The distance is end minus start, e.g. 12730 - 12500 gives "230". CInt raises an
-            ' exception on empty or non-numeric text. Items 0 to 3 are then already written and
-            ' the form stays open.
+            ' The distance is end minus start, e.g. 12730 - 12500 gives "230".
             .Item(4) = CStr(CInt(txtKmEnde.Text) - CInt(txtKmStart.Text))
 
             'Weiteres
@@ -172,9 +172,9 @@ Public Class frmFahrtenbuchAendern
                 ' current culture, which may read the first number as the month.
                 lokal_tagundmonat = lokal_tag & "." & lokal_monat & "." & Datum.Year
                 dtpStart.Value = DateTime.Parse(lokal_tagundmonat)
-                ' If the parsed month differs from Datum.Month, day and month are swapped and
+                ' If the parsed month differs from the stored month, day and month are swapped and
                 ' parsed again. Today is the last fallback when neither order parses.
-                If DateTime.Parse(lokal_tagundmonat).Month <> Datum.Month Then
+                If DateTime.Parse(lokal_tagundmonat).Month <> CInt(lokal_monat) Then
                     Try
                         lokal_tagundmonat = lokal_monat & "." & lokal_tag & "." & Datum.Year
                         dtpStart.Value = DateTime.Parse(lokal_tagundmonat)
@@ -226,7 +226,7 @@ Public Class frmFahrtenbuchAendern
             Try
                 lokal_tagundmonat = lokal_tag & "." & lokal_monat & "." & Datum.Year
                 dtpEnde.Value = DateTime.Parse(lokal_tagundmonat)
-                If DateTime.Parse(lokal_tagundmonat).Month <> Datum.Month Then
+                If DateTime.Parse(lokal_tagundmonat).Month <> CInt(lokal_monat) Then
                     Try
                         lokal_tagundmonat = lokal_monat & "." & lokal_tag & "." & Datum.Year
                         dtpEnde.Value = DateTime.Parse(lokal_tagundmonat)

@@ -94,6 +94,8 @@ Public Class frmOptionen
                 TempFahrzeuge(0).KmStand = txtKmStand.Text
                 TempFahrzeuge(0).Baujahr = cmbBaujahr.Text
                 TempFahrzeuge(0).ID = 1
+                ' A new vehicle never takes the ID of one removed in this dialog, whose files are deleted after OK.
+                If Not IsNothing(TempLoeschenFzgID) Then TempFahrzeuge(0).ID = Linq.Enumerable.Max(TempLoeschenFzgID) + 1
 
                 ' The default vehicle is always the first entry of the list.
                 TempOptionen.DefFzgID = TempFahrzeuge(0).ID
@@ -110,6 +112,7 @@ Public Class frmOptionen
                 TempFahrzeuge(UBound(TempFahrzeuge)).Baujahr = cmbBaujahr.Text
                 'ID einfach einfach um eins erhöhen (brauchen ID's eh nicht neu nummerieren)
                 TempFahrzeuge(UBound(TempFahrzeuge)).ID = TempFahrzeuge(UBound(TempFahrzeuge) - 1).ID + 1
+                If Not IsNothing(TempLoeschenFzgID) Then TempFahrzeuge(UBound(TempFahrzeuge)).ID = Math.Max(TempFahrzeuge(UBound(TempFahrzeuge)).ID, Linq.Enumerable.Max(TempLoeschenFzgID) + 1)
             End If
 
             'Allgemein

@@ -129,12 +129,7 @@ Public Class HauptfensterTests
         Dim f As frmHaupt = Start("Golf")
         InOptionen(f, AddressOf Dollar)
         Eintrag(f, 1, "Inspektion", "100")
-        InOptionen(f, Sub(o)
-                          o.tabOptionen.SelectedTab = o.tabWaehrung
-                          o.cmbStdWaehr.SelectedItem = "EUR"
-                          o.lstWaehrungen.SelectedIndex = 1
-                          o.cmdWaehrEntfernen.PerformClick()
-                      End Sub)
+        InOptionen(f, AddressOf OhneDollar)
         Assert.Equal("Fehler", f.lblSummeBetrag.Text)
         Rechtsklick(f.grdKosten, 0)
         Assert.Equal("Fehler", f.lblZwischenSummeBetrag.Text)

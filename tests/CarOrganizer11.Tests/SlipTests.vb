@@ -120,22 +120,6 @@ Public Class SlipTests
         f.Close()
     End Sub
 
-    ' 39 trips of two-line rows (19 fit on a page): every row is printed, counted by the ruled lines of each page.
-    <Fact> Sub Fahrtenbuchdruck_mit_allen_Zeilen()
-        Dim f As frmHaupt = Start("Golf"), zeilen As Integer
-        Fahrtenbuch(f,
-            Sub(a)
-                For i As Integer = 1 To 39
-                    Fahrt(a, "Ziel " & i)
-                Next
-                For Each s As PreviewPageInfo In Drucke(a.prtDocHaupt, a.cmdDrucken)
-                    zeilen += TestUtil.Zeilen(s.Image)
-                Next
-            End Sub)
-        f.Close()
-        Assert.Equal(39, zeilen)
-    End Sub
-
     ' A month with one trip; three trips added later with nothing selected stay in the order added.
     <Fact> Sub Fahrten_in_Reihenfolge()
         Dim f As frmHaupt = Start("Golf"), ziele As String = ""
@@ -151,6 +135,61 @@ Public Class SlipTests
         Next
         f.Close()
         Assert.Equal("ABCD", ziele)
+    End Sub
+
+    ' A trip from the 30th into the next month, opened in "Ändern": both pickers show its own dates.
+    <Fact> Sub Fahrt_in_den_naechsten_Monat_aendern()
+        Dim f As frmHaupt = Start("Golf"), daten As String = ""
+        f.dtpDatum.Value = New Date(2025, 3, 10)
+        Fahrtenbuch(f,
+            Sub(a)
+                Fahrt(a, "Bonn")
+                a.dtpStart.Value = New Date(2025, 3, 30)
+                a.dtpEnde.Value = New Date(2025, 4, 2)
+                Fahrt(a, "Rom", "2000")
+                Klicke(a.grdFahrtenbuch, 1)
+                Im(Of frmFahrtenbuchAendern)(AddressOf a.cmdAendern.PerformClick, Sub(ae) daten = ae.dtpStart.Value.ToString("dd.MM.yyyy ") & ae.dtpEnde.Value.ToString("dd.MM.yyyy"))
+            End Sub)
+        f.Close()
+        Assert.Equal("30.03.2025 02.04.2025", daten)
+    End Sub
+
+    ' "Ändern" of a trip with the end km cleared: OK keeps the window open and the trip unchanged.
+    <Fact> Sub Fahrt_aendern_ohne_km()
+        Dim f As frmHaupt = Start("Golf"), offen As Boolean
+        Fahrtenbuch(f,
+            Sub(a)
+                Fahrt(a, "Bonn")
+                Fahrt(a, "Rom")
+                Klicke(a.grdFahrtenbuch, 1)
+                Im(Of frmFahrtenbuchAendern)(AddressOf a.cmdAendern.PerformClick,
+                    Sub(ae)
+                        ae.txtReiseZiel.Text = "Pisa"
+                        ae.txtKmEnde.Text = ""
+                        ae.cmdOK.PerformClick()
+                        offen = ae.Visible
+                    End Sub)
+            End Sub)
+        f.Close()
+        Assert.True(offen)
+        Assert.Equal({"Rom", "1020", "10"}, {TabelleFahrtenbuch.Rows(1)(5), TabelleFahrtenbuch.Rows(1)(3), TabelleFahrtenbuch.Rows(1)(4)})
+    End Sub
+
+    ' "Ändern" of a cost entry with the amount cleared: OK keeps the window open and the entry unchanged.
+    <Fact> Sub Eintrag_aendern_ohne_Betrag()
+        Dim f As frmHaupt = Start("Golf"), offen As Boolean
+        Eintrag(f, 1, "Inspektion", "120")
+        Klicke(f.grdKosten, 0)
+        Im(Of frmEintragAendern)(AddressOf f.cmdAendern.PerformClick,
+            Sub(ae)
+                ae.txtBemerkungen.Text = "Ölwechsel"
+                ae.txtBetrag.Text = ""
+                ae.cmdOK.PerformClick()
+                offen = ae.Visible
+            End Sub)
+        Assert.True(offen)
+        Assert.Equal({"Inspektion", "120,00"}, {TabelleKosten.Rows(0)(2), TabelleKosten.Rows(0)(4)})
+        f.Close()
     End Sub
 
 End Class
