@@ -387,6 +387,7 @@ Partial Public Class frmAuswertung
                 SummeAusgaben(2) += JahresUebersicht(HMonat).SummeFixKosten
                 SummeAusgaben(3) += JahresUebersicht(HMonat).SummeSonstiges
             Else
+                g.Dispose() : Rahmenstift_Saeule.Dispose() : Rahmenstift_Punkte.Dispose() : Font_NL.Dispose() : Font_Norm.Dispose() : FarbePinsel.Dispose() : FarbePinsel_Gesamt.Dispose()
                 Exit Sub
             End If
         Next
