@@ -1,7 +1,7 @@
 Imports System.Drawing
 
 ' The evaluation window (jobs 17-20) and the fuel consumption rules it shows.
-Public Class AuswertungTests
+Partial Public Class AuswertungTests
 
     ' Month view: fuel figures of three fill-ups, then the overall total; the year view and printing stay off.
     <Fact> Sub Monatsauswertung()
@@ -30,32 +30,6 @@ Public Class AuswertungTests
         Assert.Equal(GrafikOptionen.Farbe_Saeule_KraftstVerbr.ToArgb(), tanken)
         Assert.Equal(GrafikOptionen.Farbe_Saeule_Service.ToArgb(), service)
         Assert.True(gesperrt)
-    End Sub
-
-    ' Year view (full version): fuel figures across two months and the overall total with monthly average.
-    <Fact> Sub Jahresauswertung()
-        Dim f As frmHaupt = Start("Golf")
-        f.dtpDatum.Value = New Date(2025, 3, 10)
-        Eintrag(f, 0, "1500", "60", "40")
-        Eintrag(f, 0, "2000", "45", "30")
-        f.dtpDatum.Value = New Date(2025, 4, 10)
-        Eintrag(f, 0, "2400", "54", "36")
-        Eintrag(f, 1, "Inspektion", "100")
-        Optionen.Vollversion = True
-        Dim kraftst, gesamt As String
-        Dim frei As Boolean
-        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
-            Sub(a)
-                frei = a.mnuJahr.Enabled And a.mnuDrucken.Enabled And a.cmdDrucken.Enabled
-                a.mnuJahr.PerformClick()
-                kraftst = Werte(a)
-                a.mnuGesamt.PerformClick()
-                gesamt = a.lblGesamtKostWert.Text & " " & a.lblKostDurchSchnWert.Text
-            End Sub)
-        f.Close()
-        Assert.True(frei)
-        Assert.Equal("159,00 1,50 7,50 9,00 6,00", kraftst)
-        Assert.Equal("259,00 129,50", gesamt)
     End Sub
 
     ' Chart options: OK writes colours and "show values" and the chart is redrawn with them; Cancel discards.
@@ -99,20 +73,6 @@ Public Class AuswertungTests
         Assert.Equal(Color.Azure.ToArgb(), GrafikOptionen.Farbe_Hintergrund.ToArgb())
         Assert.Equal(Color.Magenta.ToArgb(), GrafikOptionen.Farbe_Saeule_Service.ToArgb())
         Assert.False(GrafikOptionen.Check_WerteAnzeigen)
-    End Sub
-
-    ' Printing the month (full version) after the print dialog: the overview page, then the cost list.
-    <Fact> Sub Drucken()
-        Dim f As frmHaupt = Start("Golf")
-        f.dtpDatum.Value = New Date(2025, 3, 10)
-        Eintrag(f, 0, "1500", "60", "40")
-        Eintrag(f, 0, "2000", "48", "30")
-        Eintrag(f, 1, "Inspektion", "100")
-        Optionen.Vollversion = True
-        Dim seiten As Integer
-        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick, Sub(a) seiten = Drucke(a.prtDocAusw, a.cmdDrucken).Length)
-        f.Close()
-        Assert.Equal(2, seiten)
     End Sub
 
     ' Month rule: first fill-up from the previous month's last km, a row without litres adds to the costs only, a cost of -1 gives -1.

@@ -2,7 +2,7 @@ Imports System.Data
 Imports System.Drawing
 Imports System.Drawing.Printing
 
-Public Class SlipTests
+Partial Public Class SlipTests
 
     ' Default currency USD (factor 0.8), 100 EUR fuel and 100 EUR service: the month pie on screen shows two halves.
     <Fact> Sub Kuchen_in_anderer_Waehrung()
@@ -16,39 +16,6 @@ Public Class SlipTests
                 a.mnuGesamt.PerformClick()
                 ' The pie's centre is at (40, 50) of 135 x 100 units, radius 30.
                 Halbe(Grafik(a), 40 * a.picGrafik.Width / 135, 50 * a.picGrafik.Height / 100, 30 * a.picGrafik.Width / 135)
-            End Sub)
-        f.Close()
-    End Sub
-
-    ' Fuel view, then overall view, then fuel view again: the cost-per-litre row is shown again.
-    <Fact> Sub Kosten_pro_Liter_nach_Gesamtuebersicht()
-        Dim f As frmHaupt = Start("Golf")
-        Eintrag(f, 0, "1500", "60", "40")
-        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
-            Sub(a)
-                a.mnuGesamt.PerformClick()
-                a.mnuKraftstVerbr.PerformClick()
-                Assert.True(a.lblKostDurchSchn.Visible And a.lblKostDurchSchnWert.Visible And a.lblKostDurchSchnWaehr.Visible)
-                Assert.Equal("1,50", a.lblKostDurchSchnWert.Text)
-            End Sub)
-        f.Close()
-    End Sub
-
-    ' Prints the yearly overview twice from one evaluation window: both jobs end after the same two pages.
-    <Fact> Sub Zweiter_Jahresdruck_endet()
-        Dim f As frmHaupt = Start("Golf")
-        Eintrag(f, 0, "1500", "60", "40")
-        Optionen.Vollversion = True
-        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
-            Sub(a)
-                a.mnuJahr.PerformClick()
-                Dim n As Integer
-                AddHandler a.prtDocAusw.PrintPage, Sub(s, e)
-                                                       n += 1
-                                                       If n > 20 Then e.HasMorePages = False
-                                                   End Sub
-                Assert.Equal(2, Drucke(a.prtDocAusw, a.cmdDrucken).Length)
-                Assert.Equal(2, Drucke(a.prtDocAusw, a.cmdDrucken).Length)
             End Sub)
         f.Close()
     End Sub
@@ -69,23 +36,6 @@ Public Class SlipTests
                 Assert.InRange(Dunkel(seite, CInt(p.Margins.Left + 0.63 * w), y - 3, CInt(p.Margins.Left + 0.9 * w), y + 3), 10, 100000)
             End Sub)
         f.Close()
-    End Sub
-
-    ' A month with one trip; three trips added later with nothing selected stay in the order added.
-    <Fact> Sub Fahrten_in_Reihenfolge()
-        Dim f As frmHaupt = Start("Golf"), ziele As String = ""
-        Fahrtenbuch(f, Sub(a) Fahrt(a, "A"))
-        Fahrtenbuch(f,
-            Sub(a)
-                For Each z As String In {"B", "C", "D"}
-                    Fahrt(a, z)
-                Next
-            End Sub)
-        For Each r As DataRow In TabelleFahrtenbuch.Rows
-            ziele &= r(5)
-        Next
-        f.Close()
-        Assert.Equal("ABCD", ziele)
     End Sub
 
     ' A month and a year whose costs add up to 0: the overall charts on screen and the printed month overview draw no pie.

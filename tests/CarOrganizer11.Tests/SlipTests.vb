@@ -1,7 +1,7 @@
 Imports System.Drawing
 Imports System.Drawing.Printing
 
-Public Class SlipTests
+Partial Public Class SlipTests
 
     ' Default currency USD (factor 0.8), 100 EUR fuel and 100 EUR service: month and year pies, on screen and printed, show two halves.
     <Fact> Sub Kuchen_in_anderer_Waehrung()
@@ -40,39 +40,6 @@ Public Class SlipTests
                 a.mnuJahr.PerformClick()
                 Assert.Equal("250,00", a.lblGesamtKostWert.Text)
                 Assert.Equal("250,00", a.lblKostDurchSchnWert.Text)
-            End Sub)
-        f.Close()
-    End Sub
-
-    ' Fuel view, then overall view, then fuel view again: the cost-per-litre row is shown again.
-    <Fact> Sub Kosten_pro_Liter_nach_Gesamtuebersicht()
-        Dim f As frmHaupt = Start("Golf")
-        Eintrag(f, 0, "1500", "60", "40")
-        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
-            Sub(a)
-                a.mnuGesamt.PerformClick()
-                a.mnuKraftstVerbr.PerformClick()
-                Assert.True(a.lblKostDurchSchn.Visible And a.lblKostDurchSchnWert.Visible And a.lblKostDurchSchnWaehr.Visible)
-                Assert.Equal("1,50", a.lblKostDurchSchnWert.Text)
-            End Sub)
-        f.Close()
-    End Sub
-
-    ' Prints the yearly overview twice from one evaluation window: both jobs end after the same two pages.
-    <Fact> Sub Zweiter_Jahresdruck_endet()
-        Dim f As frmHaupt = Start("Golf")
-        Eintrag(f, 0, "1500", "60", "40")
-        Optionen.Vollversion = True
-        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
-            Sub(a)
-                a.mnuJahr.PerformClick()
-                Dim n As Integer
-                AddHandler a.prtDocAusw.PrintPage, Sub(s, e)
-                                                       n += 1
-                                                       If n > 20 Then e.HasMorePages = False
-                                                   End Sub
-                Assert.Equal(2, Drucke(a.prtDocAusw, a.cmdDrucken).Length)
-                Assert.Equal(2, Drucke(a.prtDocAusw, a.cmdDrucken).Length)
             End Sub)
         f.Close()
     End Sub
@@ -118,23 +85,6 @@ Public Class SlipTests
                 Assert.Equal(Color.White.ToArgb(), b.GetPixel(CInt(20 * sx), CInt(40 * sy)).ToArgb())
             End Sub)
         f.Close()
-    End Sub
-
-    ' A month with one trip; three trips added later with nothing selected stay in the order added.
-    <Fact> Sub Fahrten_in_Reihenfolge()
-        Dim f As frmHaupt = Start("Golf"), ziele As String = ""
-        Fahrtenbuch(f, Sub(a) Fahrt(a, "A"))
-        Fahrtenbuch(f,
-            Sub(a)
-                For Each z As String In {"B", "C", "D"}
-                    Fahrt(a, z)
-                Next
-            End Sub)
-        For Each r As DataRow In TabelleFahrtenbuch.Rows
-            ziele &= r(5)
-        Next
-        f.Close()
-        Assert.Equal("ABCD", ziele)
     End Sub
 
     ' A trip from the 30th into the next month, opened in "Ändern": both pickers show its own dates.

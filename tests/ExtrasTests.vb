@@ -1,6 +1,7 @@
 Imports System.IO
 
-Public Class ExtrasTests
+' The tests of ExtrasTests that are the same in both parts.
+Partial Public Class ExtrasTests
 
     ' "Vollversion anmelden / kaufen": an empty code does nothing, "123" is refused with a message; the dialog stays open, the full version off.
     <Fact> Sub Falscher_Code_wird_abgewiesen()

@@ -1,9 +1,59 @@
 Imports System.Drawing
 Imports System.Drawing.Printing
 
-' Slips mended alike in both parts: printing the driver's log and the evaluation (jobs 16 and 20), and the
-' evaluation's cost line (job 17).
-Public Class GemeinsameTests
+' The tests of SlipTests that are the same in both parts, among them the slips mended alike in both: printing the
+' driver's log and the evaluation (jobs 16 and 20) and the evaluation's cost line (job 17).
+Partial Public Class SlipTests
+
+    ' Fuel view, then overall view, then fuel view again: the cost-per-litre row is shown again.
+    <Fact> Sub Kosten_pro_Liter_nach_Gesamtuebersicht()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 0, "1500", "60", "40")
+        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
+            Sub(a)
+                a.mnuGesamt.PerformClick()
+                a.mnuKraftstVerbr.PerformClick()
+                Assert.True(a.lblKostDurchSchn.Visible And a.lblKostDurchSchnWert.Visible And a.lblKostDurchSchnWaehr.Visible)
+                Assert.Equal("1,50", a.lblKostDurchSchnWert.Text)
+            End Sub)
+        f.Close()
+    End Sub
+
+    ' Prints the yearly overview twice from one evaluation window: both jobs end after the same two pages.
+    <Fact> Sub Zweiter_Jahresdruck_endet()
+        Dim f As frmHaupt = Start("Golf")
+        Eintrag(f, 0, "1500", "60", "40")
+        Optionen.Vollversion = True
+        Im(Of frmAuswertung)(AddressOf f.mnuAuswertung.PerformClick,
+            Sub(a)
+                a.mnuJahr.PerformClick()
+                Dim n As Integer
+                AddHandler a.prtDocAusw.PrintPage, Sub(s, e)
+                                                       n += 1
+                                                       If n > 20 Then e.HasMorePages = False
+                                                   End Sub
+                Assert.Equal(2, Drucke(a.prtDocAusw, a.cmdDrucken).Length)
+                Assert.Equal(2, Drucke(a.prtDocAusw, a.cmdDrucken).Length)
+            End Sub)
+        f.Close()
+    End Sub
+
+    ' A month with one trip; three trips added later with nothing selected stay in the order added.
+    <Fact> Sub Fahrten_in_Reihenfolge()
+        Dim f As frmHaupt = Start("Golf"), ziele As String = ""
+        Fahrtenbuch(f, Sub(a) Fahrt(a, "A"))
+        Fahrtenbuch(f,
+            Sub(a)
+                For Each z As String In {"B", "C", "D"}
+                    Fahrt(a, z)
+                Next
+            End Sub)
+        For Each r As DataRow In TabelleFahrtenbuch.Rows
+            ziele &= r(5)
+        Next
+        f.Close()
+        Assert.Equal("ABCD", ziele)
+    End Sub
 
     ' 39 trips of two-line rows (19 fit on an upright page), printed upright and in landscape: every row is printed
     ' on the page, counted by the ruled lines of each page (less title and header lines).
