@@ -702,9 +702,9 @@ Module mdlDateiInOut
                     If D_Stream.ReadLine = "$" Then
                         TabellenZeile = TabelleKosten.NewRow
 
-                        TabellenZeile.Item(0) = CType(D_Stream.ReadLine, String)
+                        TabellenZeile.Item(0) = D_Stream.ReadLine
                         TabellenZeile.Item(1) = CType(D_Stream.ReadLine, Date)
-                        TabellenZeile.Item(2) = CType(D_Stream.ReadLine, String)
+                        TabellenZeile.Item(2) = D_Stream.ReadLine
                         'Hier wird die Bemerkunge zusammengesetzt
                         StdEinst = D_Stream.ReadLine
                         ' Write_Kosten writes "#" right after Bemerkungen_1, so normally this loop
@@ -717,7 +717,7 @@ Module mdlDateiInOut
                         TabellenZeile.Item(3) = D_Stream.ReadLine
                         ' Betrag is shown with two decimals, e.g. "12.5" becomes "12.50", using
                         ' the decimal separator of the current culture.
-                        TabellenZeile.Item(4) = CType(Format(CSng(D_Stream.ReadLine), "0.00"), String)
+                        TabellenZeile.Item(4) = Format(CSng(D_Stream.ReadLine), "0.00")
                         TabellenZeile.Item(5) = D_Stream.ReadLine
 
                         TabelleKosten.Rows.Add(TabellenZeile)
@@ -774,9 +774,9 @@ Module mdlDateiInOut
                     If D_Stream.ReadLine = "$" Then
                         TabellenZeile = TempTabelle.NewRow
 
-                        TabellenZeile.Item(0) = CType(D_Stream.ReadLine, String)
+                        TabellenZeile.Item(0) = D_Stream.ReadLine
                         TabellenZeile.Item(1) = CType(D_Stream.ReadLine, Date)
-                        TabellenZeile.Item(2) = CType(D_Stream.ReadLine, String)
+                        TabellenZeile.Item(2) = D_Stream.ReadLine
                         'Hier wird die Bemerkunge zusammengesetzt
                         StdEinst = D_Stream.ReadLine
                         Do Until StdEinst = "#"
@@ -784,7 +784,7 @@ Module mdlDateiInOut
                             StdEinst = D_Stream.ReadLine
                         Loop
                         TabellenZeile.Item(3) = D_Stream.ReadLine
-                        TabellenZeile.Item(4) = CType(Format(CSng(D_Stream.ReadLine), "0.00"), String)
+                        TabellenZeile.Item(4) = Format(CSng(D_Stream.ReadLine), "0.00")
                         TabellenZeile.Item(5) = D_Stream.ReadLine
 
                         TempTabelle.Rows.Add(TabellenZeile)
@@ -1046,14 +1046,14 @@ Module mdlDateiInOut
                 Else
                     TabellenZeile = TabelleFahrtenbuch.NewRow
 
-                    TabellenZeile.Item(0) = CType(_Lesen, String)
-                    TabellenZeile.Item(1) = CType(D_Stream.ReadLine, String)
-                    TabellenZeile.Item(2) = CType(D_Stream.ReadLine, String)
-                    TabellenZeile.Item(3) = CType(D_Stream.ReadLine, String)
-                    TabellenZeile.Item(4) = CType(D_Stream.ReadLine, String)
-                    TabellenZeile.Item(5) = CType(D_Stream.ReadLine, String)
-                    TabellenZeile.Item(6) = CType(D_Stream.ReadLine, String)
-                    TabellenZeile.Item(7) = CType(D_Stream.ReadLine, String)
+                    TabellenZeile.Item(0) = _Lesen
+                    TabellenZeile.Item(1) = D_Stream.ReadLine
+                    TabellenZeile.Item(2) = D_Stream.ReadLine
+                    TabellenZeile.Item(3) = D_Stream.ReadLine
+                    TabellenZeile.Item(4) = D_Stream.ReadLine
+                    TabellenZeile.Item(5) = D_Stream.ReadLine
+                    TabellenZeile.Item(6) = D_Stream.ReadLine
+                    TabellenZeile.Item(7) = D_Stream.ReadLine
 
                     TabelleFahrtenbuch.Rows.Add(TabellenZeile)
                 End If
