@@ -393,7 +393,7 @@ Module mdlBerechnungen
     ''' </summary>
     Public Sub Uebersichten_Aktualisieren()
 
-        Dim DarfCSingle_Var_Verwenden_GCKKK As Single 'Hilfsvariable für Konvertierung
+        Dim Faktor As Single 'Hilfsvariable für Konvertierung
         Dim k As Integer
         Dim j As Integer
         Dim Kosten_Tanken As Single = CSng(0)
@@ -489,12 +489,12 @@ Module mdlBerechnungen
 
                         ' The factor is reset per row so a currency found for an earlier row is
                         ' not reused.
-                        DarfCSingle_Var_Verwenden_GCKKK = CSng(0)
+                        Faktor = CSng(0)
 
                         For k = 0 To UBound(Waehrung, 1)
 
                             If Waehrung(k).Name = TabelleKosten.Rows(j).Item(5) Then
-                                DarfCSingle_Var_Verwenden_GCKKK = Waehrung(k).Faktor
+                                Faktor = Waehrung(k).Faktor
                                 Exit For
                             End If
                         Next k
@@ -502,10 +502,10 @@ Module mdlBerechnungen
                         ' An unknown currency is stored as -1. Otherwise the cost keeps only the
                         ' entry's own factor, and the division by the default factor happens in
                         ' the Kraftstoff routines.
-                        If DarfCSingle_Var_Verwenden_GCKKK = 0 Then
+                        If Faktor = 0 Then
                             MonatVerbr(UBound(MonatVerbr, 1)).Kosten = CSng(-1)
                         Else
-                            MonatVerbr(UBound(MonatVerbr, 1)).Kosten = CSng(TabelleKosten.Rows(j).Item(4) * DarfCSingle_Var_Verwenden_GCKKK)
+                            MonatVerbr(UBound(MonatVerbr, 1)).Kosten = CSng(TabelleKosten.Rows(j).Item(4) * Faktor)
                         End If
 
                     Else
@@ -526,20 +526,20 @@ Module mdlBerechnungen
                             MonatVerbr(UBound(MonatVerbr, 1)).Liter = CSng(0)
                         End If
 
-                        DarfCSingle_Var_Verwenden_GCKKK = CSng(0)
+                        Faktor = CSng(0)
 
                         For k = 0 To UBound(Waehrung, 1)
 
                             If Waehrung(k).Name = TabelleKosten.Rows(j).Item(5) Then
-                                DarfCSingle_Var_Verwenden_GCKKK = Waehrung(k).Faktor
+                                Faktor = Waehrung(k).Faktor
                                 Exit For
                             End If
                         Next k
 
-                        If DarfCSingle_Var_Verwenden_GCKKK = 0 Then
+                        If Faktor = 0 Then
                             MonatVerbr(UBound(MonatVerbr, 1)).Kosten = CSng(-1)
                         Else
-                            MonatVerbr(UBound(MonatVerbr, 1)).Kosten = CSng(TabelleKosten.Rows(j).Item(4) * DarfCSingle_Var_Verwenden_GCKKK)
+                            MonatVerbr(UBound(MonatVerbr, 1)).Kosten = CSng(TabelleKosten.Rows(j).Item(4) * Faktor)
                         End If
 
                     End If
