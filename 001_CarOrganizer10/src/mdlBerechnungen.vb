@@ -66,10 +66,10 @@ Module mdlBerechnungen
 
     Public Sub Kraftstoffmonatsverbrauch(ByVal Daten() As Vebrauch, ByRef Kosten As Single, ByRef KostProLit As Single, ByRef DurchSchnVerbr As Single, ByRef MaxVerbr As Single, ByRef MinVerbr As Single)
         Dim m As Integer
-        Dim RadLiterKosten As Single = 0.0F
-        Dim dSumLitGt0 As Single = 0.0F
-        Dim dVerbrSumme As Single = 0.0F
-        Dim dVerbrecnung() As Single
+        Dim tmpKosten As Single = 0.0F
+        Dim tmpLite As Single = 0.0F
+        Dim Summe As Single = 0.0F
+        Dim VerbrAlle() As Single
 
         If Not IsNothing(Daten) Then
             'Kosten berechnen
@@ -81,8 +81,8 @@ Module mdlBerechnungen
                     ' KostProLit must not come in as -1, as it is compared to -1 below.
                     Kosten = Kosten + Daten(m).Kosten
                     If Daten(m).Liter > 0.0F Then
-                        RadLiterKosten = RadLiterKosten + Daten(m).Kosten
-                        dSumLitGt0 = dSumLitGt0 + Daten(m).Liter
+                        tmpKosten = tmpKosten + Daten(m).Kosten
+                        tmpLite = tmpLite + Daten(m).Liter
                     End If
                 Else
                     Kosten = -1
@@ -95,11 +95,11 @@ Module mdlBerechnungen
                 ' Row costs were stored as amount times their currency factor, so dividing by the
                 ' default currency factor yields the default currency.
                 Kosten = Kosten / Optionen.StdWaehrung.Faktor
-                If dSumLitGt0 > 0.0F Then
+                If tmpLite > 0.0F Then
                     ' Only rows with litres count for the price per litre. For example, 50 for 40
                     ' litres and 30 for 0 litres give Kosten 80 but 50 / 40 = 1.25 per litre, both
                     ' then divided by the default currency factor.
-                    KostProLit = (RadLiterKosten / dSumLitGt0) / Optionen.StdWaehrung.Faktor
+                    KostProLit = (tmpKosten / tmpLite) / Optionen.StdWaehrung.Faktor
                 Else
                     KostProLit = 0.0F
                 End If
@@ -117,8 +117,8 @@ Module mdlBerechnungen
                     If Daten(0).KmStand > 0 And Daten(0).Liter > 0 And JahrVerbr(Datum.Month - 2).KmStand(UBound(JahrVerbr(Datum.Month - 2).KmStand)) > 0 And Daten(0).KmStand > JahrVerbr(Datum.Month - 2).KmStand(UBound(JahrVerbr(Datum.Month - 2).KmStand)) Then
 
                         'Monatsverbrauch Kraftstoff(Liter/100 Km) = Tankinhalt Liter / gefahrene Km seit letzten Tanken * 100
-                        ReDim dVerbrecnung(0)
-                        dVerbrecnung(0) = Daten(0).Liter / (Daten(0).KmStand - JahrVerbr(Datum.Month - 2).KmStand(UBound(JahrVerbr(Datum.Month - 2).KmStand))) * 100
+                        ReDim VerbrAlle(0)
+                        VerbrAlle(0) = Daten(0).Liter / (Daten(0).KmStand - JahrVerbr(Datum.Month - 2).KmStand(UBound(JahrVerbr(Datum.Month - 2).KmStand))) * 100
                     End If
                 End If
             End If
@@ -130,12 +130,12 @@ Module mdlBerechnungen
                     ' skipped so no distance is zero or negative.
                     If Daten(m).KmStand > 0 And Daten(m).Liter > 0 And Daten(m - 1).KmStand > 0 And Daten(m).KmStand > Daten(m - 1).KmStand Then
                         If Daten(m).KmStand > Daten(m - 1).KmStand Then
-                            If IsNothing(dVerbrecnung) Then
-                                ReDim dVerbrecnung(0)
-                                dVerbrecnung(0) = Daten(m).Liter / (Daten(m).KmStand - Daten(m - 1).KmStand) * 100
+                            If IsNothing(VerbrAlle) Then
+                                ReDim VerbrAlle(0)
+                                VerbrAlle(0) = Daten(m).Liter / (Daten(m).KmStand - Daten(m - 1).KmStand) * 100
                             Else
-                                ReDim Preserve dVerbrecnung(UBound(dVerbrecnung) + 1)
-                                dVerbrecnung(UBound(dVerbrecnung)) = Daten(m).Liter / (Daten(m).KmStand - Daten(m - 1).KmStand) * 100
+                                ReDim Preserve VerbrAlle(UBound(VerbrAlle) + 1)
+                                VerbrAlle(UBound(VerbrAlle)) = Daten(m).Liter / (Daten(m).KmStand - Daten(m - 1).KmStand) * 100
                             End If
                         End If
                     End If
@@ -143,21 +143,21 @@ Module mdlBerechnungen
             End If
 
             'Hoechst-, Tiefst-, Durchschnittsverbrauch Kraftstoff(Liter/100 Km):
-            If Not IsNothing(dVerbrecnung) Then
-                MaxVerbr = dVerbrecnung(0)
-                MinVerbr = dVerbrecnung(0)
-                For m = 0 To UBound(dVerbrecnung)
+            If Not IsNothing(VerbrAlle) Then
+                MaxVerbr = VerbrAlle(0)
+                MinVerbr = VerbrAlle(0)
+                For m = 0 To UBound(VerbrAlle)
                     ' Max and Min both start at the first value, so a value can only be a new
                     ' maximum or a new minimum and ElseIf is enough.
-                    If dVerbrecnung(m) >= MaxVerbr Then
-                        MaxVerbr = dVerbrecnung(m)
-                    ElseIf dVerbrecnung(m) <= MinVerbr Then
-                        MinVerbr = dVerbrecnung(m)
+                    If VerbrAlle(m) >= MaxVerbr Then
+                        MaxVerbr = VerbrAlle(m)
+                    ElseIf VerbrAlle(m) <= MinVerbr Then
+                        MinVerbr = VerbrAlle(m)
                     End If
-                    dVerbrSumme = dVerbrSumme + dVerbrecnung(m)
+                    Summe = Summe + VerbrAlle(m)
                 Next
                 ' For example, values of 6 and 8 litres per 100 km average to 14 / 2 = 7.
-                DurchSchnVerbr = dVerbrSumme / (UBound(dVerbrecnung) + 1)
+                DurchSchnVerbr = Summe / (UBound(VerbrAlle) + 1)
             Else
                 ' With no consumption values the average is 0, while MaxVerbr and MinVerbr keep
                 ' whatever was passed in.
@@ -168,10 +168,10 @@ Module mdlBerechnungen
 
     Public Sub Kraftstoffjahresverbrauch(ByVal Daten() As JahresVebrauch, ByRef Kosten As Single, ByRef KostProLit As Single, ByRef DurchSchnVerbr As Single, ByRef MaxVerbr As Single, ByRef MinVerbr As Single)
         Dim m As Integer, j As Integer
-        Dim RadLiterKosten As Single = 0.0F
-        Dim dSumLitGt0 As Single = 0.0F
-        Dim dVerbrSumme As Single = 0.0F
-        Dim dVerbrecnung() As Single
+        Dim tmpKosten As Single = 0.0F
+        Dim tmpLite As Single = 0.0F
+        Dim Summe As Single = 0.0F
+        Dim VerbrAlle() As Single
 
         'Kosten berechnen
         For m = 0 To 11
@@ -182,8 +182,8 @@ Module mdlBerechnungen
                         ' values passed in.
                         Kosten = Kosten + Daten(m).Kosten(j)
                         If Daten(m).Liter(j) > 0.0F Then
-                            RadLiterKosten = RadLiterKosten + Daten(m).Kosten(j)
-                            dSumLitGt0 = dSumLitGt0 + Daten(m).Liter(j)
+                            tmpKosten = tmpKosten + Daten(m).Kosten(j)
+                            tmpLite = tmpLite + Daten(m).Liter(j)
                         End If
                     Else
                         Kosten = -1
@@ -201,8 +201,8 @@ Module mdlBerechnungen
 
         If Kosten > -1 And KostProLit > -1 Then
             Kosten = Kosten / Optionen.StdWaehrung.Faktor
-            If dSumLitGt0 > 0.0F Then
-                KostProLit = (RadLiterKosten / dSumLitGt0) / Optionen.StdWaehrung.Faktor
+            If tmpLite > 0.0F Then
+                KostProLit = (tmpKosten / tmpLite) / Optionen.StdWaehrung.Faktor
             Else
                 KostProLit = 0.0F
             End If
@@ -220,12 +220,12 @@ Module mdlBerechnungen
                                 ' entries, so this month's first fill-up gets no value.
                                 If Daten(m).KmStand(j) > 0 And Daten(m).Liter(j) > 0 And Daten(m - 1).KmStand(UBound(Daten(m - 1).KmStand)) > 0 And Daten(m).KmStand(j) > Daten(m - 1).KmStand(UBound(Daten(m - 1).KmStand)) Then
                                     'Monatsverbrauch Kraftstoff(Liter/100 Km) = Tankinhalt Liter / gefahrene Km seit letzten Tanken * 100
-                                    If IsNothing(dVerbrecnung) Then
-                                        ReDim dVerbrecnung(0)
-                                        dVerbrecnung(0) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m - 1).KmStand(UBound(Daten(m - 1).KmStand))) * 100
+                                    If IsNothing(VerbrAlle) Then
+                                        ReDim VerbrAlle(0)
+                                        VerbrAlle(0) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m - 1).KmStand(UBound(Daten(m - 1).KmStand))) * 100
                                     Else
-                                        ReDim Preserve dVerbrecnung(UBound(dVerbrecnung) + 1)
-                                        dVerbrecnung(UBound(dVerbrecnung)) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m - 1).KmStand(UBound(Daten(m - 1).KmStand))) * 100
+                                        ReDim Preserve VerbrAlle(UBound(VerbrAlle) + 1)
+                                        VerbrAlle(UBound(VerbrAlle)) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m - 1).KmStand(UBound(Daten(m - 1).KmStand))) * 100
                                     End If
                                 End If
                             End If
@@ -233,12 +233,12 @@ Module mdlBerechnungen
                     Else
                         ' ->  alle folgenden Einträge:
                         If Daten(m).KmStand(j) > 0 And Daten(m).Liter(j) > 0 And Daten(m).KmStand(j - 1) > 0 And Daten(m).KmStand(j) > Daten(m).KmStand(j - 1) Then
-                            If IsNothing(dVerbrecnung) Then
-                                ReDim dVerbrecnung(0)
-                                dVerbrecnung(0) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m).KmStand(j - 1)) * 100
+                            If IsNothing(VerbrAlle) Then
+                                ReDim VerbrAlle(0)
+                                VerbrAlle(0) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m).KmStand(j - 1)) * 100
                             Else
-                                ReDim Preserve dVerbrecnung(UBound(dVerbrecnung) + 1)
-                                dVerbrecnung(UBound(dVerbrecnung)) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m).KmStand(j - 1)) * 100
+                                ReDim Preserve VerbrAlle(UBound(VerbrAlle) + 1)
+                                VerbrAlle(UBound(VerbrAlle)) = Daten(m).Liter(j) / (Daten(m).KmStand(j) - Daten(m).KmStand(j - 1)) * 100
                             End If
                         End If
                     End If
@@ -247,18 +247,18 @@ Module mdlBerechnungen
         Next
 
         'Hoechst-, Tiefst- und Durchschnittsverbrauch Kraftstoff(Liter/100 Km):
-        If Not IsNothing(dVerbrecnung) Then
-            MaxVerbr = dVerbrecnung(0)
-            MinVerbr = dVerbrecnung(0)
-            For m = 0 To UBound(dVerbrecnung)
-                If dVerbrecnung(m) >= MaxVerbr Then
-                    MaxVerbr = dVerbrecnung(m)
-                ElseIf dVerbrecnung(m) <= MinVerbr Then
-                    MinVerbr = dVerbrecnung(m)
+        If Not IsNothing(VerbrAlle) Then
+            MaxVerbr = VerbrAlle(0)
+            MinVerbr = VerbrAlle(0)
+            For m = 0 To UBound(VerbrAlle)
+                If VerbrAlle(m) >= MaxVerbr Then
+                    MaxVerbr = VerbrAlle(m)
+                ElseIf VerbrAlle(m) <= MinVerbr Then
+                    MinVerbr = VerbrAlle(m)
                 End If
-                dVerbrSumme = dVerbrSumme + dVerbrecnung(m)
+                Summe = Summe + VerbrAlle(m)
             Next
-            DurchSchnVerbr = dVerbrSumme / (UBound(dVerbrecnung) + 1)
+            DurchSchnVerbr = Summe / (UBound(VerbrAlle) + 1)
         Else
             DurchSchnVerbr = 0
         End If
