@@ -639,18 +639,18 @@ Module mdlDateiInOut
         Dim myStreamWriter As New StreamWriter(myFileStream)
 
         'Info in Datei schreiben
-        Dim Ueberpruefung As Single
+        Dim Summe As Single
 
         ' The file holds twelve blocks of four lines: fuel, service, fixed costs, miscellaneous.
         ' Block i belongs to JahresUebersicht(i).
         For i = 0 To 11
-            Ueberpruefung = Ueberpruefung + JahresUebersicht(i).SummeTanken + JahresUebersicht(i).SummeService + _
+            Summe = Summe + JahresUebersicht(i).SummeTanken + JahresUebersicht(i).SummeService + _
                 JahresUebersicht(i).SummeFixKosten + JahresUebersicht(i).SummeSonstiges
         Next
 
         ' When every sum of the year is zero, the file is truncated and left empty instead of
         ' holding 48 zero lines. Del_LeereDateien removes it later.
-        If Ueberpruefung = 0 Then
+        If Summe = 0 Then
 
             myStreamWriter.Close()
 
@@ -771,7 +771,7 @@ Module mdlDateiInOut
     Public Sub Write_Jahresverbrauch()
 
         Dim i, a, b As Integer
-        Dim Ueberpruefung As Boolean = True
+        Dim Leer As Boolean = True
         Dim Dateipfad As String = "Source\Costs\" & CStr(Optionen.DefFzgID) & "_JahresVerbrauch_" & CStr(Datum.Year) & ".km"
 
         'Datei + Stream öffnen
@@ -780,14 +780,14 @@ Module mdlDateiInOut
 
         For i = 0 To 11
             If Not (IsNothing(JahrVerbr(i).Datum)) Then
-                Ueberpruefung = False
+                Leer = False
                 Exit For
             End If
         Next
 
         ' When no month holds data, FileMode.Create has already emptied the file and it stays
         ' empty. Del_LeereDateien removes such files later.
-        If Ueberpruefung Then
+        If Leer Then
 
             myStreamWriter.Close()
 
