@@ -1173,13 +1173,13 @@ Module mdlDateiInOut
 
             'Erste Datei
             'Extrahieren der FahrzeugID
-            Dim Temp As String = ""
+            Dim FzgID As String = ""
             i = 1
             Do
                 If Mid(DateiBezeichnung, i, 1) = "_" Then
                     Exit Do
                 Else
-                    Temp = Temp & Mid(DateiBezeichnung, i, 1)
+                    FzgID = FzgID & Mid(DateiBezeichnung, i, 1)
                 End If
                 i = i + 1
             Loop
@@ -1187,7 +1187,7 @@ Module mdlDateiInOut
             For x = 0 To (UBound(LoeschenFzgID))
                 ' The ID text is compared as a number, so a name starting "012_" also matches ID
                 ' 12.
-                If CDbl(Temp) = LoeschenFzgID(x) Then
+                If CDbl(FzgID) = LoeschenFzgID(x) Then
                     Kill("Source\" & OrdnerName & "\" & DateiBezeichnung)
                 End If
             Next
@@ -1204,19 +1204,19 @@ Module mdlDateiInOut
 
                 'Extrahieren der FahrzeugID
                 i = 1
-                Temp = ""
+                FzgID = ""
                 Do
                     If Mid(DateiBezeichnung, i, 1) = "_" Then
                         Exit Do
                     Else
-                        Temp = Temp & Mid(DateiBezeichnung, i, 1)
+                        FzgID = FzgID & Mid(DateiBezeichnung, i, 1)
                     End If
                     i = i + 1
                 Loop
 
                 'Vergleiche & ggf löschen
                 For x = 0 To (UBound(LoeschenFzgID))
-                    If CDbl(Temp) = LoeschenFzgID(x) Then
+                    If CDbl(FzgID) = LoeschenFzgID(x) Then
                         Kill("Source\" & OrdnerName & "\" & DateiBezeichnung)
                     End If
                 Next
