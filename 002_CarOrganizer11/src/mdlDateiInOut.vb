@@ -461,7 +461,7 @@ Module mdlDateiInOut
     Public Sub Del_AlteDaten(ByVal OrdnerName As String)
         Dim _File, _Filepfad As String
         Dim StringPos, Zaehler As Integer
-        Dim SearchResult As String
+        Dim FzgID As String
         'Wird aufgerufen z.B. vom Button Löschen im Fahrzeugdialog. Es wird Das Fahrzeug 
         'mit der ID LoeschenFzgID() aus dem Ordner Costs/DriverLog gelöscht
 
@@ -472,7 +472,7 @@ Module mdlDateiInOut
             If _File = "" Then
                 Exit Sub
             End If
-            SearchResult = ""
+            FzgID = ""
             ' The vehicle ID is the file name up to the first "_", e.g. "3_Kosten_..." gives "3".
             ' Every .km file here must start with a numeric ID and "_" because CDbl is applied to
             ' that prefix. "-1_..." files, written while no vehicle is selected, give -1.
@@ -481,14 +481,14 @@ Module mdlDateiInOut
                 If Mid(_File, StringPos, 1) = "_" Then
                     Exit Do
                 Else
-                    SearchResult = SearchResult & Mid(_File, StringPos, 1)
+                    FzgID = FzgID & Mid(_File, StringPos, 1)
                 End If
                 StringPos = StringPos + 1
             Loop
             ' A file is deleted when its prefix matches any ID in LoeschenFzgID. This removes
             ' every month and year of that vehicle in the folder.
             For Zaehler = 0 To UBound(LoeschenFzgID)
-                If CDbl(SearchResult) = LoeschenFzgID(Zaehler) Then
+                If CDbl(FzgID) = LoeschenFzgID(Zaehler) Then
                     _Filepfad = HomePfad & "\" & OrdnerName & "\" & _File
                     Kill(_Filepfad)
                 End If
@@ -499,17 +499,17 @@ Module mdlDateiInOut
                     Exit Do
                 End If
                 StringPos = 1
-                SearchResult = ""
+                FzgID = ""
                 Do
                     If Mid(_File, StringPos, 1) = "_" Then
                         Exit Do
                     Else
-                        SearchResult = SearchResult & Mid(_File, StringPos, 1)
+                        FzgID = FzgID & Mid(_File, StringPos, 1)
                     End If
                     StringPos = StringPos + 1
                 Loop
                 For Zaehler = 0 To UBound(LoeschenFzgID)
-                    If CDbl(SearchResult) = LoeschenFzgID(Zaehler) Then
+                    If CDbl(FzgID) = LoeschenFzgID(Zaehler) Then
                         _Filepfad = HomePfad & "\" & OrdnerName & "\" & _File
                         Kill(_Filepfad)
                     End If
