@@ -676,7 +676,7 @@ Module mdlDateiInOut
         Dim Datei As IO.FileStream
         Dim Filepfad As String
         Dim D_Stream As IO.StreamReader
-        Dim StdEinst As String
+        Dim Werte_1 As String
         Dim TabellenZeile As DataRow
 
 
@@ -706,13 +706,13 @@ Module mdlDateiInOut
                         TabellenZeile.Item(1) = CType(D_Stream.ReadLine, Date)
                         TabellenZeile.Item(2) = D_Stream.ReadLine
                         'Hier wird die Bemerkunge zusammengesetzt
-                        StdEinst = D_Stream.ReadLine
+                        Werte_1 = D_Stream.ReadLine
                         ' Write_Kosten writes "#" right after Bemerkungen_1, so normally this loop
                         ' only meets the terminator. Any extra lines before it are joined with ";
                         ' ", e.g. "Oil", "Filter", "#" gives "Oil; Filter".
-                        Do Until StdEinst = "#"
-                            TabellenZeile.Item(2) = TabellenZeile.Item(2) & "; " & StdEinst
-                            StdEinst = D_Stream.ReadLine
+                        Do Until Werte_1 = "#"
+                            TabellenZeile.Item(2) = TabellenZeile.Item(2) & "; " & Werte_1
+                            Werte_1 = D_Stream.ReadLine
                         Loop
                         TabellenZeile.Item(3) = D_Stream.ReadLine
                         ' Betrag is shown with two decimals, e.g. "12.5" becomes "12.50", using
@@ -741,7 +741,7 @@ Module mdlDateiInOut
                            ByRef DateiVorhanden As Boolean)
         Dim Datei As IO.FileStream
         Dim D_Stream As IO.StreamReader
-        Dim StdEinst As String
+        Dim Werte_1 As String
         Dim TabellenZeile As DataRow
 
         'Soll testen obs die Datei gibt, wenn nicht wird ein False zurueckgegeben
@@ -778,10 +778,10 @@ Module mdlDateiInOut
                         TabellenZeile.Item(1) = CType(D_Stream.ReadLine, Date)
                         TabellenZeile.Item(2) = D_Stream.ReadLine
                         'Hier wird die Bemerkunge zusammengesetzt
-                        StdEinst = D_Stream.ReadLine
-                        Do Until StdEinst = "#"
-                            TabellenZeile.Item(2) = TabellenZeile.Item(2) & "; " & StdEinst
-                            StdEinst = D_Stream.ReadLine
+                        Werte_1 = D_Stream.ReadLine
+                        Do Until Werte_1 = "#"
+                            TabellenZeile.Item(2) = TabellenZeile.Item(2) & "; " & Werte_1
+                            Werte_1 = D_Stream.ReadLine
                         Loop
                         TabellenZeile.Item(3) = D_Stream.ReadLine
                         TabellenZeile.Item(4) = Format(CSng(D_Stream.ReadLine), "0.00")
