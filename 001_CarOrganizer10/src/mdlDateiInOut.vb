@@ -243,7 +243,7 @@ Module mdlDateiInOut
         Dim Dateipfad As String = "Source\Waehrungen.km"
         'Datei + Stream öffnen
         Dim myFileStream As New FileStream(Dateipfad, FileMode.OpenOrCreate, FileAccess.Read)
-        Dim myStreamReader As New BinaryReader(myFileStream)
+        Dim myBinaryReader As New BinaryReader(myFileStream)
 
         'EUR als "Standard"-Währungen anlegen, für den Fall der Fälle
         ReDim Waehrung(0)
@@ -257,17 +257,17 @@ Module mdlDateiInOut
 
             i = 1
             'Währungen einlesen bis zum Ende der Datei
-            While Not (myStreamReader.PeekChar = -1)
+            While Not (myBinaryReader.PeekChar = -1)
 
                 'Platz schaffen
                 ReDim Preserve Waehrung(i)
 
                 'Inhalt eintragen
-                Waehrung(i).Name = myStreamReader.ReadString
+                Waehrung(i).Name = myBinaryReader.ReadString
                 ' Faktor and Datum are stored as text. They are parsed with the current culture's
                 ' decimal separator and date format.
-                Waehrung(i).Faktor = CSng(myStreamReader.ReadString)
-                Waehrung(i).Datum = CDate(myStreamReader.ReadString)
+                Waehrung(i).Faktor = CSng(myBinaryReader.ReadString)
+                Waehrung(i).Datum = CDate(myBinaryReader.ReadString)
 
                 i = i + 1
 
@@ -277,7 +277,7 @@ Module mdlDateiInOut
 
         Finally
 
-            myStreamReader.Close()
+            myBinaryReader.Close()
 
         End Try
 
@@ -290,20 +290,20 @@ Module mdlDateiInOut
         Dim Dateipfad As String = "Source\Waehrungen.km"
         'Datei + Stream öffnen
         Dim myFileStream As New FileStream(Dateipfad, FileMode.Create, FileAccess.Write)
-        Dim myStreamWriter As New BinaryWriter(myFileStream)
+        Dim myBinaryWriter As New BinaryWriter(myFileStream)
 
         'Währungen eintragen, falls vorhanden
         If UBound(Waehrung) > 0 Then
             For i = 1 To UBound(Waehrung)
 
-                myStreamWriter.Write(Waehrung(i).Name)
-                myStreamWriter.Write(CStr(Waehrung(i).Faktor))
-                myStreamWriter.Write(CStr(Waehrung(i).Datum.Date))
+                myBinaryWriter.Write(Waehrung(i).Name)
+                myBinaryWriter.Write(CStr(Waehrung(i).Faktor))
+                myBinaryWriter.Write(CStr(Waehrung(i).Datum.Date))
 
             Next
         End If
 
-        myStreamWriter.Close()
+        myBinaryWriter.Close()
 
     End Sub
 
