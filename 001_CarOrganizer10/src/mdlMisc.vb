@@ -53,7 +53,7 @@ Module mdlMisc
         Dim ZeilenHoehe As Single = e.Graphics.MeasureString("XX", Font).Height * 1.2
         Dim i As Integer, z As Integer
         Dim AktStr As String
-        Dim AktStrNextLine_InStrResult As Integer
+        Dim UmbruchPos As Integer
         Dim newRow As Integer
 
         ' SpaltenBreite needs an entry for every index of Daten, because both arrays are read with
@@ -62,7 +62,7 @@ Module mdlMisc
             z = 1
             newRow = 0
             AktStr = ""
-            AktStrNextLine_InStrResult = 0
+            UmbruchPos = 0
             Do While True
                 If z = Len(Daten(i)) + 1 Then
                     Exit Do
@@ -70,7 +70,7 @@ Module mdlMisc
                     ' The last space or hyphen is remembered as the preferred break point, and the
                     ' line then ends after that character. The position counts within the current
                     ' line, where the character is about to be appended.
-                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then AktStrNextLine_InStrResult = Len(AktStr) + 1
+                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then UmbruchPos = Len(AktStr) + 1
 
                     If AktStr = "" Then
                         AktStr = Mid(Daten(i), z, 1)
@@ -81,9 +81,9 @@ Module mdlMisc
                     ' This must break at the same places as Drucken_Zeile, or the printed text
                     ' grows past the rectangle.
                     If e.Graphics.MeasureString(AktStr, Font).Width >= SpaltenBreite(i) Then
-                        If AktStrNextLine_InStrResult > 0 Then
-                            AktStr = Mid(AktStr, AktStrNextLine_InStrResult + 1)
-                            AktStrNextLine_InStrResult = 0
+                        If UmbruchPos > 0 Then
+                            AktStr = Mid(AktStr, UmbruchPos + 1)
+                            UmbruchPos = 0
                         Else
                             ' With no break point, the whole accumulated text counts as a finished
                             ' line and the next line starts empty.
@@ -111,7 +111,7 @@ Module mdlMisc
         Dim i As Integer, z As Integer
         Dim AktStr As String
         Dim AktStrNextLine As String
-        Dim AktStrNextLine_InStrResult As Integer
+        Dim UmbruchPos As Integer
         Dim newRow As Integer
         Dim ZeilenHoehe As Single
         Dim ZeilenAbstand As Single
@@ -132,7 +132,7 @@ Module mdlMisc
             z = 1
             AktStr = ""
             AktStrNextLine = ""
-            AktStrNextLine_InStrResult = 0
+            UmbruchPos = 0
             newRow = 0
             ' This uses the same 1.2 factor as the height calculation, so the wrapped lines stay
             ' inside the rectangle.
@@ -145,7 +145,7 @@ Module mdlMisc
                     e.Graphics.DrawString(AktStr, Font, WriteBrush, X_Start + aktLeftPos, Y_Start + (newRow * ZeilenAbstand) * e.Graphics.MeasureString("XX", Font).Height)
                     Exit Do
                 Else
-                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then AktStrNextLine_InStrResult = Len(AktStr) + 1
+                    If Mid(Daten(i), z, 1) = " " Or Mid(Daten(i), z, 1) = "-" Then UmbruchPos = Len(AktStr) + 1
 
                     If AktStr = "" Then
                         AktStr = Mid(Daten(i), z, 1)
@@ -154,11 +154,11 @@ Module mdlMisc
                     End If
 
                     If e.Graphics.MeasureString(AktStr, Font).Width >= SpaltenBreite(i) Then
-                        If AktStrNextLine_InStrResult > 0 Then
+                        If UmbruchPos > 0 Then
                             ' The break character stays at the end of the printed line.
-                            AktStrNextLine = Mid(AktStr, 1, AktStrNextLine_InStrResult)
-                            AktStr = Mid(AktStr, AktStrNextLine_InStrResult + 1)
-                            AktStrNextLine_InStrResult = 0
+                            AktStrNextLine = Mid(AktStr, 1, UmbruchPos)
+                            AktStr = Mid(AktStr, UmbruchPos + 1)
+                            UmbruchPos = 0
                         Else
                             AktStrNextLine = AktStr
                             AktStr = ""
