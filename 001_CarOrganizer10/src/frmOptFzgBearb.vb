@@ -167,11 +167,7 @@ ByVal e As System.EventArgs) Handles txtFzgBearbKmStand.TextChanged
     End Sub
 
     Private Sub Sprache_Einstellen_OptFzgBearb()
-        Dim sSprache As String
-
-        sSprache = Optionen.Sprache
-
-        Select Case sSprache
+        Select Case Optionen.Sprache
             Case "Deutsch"
                 lblFzgBearbName.Text = "Name"
                 lblFzgBearbKraftstoff.Text = "Kraftstoff"
