@@ -103,12 +103,8 @@ Public Class frmAnmeldung
 
     Private Sub Sprache_Einstellen_Anmeldung()
 
-        Dim Sprache As String
-
-        Sprache = Optionen.Sprache
-
         ' Unknown languages get the German texts, the same as the designer defaults.
-        Select Case Sprache
+        Select Case Optionen.Sprache
 
 
             Case "Deutsch"
