@@ -856,7 +856,7 @@ Public Class frmHaupt
         Dim msg As String
         Dim r As DataRow
 
-        Dim rpa() As DataRow
+        Dim LoeschenZeile() As DataRow
 
         'Überprüfen der markierten Einträge:
 
@@ -866,28 +866,28 @@ Public Class frmHaupt
 
                 'Neues Element hinzufügen:
 
-                If IsNothing(rpa) Then
+                If IsNothing(LoeschenZeile) Then
 
-                    ReDim rpa(0)
+                    ReDim LoeschenZeile(0)
 
                 Else
 
-                    ReDim Preserve rpa(UBound(rpa) + 1)
+                    ReDim Preserve LoeschenZeile(UBound(LoeschenZeile) + 1)
 
                 End If
 
                 'Feststellen des zu löschenden Eintrages:
 
-                rpa(UBound(rpa)) = TabelleKostenAnzeige.NewRow
+                LoeschenZeile(UBound(LoeschenZeile)) = TabelleKostenAnzeige.NewRow
 
                 ' The selected values are copied into a detached row with the display layout: 0
                 ' category, 1 date, 2 remarks, 3 amount, 4 currency. Update_TabelleAnzeige
                 ' rebuilds the display table after the deletion.
-                rpa(UBound(rpa)).Item(0) = grdKosten.Item(i, 0)
-                rpa(UBound(rpa)).Item(1) = grdKosten.Item(i, 1)
-                rpa(UBound(rpa)).Item(2) = grdKosten.Item(i, 2)
-                rpa(UBound(rpa)).Item(3) = grdKosten.Item(i, 3)
-                rpa(UBound(rpa)).Item(4) = grdKosten.Item(i, 4)
+                LoeschenZeile(UBound(LoeschenZeile)).Item(0) = grdKosten.Item(i, 0)
+                LoeschenZeile(UBound(LoeschenZeile)).Item(1) = grdKosten.Item(i, 1)
+                LoeschenZeile(UBound(LoeschenZeile)).Item(2) = grdKosten.Item(i, 2)
+                LoeschenZeile(UBound(LoeschenZeile)).Item(3) = grdKosten.Item(i, 3)
+                LoeschenZeile(UBound(LoeschenZeile)).Item(4) = grdKosten.Item(i, 4)
 
             End If
 
@@ -895,7 +895,7 @@ Public Class frmHaupt
 
         'Löschen der gewählen Einträge:
 
-        If IsNothing(rpa) = False Then
+        If IsNothing(LoeschenZeile) = False Then
 
             'Frage, ob gewählte Einträge gelöscht werden sollen:
 
@@ -932,14 +932,14 @@ Public Class frmHaupt
 
             'Löschen der gewählten Einträge (der gleichen daten vom 1. Eintrag der Tabelle:
 
-            For i = 0 To UBound(rpa)
+            For i = 0 To UBound(LoeschenZeile)
 
                 For j = 0 To TabelleKosten.Rows.Count - 1
 
                     ' The same content match as when adding. Exit For removes only one table row
                     ' per selected grid row, so of several identical entries only as many are
                     ' deleted as were selected.
-                    If rpa(i).Item(0) = TabelleKosten.Rows(j).Item(0) And rpa(i).Item(1) = TabelleKosten.Rows(j).Item(1) And rpa(i).Item(3) = TabelleKosten.Rows(j).Item(4) And rpa(i).Item(4) = TabelleKosten.Rows(j).Item(5) Then
+                    If LoeschenZeile(i).Item(0) = TabelleKosten.Rows(j).Item(0) And LoeschenZeile(i).Item(1) = TabelleKosten.Rows(j).Item(1) And LoeschenZeile(i).Item(3) = TabelleKosten.Rows(j).Item(4) And LoeschenZeile(i).Item(4) = TabelleKosten.Rows(j).Item(5) Then
 
                         r = TabelleKosten.Rows(j)
 
