@@ -1007,14 +1007,14 @@ Public Class frmHaupt
 
     Private Sub grdKosten_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles grdKosten.CurrentCellChanged
 
-        Dim temp As Single
+        Dim ZwischenSumme As Single
 
-        ZwischenSumme(grdKosten, temp)
+        mdlBerechnungen.ZwischenSumme(grdKosten, ZwischenSumme)
 
         ' Any subtotal of -1 or less is shown as "Fehler".
-        If temp > -1 Then
+        If ZwischenSumme > -1 Then
 
-            lblZwischenSummeBetrag.Text = Format(temp, "0.00")
+            lblZwischenSummeBetrag.Text = Format(ZwischenSumme, "0.00")
 
         Else
 
@@ -1244,7 +1244,7 @@ Public Class frmHaupt
 
     Private Sub Update_TabelleAnzeige()
 
-        Dim temp As Single
+        Dim Summe As Single
         Dim i As Integer
         Dim r As DataRow
 
@@ -1388,12 +1388,12 @@ Public Class frmHaupt
 
         ' The rebuilt grid has no selection, so the subtotal starts at 0.00.
         lblZwischenSummeBetrag.Text = "0.00"
-        GesamtSumme(TabelleKosten, temp)
+        GesamtSumme(TabelleKosten, Summe)
 
         ' Any result of -1 or less is shown as "Fehler" instead of an amount.
-        If temp > -1 Then
+        If Summe > -1 Then
 
-            lblSummeBetrag.Text = Format(temp, "0.00")
+            lblSummeBetrag.Text = Format(Summe, "0.00")
 
         Else
 
@@ -1542,7 +1542,7 @@ Public Class frmHaupt
     Private Sub Bemerkung_Vorschlagen(ByRef txtText As TextBox)
 
         Dim i As Integer
-        Dim temp As String = txtText.Text
+        Dim altText As String = txtText.Text
 
         ' The cases go by list position, so the order of the category list must be fuel, service,
         ' fixed costs, other.
@@ -1559,7 +1559,7 @@ Public Class frmHaupt
                         If txtText.Text = Mid(Bemerkungen.Service(i), 1, Len(txtText.Text)) And txtText.Text <> Bemerkungen.Service(i) Then
 
                             txtText.Text = Bemerkungen.Service(i)
-                            txtText.SelectionStart = Len(temp)
+                            txtText.SelectionStart = Len(altText)
                             txtText.SelectionLength = Len(txtText.Text) - txtText.SelectionStart
 
                             Exit For
@@ -1579,7 +1579,7 @@ Public Class frmHaupt
                         If txtText.Text = Mid(Bemerkungen.FixeKosten(i), 1, Len(txtText.Text)) And txtText.Text <> Bemerkungen.FixeKosten(i) Then
 
                             txtText.Text = Bemerkungen.FixeKosten(i)
-                            txtText.SelectionStart = Len(temp)
+                            txtText.SelectionStart = Len(altText)
                             txtText.SelectionLength = Len(txtText.Text) - txtText.SelectionStart
 
                             Exit For
@@ -1599,7 +1599,7 @@ Public Class frmHaupt
                         If txtText.Text = Mid(Bemerkungen.Sonstiges(i), 1, Len(txtText.Text)) And txtText.Text <> Bemerkungen.Sonstiges(i) Then
 
                             txtText.Text = Bemerkungen.Sonstiges(i)
-                            txtText.SelectionStart = Len(temp)
+                            txtText.SelectionStart = Len(altText)
                             txtText.SelectionLength = Len(txtText.Text) - txtText.SelectionStart
 
                             Exit For
