@@ -909,7 +909,7 @@ Public Class frmHaupt
     Private Sub Update_TabelleAnzeige()
         Dim i As Integer
         Dim FensterInhalt As DataRow
-        Dim ZwischenSumme As Single
+        Dim Summe As Single
 
         TabelleKostenAnzeige = New DataTable("KostenAnzeige")
         ViewTabelleKostenAnzeige = New DataView(TabelleKostenAnzeige)
@@ -1018,10 +1018,10 @@ Public Class frmHaupt
         lblZwischenSummeBetrag.Text = "0.00"
         ' The total is taken over all rows of TabelleKosten. A result below zero is shown as
         ' "Fehler".
-        GesamtSumme(TabelleKosten, ZwischenSumme)
+        GesamtSumme(TabelleKosten, Summe)
 
-        If ZwischenSumme > -1 Then
-            lblSummeBetrag.Text = Format(ZwischenSumme, "0.00")
+        If Summe > -1 Then
+            lblSummeBetrag.Text = Format(Summe, "0.00")
         Else
             lblSummeBetrag.Text = "Fehler"
         End If
