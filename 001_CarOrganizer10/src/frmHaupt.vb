@@ -854,7 +854,6 @@ Public Class frmHaupt
         Dim i As Integer
         Dim j As Integer
         Dim msg As String
-        Dim r As DataRow
 
         Dim LoeschenZeile() As DataRow
 
@@ -941,9 +940,7 @@ Public Class frmHaupt
                     ' deleted as were selected.
                     If LoeschenZeile(i).Item(0) = TabelleKosten.Rows(j).Item(0) And LoeschenZeile(i).Item(1) = TabelleKosten.Rows(j).Item(1) And LoeschenZeile(i).Item(3) = TabelleKosten.Rows(j).Item(4) And LoeschenZeile(i).Item(4) = TabelleKosten.Rows(j).Item(5) Then
 
-                        r = TabelleKosten.Rows(j)
-
-                        TabelleKosten.Rows.Remove(r)
+                        TabelleKosten.Rows.Remove(TabelleKosten.Rows(j))
 
                         Exit For
 
