@@ -635,8 +635,7 @@ Public Class frmHaupt
                        LoeschenZeile(i)(1) = TabelleKosten.Rows(j)(1) And _
                        LoeschenZeile(i)(3) = TabelleKosten.Rows(j)(4) And _
                        LoeschenZeile(i)(4) = TabelleKosten.Rows(j)(5) Then
-                        Dim DelRow As DataRow = TabelleKosten.Rows(j)
-                        TabelleKosten.Rows.Remove(DelRow)
+                        TabelleKosten.Rows.Remove(TabelleKosten.Rows(j))
                         ' Only the first matching row goes. Two identical entries therefore need
                         ' two selected rows to both be deleted.
                         Exit For
