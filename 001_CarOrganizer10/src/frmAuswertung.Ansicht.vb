@@ -10,7 +10,7 @@ Partial Public Class frmAuswertung
 	''' </summary>
 	Private Sub Fenster_Einstellen_Auswertung()
 		Dim i As Integer
-		Dim GesamtKost, Summe, Verbrauch, KostProLiter, DurchSchnVerbr, MaxVerbr, MinVerbr As Single
+		Dim GesamtKost, Summe, KostProMonat, KostProLiter, DurchSchnVerbr, MaxVerbr, MinVerbr As Single
 		Dim ZeitBerechnet As Integer
 		
 		' ZeitBerechnet counts the months with costs in the yearly overview. It is the divisor for
@@ -20,7 +20,7 @@ Partial Public Class frmAuswertung
 		' All outputs start at zero, so a value the calculation does not set is shown as 0.00.
 		Summe = 0
 		GesamtKost = 0
-		Verbrauch = 0
+		KostProMonat = 0
 		KostProLiter = 0
 		DurchSchnVerbr = 0
 		MaxVerbr = 0
@@ -135,19 +135,19 @@ Partial Public Class frmAuswertung
 					' If every month is zero, ZeitBerechnet stays 0. This branch then shows 0.00
 					' instead of dividing by zero.
 					If ZeitBerechnet > 0 Then
-						Verbrauch = GesamtKost / ZeitBerechnet
+						KostProMonat = GesamtKost / ZeitBerechnet
 					Else
-						Verbrauch = 0
+						KostProMonat = 0
 					End If
 					' The average is taken on unconverted sums and only then divided by the
 					' currency factor. The total is converted separately at display. Example: 600
 					' over 3 months with Faktor 2 shows 300.00 total and 100.00 per month.
-					Verbrauch = Verbrauch / Optionen.StdWaehrung.Faktor
+					KostProMonat = KostProMonat / Optionen.StdWaehrung.Faktor
 					
 					' GesamtKost is still in unconverted units here and is divided by the factor
 					' only for display.
 					lblGesamtKostWert.Text = Format(GesamtKost / Optionen.StdWaehrung.Faktor, "0.00")
-					lblKostDurchSchnWert.Text = Format(Verbrauch, "0.00")
+					lblKostDurchSchnWert.Text = Format(KostProMonat, "0.00")
 				Else
 					Select Case Optionen.Sprache
 						Case "Deutsch"

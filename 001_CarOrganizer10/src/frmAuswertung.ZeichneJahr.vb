@@ -7,13 +7,13 @@ Partial Public Class frmAuswertung
         Dim j As Integer
         Dim yPos As Single
         Dim HMonat As Integer
-        Dim Kraftst As Single
+        Dim KrVerbr_Mittel As Single
         Dim y As Single
         Dim Rand As Single = 30
         Dim KrVerbr_Max_Rundung As Single
         Dim Kosten_Max_Rundung As Single
-        Dim KrVerbr_Mittel, Kosten_Mittel As Single
-        Dim Kosten_Max, KrVerbr_Max As Single
+        Dim Kosten_Gesamt, Kosten_Mittel As Single
+        Dim KrVerbr_Min, KrVerbr_Max As Single
 
         Dim hStiftRahmen_Saeulen As New Pen(Color.Black, 0.1)
         Dim hStiftRahmen_Punkte As New Pen(Color.Red, 0.5)
@@ -82,7 +82,7 @@ Partial Public Class frmAuswertung
             End If
 
             ' KrVerbr_Max from this call sets the scale of the upper chart.
-            Kraftstoffjahresverbrauch(JahrVerbr, KrVerbr_Mittel, Kosten_Mittel, Kraftst, KrVerbr_Max, Kosten_Max)
+            Kraftstoffjahresverbrauch(JahrVerbr, Kosten_Gesamt, Kosten_Mittel, KrVerbr_Mittel, KrVerbr_Max, KrVerbr_Min)
 
             'Verschiedene Konstellationen---------------------------------------------------
             If KrVerbr_Max > 0 And KrVerbr_Max <= 5 Then

@@ -129,12 +129,12 @@ Partial Public Class frmAuswertung
         Dim SaeulenHoehe As Single = 30 'Hoehe der Diagrammflaeche
         Dim i As Integer
         Dim abweichung As Single 'Y-Koordinate des Hilfsstrichs
-        Dim Verbrauchsmittelwert As Single 'Mittelwert
+        Dim GesamtKost As Single 'Mittelwert
         Dim KostenMittelwert As Single 'Kosten pro Liter Mittelwert
-        Dim MinWert As Single
+        Dim DurchSchnVerbr As Single
         Dim MaxWert_kosten As Single 'Skalenmaximum
         Dim MaxWert_verbrauch As Single 'Verbrauchsmaximum
-        Dim MaxWert As Single
+        Dim MinVerbr As Single
         Dim verbr As Single
         Dim Links As Single = 11 'X-Koordinate der Y-Achsen
         Dim SaeulenBreit As Single 'Saeulen-Breite
@@ -210,7 +210,7 @@ Partial Public Class frmAuswertung
             End If
 
             'Nun die Mittel- und Maximalwerte ermitteln
-            Kraftstoffmonatsverbrauch(MonatVerbr, Verbrauchsmittelwert, KostenMittelwert, MinWert, MaxWert_verbrauch, MaxWert)
+            Kraftstoffmonatsverbrauch(MonatVerbr, GesamtKost, KostenMittelwert, DurchSchnVerbr, MaxWert_verbrauch, MinVerbr)
             'Art des Diagramms wählen
             If MaxWert_verbrauch > 0 And MaxWert_verbrauch <= 5 Then
                 'KRAFTSTOFFVERBRAUCH 
