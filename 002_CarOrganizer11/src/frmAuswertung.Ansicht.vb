@@ -14,15 +14,15 @@ Partial Public Class frmAuswertung
     ''' </summary>
     Private Sub Fenster_Einstellen_Auswertung()
         Dim CntMonat, CntJahr As Integer
-        Dim SummeGes, Gesamtkosten, monatlKostDscht, monatlKostDscht2 As Single
+        Dim SummeGes, Gesamtkosten, KostProLiter, KostProMonat As Single
         Dim DurchschnVerbr, MaxVerbr, MinVerbr As Single
 
         CntJahr = 0
         SummeGes = 0
         ' The yearly loop adds each month onto this value, so it must start at 0 on every call.
         Gesamtkosten = 0
-        monatlKostDscht2 = 0
-        monatlKostDscht = 0
+        KostProMonat = 0
+        KostProLiter = 0
         DurchschnVerbr = 0
         MaxVerbr = 0
         MinVerbr = 0
@@ -32,13 +32,13 @@ Partial Public Class frmAuswertung
             If mnuKraftstVerbr.Checked = True Then
                 ' The labels show whatever these variables hold after the call. The zeros set
                 ' above are what appears if a value is left unchanged.
-                Call Kraftstoffmonatsverbrauch(MonatVerbr, Gesamtkosten, monatlKostDscht, DurchschnVerbr, MaxVerbr, MinVerbr)
+                Call Kraftstoffmonatsverbrauch(MonatVerbr, Gesamtkosten, KostProLiter, DurchschnVerbr, MaxVerbr, MinVerbr)
 
                 ' Any value of -1 or lower counts as failure. The consumption labels below are
                 ' filled either way.
                 If (Gesamtkosten > -1) Then
                     lblGesamtKostWert.Text = Format(Gesamtkosten, "0.00")
-                    lblKostDurchSchnWert.Text = Format(monatlKostDscht, "0.00")
+                    lblKostDurchSchnWert.Text = Format(KostProLiter, "0.00")
                 Else
                     Select Case Optionen.Sprache
                         Case "Deutsch"
@@ -80,11 +80,11 @@ Partial Public Class frmAuswertung
             End If
         Else
             If mnuKraftstVerbr.Checked = True Then
-                Call Kraftstoffjahresverbrauch(JahrVerbr, Gesamtkosten, monatlKostDscht, DurchschnVerbr, MaxVerbr, MinVerbr)
+                Call Kraftstoffjahresverbrauch(JahrVerbr, Gesamtkosten, KostProLiter, DurchschnVerbr, MaxVerbr, MinVerbr)
 
                 If Gesamtkosten > -1 Then
                     lblGesamtKostWert.Text = Format(Gesamtkosten, "0.00")
-                    lblKostDurchSchnWert.Text = Format(monatlKostDscht, "0.00")
+                    lblKostDurchSchnWert.Text = Format(KostProLiter, "0.00")
                 Else
                     Select Case Optionen.Sprache
                         Case "Deutsch"
@@ -133,15 +133,15 @@ Partial Public Class frmAuswertung
                     ' A year with no month above zero would divide 0 by 0. For a Single that
                     ' yields NaN, so the average is forced to 0 instead.
                     If CntJahr > 0 Then
-                        monatlKostDscht2 = Gesamtkosten / CntJahr
+                        KostProMonat = Gesamtkosten / CntJahr
                     Else
-                        monatlKostDscht2 = 0
+                        KostProMonat = 0
                     End If
                     ' The average is divided by the default currency factor after averaging. For
                     ' example, 1200 over 12 months with Faktor 2 gives 100 / 2 = 50.00.
-                    monatlKostDscht2 = monatlKostDscht2 / Optionen.StdWaehrung.Faktor
+                    KostProMonat = KostProMonat / Optionen.StdWaehrung.Faktor
                     lblGesamtKostWert.Text = Format(Gesamtkosten / Optionen.StdWaehrung.Faktor, "0.00")
-                    lblKostDurchSchnWert.Text = Format(monatlKostDscht2, "0.00")
+                    lblKostDurchSchnWert.Text = Format(KostProMonat, "0.00")
                 Else
                     Select Case Optionen.Sprache
                         Case "Deutsch"

@@ -10,7 +10,7 @@ Partial Public Class frmAuswertung
         Dim fltScaleSpanne, fltRandbreite As Single
         Dim fltXZwischenraum As Single
         Dim fltY As Single
-        Dim fltKostenpL, fltLiterSum, fltKostenSum, fltKosten, fltVerbrauch, fltMittelwert, fltKmSumme, fltTagVerbrauch As Single
+        Dim fltKostenpL, fltKostenGesamt, fltKrVerbrMittel, fltKosten, fltVerbrauch, fltMittelwert, fltKrVerbrMin, fltTagVerbrauch As Single
         Dim penAchse, penKostenMittelw As Pen
         Dim fontTitel, fontText As Font
         Dim Brush_text As New SolidBrush(Color.Black)
@@ -84,7 +84,7 @@ Partial Public Class frmAuswertung
                 fltXZwischenraum = ((130 - coMinAbstand) / (2 * intMaxMonat + 1)) ' durch +1 auch zu Beginn Platz
             End If
 
-            Call mdlBerechnungen.Kraftstoffjahresverbrauch(JahrVerbr, fltLiterSum, fltMittelwert, fltKostenSum, fltVerbrauch, fltKmSumme)
+            Call mdlBerechnungen.Kraftstoffjahresverbrauch(JahrVerbr, fltKostenGesamt, fltMittelwert, fltKrVerbrMittel, fltVerbrauch, fltKrVerbrMin)
 
             '////////// Y-Wert scalierung berechnen und Skaleneinteilung zeichnen:
             '////// Y-Achse Skala kostenpro Liter und kraftstoffverbrauch

@@ -7,7 +7,7 @@ Partial Public Class frmAuswertung
 
     Private Sub Zeichne_Monat_Kraftst()
         Dim int_Index As Integer
-        Dim sng_y_Origin, sng_x_Pos, sng_Pos_DatumY As Single
+        Dim sng_y_Origin, sng_DurchSchnVerbr, sng_Pos_DatumY As Single
         Dim sng_Einheit_y As Single = 30 'Gesamteinheit der y-Achse
         Dim sng_PosX_Saeulen As Single = 11 'Position der 1. Saeule
         Dim sng_y_Wert As Single
@@ -20,9 +20,9 @@ Partial Public Class frmAuswertung
         Dim sng_wSaeule As Single     'Breite der Saeule
         Dim sng_Strich As Single
         Dim bsGrauTransp As New SolidBrush(Color.Gray)
-        Dim sng_Summe As Single
+        Dim sng_MinVerbr As Single
         Dim sng_Mittel_Kraftst As Single
-        Dim sng_Max As Single
+        Dim sng_GesamtKost As Single
         Dim objGraphic As Graphics
 
         picGrafik.BackColor = GrafikOptionen.Farbe_Hintergrund_Kraftst
@@ -77,7 +77,7 @@ Partial Public Class frmAuswertung
             End If
 
             'Kraftstoffverbrauch
-            Kraftstoffmonatsverbrauch(MonatVerbr, sng_Max, sng_Mittel_Kraftst, sng_x_Pos, sng_y_Wert, sng_Summe)
+            Kraftstoffmonatsverbrauch(MonatVerbr, sng_GesamtKost, sng_Mittel_Kraftst, sng_DurchSchnVerbr, sng_y_Wert, sng_MinVerbr)
 
             'Zeichne y-Achsen Einheiten
             If sng_y_Wert > 0 And sng_y_Wert <= 5 Then
