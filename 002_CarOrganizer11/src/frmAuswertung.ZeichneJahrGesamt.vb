@@ -10,7 +10,7 @@ Partial Public Class frmAuswertung
         Dim Summe_Gesamt As Single = 0
         Dim Kat_Summen(3) As Single
         Dim TextDisplay As String
-        Dim AnteilAnLast As Single
+        Dim alpha As Single
         Dim Winkel As Single = 0
         Dim Summe_Oben As Single = 0
         Dim Breite_Balken As Single = 17
@@ -95,12 +95,12 @@ Partial Public Class frmAuswertung
                     'einfärben
                     Pinsel_Colored.Color = Farben(j)
                     'Winkel berechnen
-                    AnteilAnLast = Winkel + (Kat_Summen(j) / Summe_Gesamt) * 360
+                    alpha = Winkel + (Kat_Summen(j) / Summe_Gesamt) * 360
                     'Winkel als Startwert merken für die nächste Zeichnung
-                    Graf.FillPie(Pinsel_Colored, 10, 20, 60, 60, Winkel, AnteilAnLast - Winkel)
-                    Graf.DrawPie(Stift_Hell, 10, 20, 60, 60, Winkel, AnteilAnLast - Winkel)
+                    Graf.FillPie(Pinsel_Colored, 10, 20, 60, 60, Winkel, alpha - Winkel)
+                    Graf.DrawPie(Stift_Hell, 10, 20, 60, 60, Winkel, alpha - Winkel)
                     ' The end angle becomes the start of the next segment.
-                    Winkel = AnteilAnLast
+                    Winkel = alpha
                 Next
 
                 'Ausgabe der Legende und Beschriftung der Segmente

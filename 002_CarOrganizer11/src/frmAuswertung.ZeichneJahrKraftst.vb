@@ -6,7 +6,7 @@ Partial Public Class frmAuswertung
         ' = 90 for price. coMinAbstand is the x of both Y-axes and of the titles.
         Dim coScaleY As Single = 30
         Dim coMinAbstand As Single = 11
-        Dim intMaxMonat, i, iTag, j As Integer
+        Dim intWerteanzahl, i, iTag, j As Integer
         Dim fltScaleSpanne, fltRandbreite As Single
         Dim fltXZwischenraum As Single
         Dim fltY As Single
@@ -17,7 +17,7 @@ Partial Public Class frmAuswertung
         Dim Brush_Linie As New SolidBrush(Color.Gray)
         Dim grafik As Graphics
 
-        intMaxMonat = 0
+        intWerteanzahl = 0
         penAchse = New Pen(Color.Black, 0.1)
         penKostenMittelw = New Pen(Color.Red, 0.5)
         fontTitel = New Font("Microsoft Sans Serif", 2, FontStyle.Bold)
@@ -66,14 +66,14 @@ Partial Public Class frmAuswertung
                 If Not IsNothing(.Datum) Then ' Liste nicht leer ?
                     ' This adds up entries over all months; UBound + 1 is the number of entries in
                     ' a month.
-                    intMaxMonat += UBound(.Datum) + 1
+                    intWerteanzahl += UBound(.Datum) + 1
                 End If
             End With
         Next i
 
 
-        If intMaxMonat > 0 Then
-            If intMaxMonat <= 10 Then
+        If intWerteanzahl > 0 Then
+            If intWerteanzahl <= 10 Then
                 ' Up to 10 entries the width is fixed at 119 / 21 ≈ 5.67, so a few entries do not
                 ' give very wide bars.
                 fltXZwischenraum = ((130 - coMinAbstand) / (10 + 11)) ' nur für 10 Tage optimiert
@@ -81,7 +81,7 @@ Partial Public Class frmAuswertung
                 ' Each entry takes one bar width and one gap of the same size, plus one extra gap
                 ' at the left, so 2n + 1 widths fill the 119 units from 11 to 130. Example: 20
                 ' entries give 119 / 41 ≈ 2.90 per width.
-                fltXZwischenraum = ((130 - coMinAbstand) / (2 * intMaxMonat + 1)) ' durch +1 auch zu Beginn Platz
+                fltXZwischenraum = ((130 - coMinAbstand) / (2 * intWerteanzahl + 1)) ' durch +1 auch zu Beginn Platz
             End If
 
             Call mdlBerechnungen.Kraftstoffjahresverbrauch(JahrVerbr, fltKostenGesamt, fltMittelwert, fltKrVerbrMittel, fltVerbrauch, fltKrVerbrMin)

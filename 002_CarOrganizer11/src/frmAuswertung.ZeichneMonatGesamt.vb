@@ -13,10 +13,10 @@ Partial Public Class frmAuswertung
         Dim MaxWert As Single = 0
         Dim Winkel As Single
         Dim Winkel_Offset As Single = 0
-        Dim Maxbalken, BalkenStart As Single
+        Dim Pos_Y, BalkenStart As Single
         Dim BalkenWidth As Single = 17
         Dim BalkenHoehe(3) As Single
-        Dim Pinsel(3) As Color
+        Dim Farben(3) As Color
         Dim Pinsel_Schwarz As New SolidBrush(Color.Black)
         Dim Pinsel_Gray As New SolidBrush(Color.Gray)
         Dim Stift_Schwarz As New Pen(Color.Black, 0.1)
@@ -50,10 +50,10 @@ Partial Public Class frmAuswertung
         ' The chart is drawn only if none of the four sums is negative.
         If MonatsUebersicht.SummeTanken > -1 And MonatsUebersicht.SummeService > -1 And _
                     MonatsUebersicht.SummeFixKosten > -1 And MonatsUebersicht.SummeSonstiges > -1 Then
-            Pinsel(0) = GrafikOptionen.Farbe_Saeule_Tanken
-            Pinsel(1) = GrafikOptionen.Farbe_Saeule_Service
-            Pinsel(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
-            Pinsel(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
+            Farben(0) = GrafikOptionen.Farbe_Saeule_Tanken
+            Farben(1) = GrafikOptionen.Farbe_Saeule_Service
+            Farben(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
+            Farben(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
             GesamtWert = (MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + _
                             MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             ' Amounts are shown in the chosen currency by dividing by its factor.
@@ -75,7 +75,7 @@ Partial Public Class frmAuswertung
                 If MaxWert > 0 Then
                     For j = 0 To 3
                         ' One brush is reused, recoloured for each cost type.
-                        Pinsel_Gray.Color = Pinsel(j)
+                        Pinsel_Gray.Color = Farben(j)
                         ' Each slice starts where the previous one ended, so the angles add up
                         ' around the circle. For sums of 100, 50, 50 and 0 with a factor of 1, the
                         ' total is 200 and the slices are 180°, 90°, 90° and 0°.
@@ -89,39 +89,39 @@ Partial Public Class frmAuswertung
 
                     ' Legende
                     BalkenStart = 75
-                    Maxbalken = 20
+                    Pos_Y = 20
                     For j = 0 To 3
-                        Pinsel_Gray.Color = Pinsel(j)
-                        grafik.FillRectangle(Pinsel_Gray, BalkenStart, Maxbalken, 10, 3.5F)
-                        grafik.DrawRectangle(Stift_Schwarz, BalkenStart, Maxbalken, _
+                        Pinsel_Gray.Color = Farben(j)
+                        grafik.FillRectangle(Pinsel_Gray, BalkenStart, Pos_Y, 10, 3.5F)
+                        grafik.DrawRectangle(Stift_Schwarz, BalkenStart, Pos_Y, _
                                 10, 3.5F)
                         Select Case Optionen.Sprache
                             Case "Deutsch"
                                 grafik.DrawString(Kostenarten_De(j), f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                        BalkenStart + 12, Maxbalken)
+                                        BalkenStart + 12, Pos_Y)
                             Case "English"
                                 grafik.DrawString(Kostenarten_Eng(j), f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                        BalkenStart + 12, Maxbalken)
+                                        BalkenStart + 12, Pos_Y)
                             Case Else
                                 grafik.DrawString(Kostenarten_De(j), f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                        BalkenStart + 12, Maxbalken)
+                                        BalkenStart + 12, Pos_Y)
                         End Select
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
                             Text = Format(BalkenHoehe(j), "0.00") & " " & Optionen.StdWaehrung.Name
                             grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                    BalkenStart + 48 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Maxbalken)
+                                    BalkenStart + 48 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Pos_Y)
                             Text = " (" & Format(BalkenHoehe(j) / GesamtWert * 100, "0") & _
                                     " %)"
                             grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                    133 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Maxbalken)
+                                    133 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Pos_Y)
                         Else
                             Text = Format(BalkenHoehe(j) / GesamtWert * 100, "0") & " %"
                             grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                    BalkenStart + 48 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Maxbalken)
+                                    BalkenStart + 48 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Pos_Y)
 
                         End If
                         ' Legend rows are two text lines apart.
-                        Maxbalken = Maxbalken + grafik.MeasureString("X", f_SaeulenBeschriftung).Height * 2
+                        Pos_Y = Pos_Y + grafik.MeasureString("X", f_SaeulenBeschriftung).Height * 2
                     Next j
                 End If
             Else
@@ -146,13 +146,13 @@ Partial Public Class frmAuswertung
                                         BalkenStart, 92)
                         End Select
 
-                        Pinsel_Gray.Color = Pinsel(j)
+                        Pinsel_Gray.Color = Farben(j)
                         ' Bars scale against the largest value. The tallest one fills the height
                         ' above the baseline at y = 90, less the title line and a margin. With a
                         ' title height of 3, it spans 72 units and its top sits at y = 18.
-                        Maxbalken = 90 - (BalkenHoehe(j) / MaxWert * (85 - grafik.MeasureString("X", f_Zeichnen).Height - 10))
-                        grafik.FillRectangle(Pinsel_Gray, BalkenStart, Maxbalken, BalkenWidth, 90 - Maxbalken)
-                        grafik.DrawRectangle(Stift_Schwarz, BalkenStart, Maxbalken, BalkenWidth, 90 - Maxbalken)
+                        Pos_Y = 90 - (BalkenHoehe(j) / MaxWert * (85 - grafik.MeasureString("X", f_Zeichnen).Height - 10))
+                        grafik.FillRectangle(Pinsel_Gray, BalkenStart, Pos_Y, BalkenWidth, 90 - Pos_Y)
+                        grafik.DrawRectangle(Stift_Schwarz, BalkenStart, Pos_Y, BalkenWidth, 90 - Pos_Y)
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
                             Text = Format(BalkenHoehe(j), "0.00") & " (" & Format(BalkenHoehe(j) / GesamtWert * 100, _
                                     "0") & " %)"
@@ -161,7 +161,7 @@ Partial Public Class frmAuswertung
                         End If
                         ' The value label sits one text line plus 1 unit above the top of the bar.
                         grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
-                                BalkenStart, Maxbalken - grafik.MeasureString("X", _
+                                BalkenStart, Pos_Y - grafik.MeasureString("X", _
                                 f_SaeulenBeschriftung).Height - 1)
                         BalkenStart = BalkenStart + 23.0
                     Next

@@ -7,7 +7,7 @@ Partial Public Class frmAuswertung
 
     Private Sub Zeichne_Monat_Kraftst()
         Dim int_Index As Integer
-        Dim sng_y_Origin, sng_DurchSchnVerbr, sng_Pos_DatumY As Single
+        Dim sng_y_Origin, sng_DurchSchnVerbr, sng_x_Saeule As Single
         Dim sng_Einheit_y As Single = 30 'Gesamteinheit der y-Achse
         Dim sng_PosX_Saeulen As Single = 11 'Position der 1. Saeule
         Dim sng_y_Wert As Single
@@ -118,7 +118,7 @@ Partial Public Class frmAuswertung
             End If
 
             If sng_y_Wert > 0 Then
-                sng_Pos_DatumY = sng_PosX_Saeulen + sng_wSaeule
+                sng_x_Saeule = sng_PosX_Saeulen + sng_wSaeule
 
                 bsGrauTransp.Color = GrafikOptionen.Farbe_Saeule_KraftstVerbr
                 'Zeichne Balken
@@ -130,12 +130,12 @@ Partial Public Class frmAuswertung
                             If (MonatVerbr(0).KmStand > 0 And MonatVerbr(0).Liter > 0 And JahrVerbr(int_Index).KmStand(UBound(JahrVerbr(int_Index).KmStand)) > 0 And MonatVerbr(0).KmStand > JahrVerbr(int_Index).KmStand(UBound(JahrVerbr(int_Index).KmStand))) Then
                                 ' Example: 45 l over 600 km gives 100 * 45 / 600 = 7.5 l / 100 km.
                                 sng_Strich = (100 * MonatVerbr(0).Liter) / (MonatVerbr(0).KmStand - JahrVerbr(int_Index).KmStand(UBound(JahrVerbr(int_Index).KmStand)))
-                                objGraphic.FillRectangle(bsGrauTransp, sng_Pos_DatumY, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
-                                objGraphic.DrawRectangle(pnAchse, sng_Pos_DatumY, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
+                                objGraphic.FillRectangle(bsGrauTransp, sng_x_Saeule, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
+                                objGraphic.DrawRectangle(pnAchse, sng_x_Saeule, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
 
                                 ' Values are only printed when the text fits within two bar
                                 ' widths.
-                                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And objGraphic.MeasureString("X.XX", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(sng_Strich, "0.00"), frSchrift, bsSchwarz, sng_Pos_DatumY, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - objGraphic.MeasureString("X", frSchrift).Height)
+                                If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And objGraphic.MeasureString("X.XX", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(sng_Strich, "0.00"), frSchrift, bsSchwarz, sng_x_Saeule, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - objGraphic.MeasureString("X", frSchrift).Height)
                             End If
                             ' Stops at the nearest month holding any readings, even when its
                             ' reading fails the check, so older months are never used.
@@ -146,19 +146,19 @@ Partial Public Class frmAuswertung
 
                 ' Advances even when no first bar was drawn (January or no earlier data), so bars
                 ' stay aligned with their dates.
-                sng_Pos_DatumY += 2 * sng_wSaeule
+                sng_x_Saeule += 2 * sng_wSaeule
                 If UBound(MonatVerbr) > 0 Then
                     For int_Index = 1 To UBound(MonatVerbr)
                         If (MonatVerbr(int_Index).KmStand > 0 And MonatVerbr(int_Index).Liter > 0 And MonatVerbr(int_Index - 1).KmStand > 0 And MonatVerbr(int_Index).KmStand > MonatVerbr(int_Index - 1).KmStand) Then
                             ' Each later bar uses the distance since the previous entry of the
                             ' same month.
                             sng_Strich = (100 * MonatVerbr(int_Index).Liter) / (MonatVerbr(int_Index).KmStand - MonatVerbr(int_Index - 1).KmStand)
-                            objGraphic.FillRectangle(bsGrauTransp, sng_Pos_DatumY, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
-                            objGraphic.DrawRectangle(pnAchse, sng_Pos_DatumY, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
+                            objGraphic.FillRectangle(bsGrauTransp, sng_x_Saeule, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
+                            objGraphic.DrawRectangle(pnAchse, sng_x_Saeule, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y), sng_wSaeule, sng_Strich / sng_y_Ymax * sng_Einheit_y)
 
-                            If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And objGraphic.MeasureString("X.XX", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(sng_Strich, "0.00"), frSchrift, bsSchwarz, sng_Pos_DatumY, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - objGraphic.MeasureString("X", frSchrift).Height)
+                            If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And objGraphic.MeasureString("X.XX", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(sng_Strich, "0.00"), frSchrift, bsSchwarz, sng_x_Saeule, 45 - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - objGraphic.MeasureString("X", frSchrift).Height)
                         End If
-                        sng_Pos_DatumY += 2 * sng_wSaeule
+                        sng_x_Saeule += 2 * sng_wSaeule
                     Next
                 End If
             End If
@@ -210,7 +210,7 @@ Partial Public Class frmAuswertung
 
                 ' Points sit at 11 + 1.5 * width, the centre of each bar slot above, so cost and
                 ' consumption line up per entry.
-                sng_Pos_DatumY = sng_PosX_Saeulen + sng_wSaeule * 1.5
+                sng_x_Saeule = sng_PosX_Saeulen + sng_wSaeule * 1.5
                 For int_Index = 0 To UBound(MonatVerbr)
                     ' Entries with a Kosten of -1 or less, or no litres, get no point.
                     If MonatVerbr(int_Index).Liter > 0 And MonatVerbr(int_Index).Kosten > -1 Then
@@ -218,24 +218,24 @@ Partial Public Class frmAuswertung
                         sng_Strich /= Optionen.StdWaehrung.Faktor
 
                         ' The -0.5 offsets centre the one unit circle on the value.
-                        objGraphic.FillEllipse(bsGrauTransp, sng_Pos_DatumY - 0.5F, (sng_Einheit_y * 3) - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - 0.5F, 1, 1)
-                        objGraphic.DrawEllipse(pnSaeule, sng_Pos_DatumY - 0.5F, (sng_Einheit_y * 3) - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - 0.5F, 1, 1)
+                        objGraphic.FillEllipse(bsGrauTransp, sng_x_Saeule - 0.5F, (sng_Einheit_y * 3) - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - 0.5F, 1, 1)
+                        objGraphic.DrawEllipse(pnSaeule, sng_x_Saeule - 0.5F, (sng_Einheit_y * 3) - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - 0.5F, 1, 1)
 
-                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And objGraphic.MeasureString("X.XX", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(sng_Strich, "0.00"), frSchrift, bsSchwarz, sng_Pos_DatumY - objGraphic.MeasureString("X.XX", frSchrift).Width / 2, (sng_Einheit_y * 3) - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - objGraphic.MeasureString("X", frSchrift).Height - 2)
+                        If GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And objGraphic.MeasureString("X.XX", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(sng_Strich, "0.00"), frSchrift, bsSchwarz, sng_x_Saeule - objGraphic.MeasureString("X.XX", frSchrift).Width / 2, (sng_Einheit_y * 3) - (sng_Strich / sng_y_Ymax * sng_Einheit_y) - objGraphic.MeasureString("X", frSchrift).Height - 2)
                     End If
                     ' Dates are written for every entry, with or without a point, so the lower
                     ' axis keeps all slots labelled.
-                    If objGraphic.MeasureString("XX.XX.", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(MonatVerbr(int_Index).Datum.Day, "00") & "." & Format(MonatVerbr(int_Index).Datum.Month, "00") & ".", frSchrift, bsSchwarz, sng_Pos_DatumY - (sng_wSaeule / 2), sng_Einheit_y * 3 + 1)
-                    sng_Pos_DatumY += 2 * sng_wSaeule
+                    If objGraphic.MeasureString("XX.XX.", frSchrift).Width <= 2 * sng_wSaeule Then objGraphic.DrawString(Format(MonatVerbr(int_Index).Datum.Day, "00") & "." & Format(MonatVerbr(int_Index).Datum.Month, "00") & ".", frSchrift, bsSchwarz, sng_x_Saeule - (sng_wSaeule / 2), sng_Einheit_y * 3 + 1)
+                    sng_x_Saeule += 2 * sng_wSaeule
                 Next
 
-                sng_Pos_DatumY = sng_PosX_Saeulen + sng_wSaeule * 1.5
+                sng_x_Saeule = sng_PosX_Saeulen + sng_wSaeule * 1.5
                 If UBound(MonatVerbr) > 0 Then
                     For int_Index = 1 To UBound(MonatVerbr)
                         ' Lines only join neighbours that both have litres and known costs; the value
                         ' is computed inline and has to match the formula used for the points.
-                        If MonatVerbr(int_Index).Liter > 0 And MonatVerbr(int_Index - 1).Liter > 0 And MonatVerbr(int_Index).Kosten > -1 And MonatVerbr(int_Index - 1).Kosten > -1 Then objGraphic.DrawLine(pnSaeule, sng_Pos_DatumY, sng_Einheit_y * 3 - (MonatVerbr(int_Index - 1).Kosten / (MonatVerbr(int_Index - 1).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y), sng_Pos_DatumY + 2 * sng_wSaeule, sng_Einheit_y * 3 - (MonatVerbr(int_Index).Kosten / (MonatVerbr(int_Index).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y))
-                        sng_Pos_DatumY += 2 * sng_wSaeule
+                        If MonatVerbr(int_Index).Liter > 0 And MonatVerbr(int_Index - 1).Liter > 0 And MonatVerbr(int_Index).Kosten > -1 And MonatVerbr(int_Index - 1).Kosten > -1 Then objGraphic.DrawLine(pnSaeule, sng_x_Saeule, sng_Einheit_y * 3 - (MonatVerbr(int_Index - 1).Kosten / (MonatVerbr(int_Index - 1).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y), sng_x_Saeule + 2 * sng_wSaeule, sng_Einheit_y * 3 - (MonatVerbr(int_Index).Kosten / (MonatVerbr(int_Index).Liter * Optionen.StdWaehrung.Faktor) / sng_y_Ymax * sng_Einheit_y))
+                        sng_x_Saeule += 2 * sng_wSaeule
                     Next
                 End If
 
