@@ -68,10 +68,10 @@ Partial Public Class frmAuswertung
             GesamtKosten = (MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
 
             'Organisiere die Kosten in einem Werte-Feld
-            Werte(0) = CSng(MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor)
-            Werte(1) = CSng(MonatsUebersicht.SummeService / Optionen.StdWaehrung.Faktor)
-            Werte(2) = CSng(MonatsUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor)
-            Werte(3) = CSng(MonatsUebersicht.SummeSonstiges / Optionen.StdWaehrung.Faktor)
+            Werte(0) = MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
+            Werte(1) = MonatsUebersicht.SummeService / Optionen.StdWaehrung.Faktor
+            Werte(2) = MonatsUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor
+            Werte(3) = MonatsUebersicht.SummeSonstiges / Optionen.StdWaehrung.Faktor
 
             'Beginne Kreisteile einzeln zu zeichnen
             For i = 0 To 3
@@ -79,7 +79,7 @@ Partial Public Class frmAuswertung
                 SecBrush.Color = Farbe(i)
                 ' With a factor of 1, sums of 100, 50, 30 and 20 give slices of 180, 90, 54 and 36
                 ' degrees, each starting where the last one ended.
-                Ende = Start + CSng((Werte(i) / GesamtKosten * 360))
+                Ende = Start + (Werte(i) / GesamtKosten * 360)
                 ' GDI+ takes a start angle plus a sweep, not an end angle, counted clockwise from
                 ' 3 o'clock.
                 ax.FillPie(SecBrush, 10, 20, 60, 60, Start, Ende - Start)
@@ -97,15 +97,15 @@ Partial Public Class frmAuswertung
                 ax.FillRectangle(SecBrush, lx, ly, 10, 3.5!)
                 ax.DrawRectangle(myPen, lx, ly, 10, 3.5!)
                 If Optionen.Sprache = "Deutsch" Then
-                    ax.DrawString(CStr(Kostenarten_De(i)), SmallFont, BlackBrush, lx + 12, ly)
+                    ax.DrawString(Kostenarten_De(i), SmallFont, BlackBrush, lx + 12, ly)
                 ElseIf Optionen.Sprache = "English" Then
-                    ax.DrawString(CStr(Kostenarten_Eng(i)), SmallFont, BlackBrush, lx + 12, ly)
+                    ax.DrawString(Kostenarten_Eng(i), SmallFont, BlackBrush, lx + 12, ly)
                 Else
-                    ax.DrawString(CStr(Kostenarten_De(i)), SmallFont, BlackBrush, lx + 12, ly)
+                    ax.DrawString(Kostenarten_De(i), SmallFont, BlackBrush, lx + 12, ly)
                 End If
                 ' The percentage is rounded to whole numbers, so the four legend values need not
                 ' add up to exactly 100.
-                ax.DrawString(CStr(CStr(Format(Werte(i), "0.00")) & " " & Optionen.StdWaehrung.Name & " (" & CStr(Format(Werte(i) / GesamtKosten * 100, "0")) & " %)"), SmallFont, BlackBrush, lx + 32, ly)
+                ax.DrawString(Format(Werte(i), "0.00") & " " & Optionen.StdWaehrung.Name & " (" & Format(Werte(i) / GesamtKosten * 100, "0") & " %)", SmallFont, BlackBrush, lx + 32, ly)
                 ' Each legend row is two text heights below the previous one.
                 ly += ax.MeasureString("X", SmallFont).Height * 2
             Next
@@ -385,14 +385,14 @@ Partial Public Class frmAuswertung
                         ax.DrawEllipse(myTextPen, CSng(StartZumSaeulenanfang_x - 0.5), CSng(90 - BarTemp / MaxWert_kosten * SaeulenHoehe - 0.5), 1, 1)
 
                         If GrafikOptionen.Check_WerteAnzeigen = True And ax.MeasureString("X.XX", SmallFont).Width <= 2 * SaeulenBreit Then
-                            ax.DrawString(Format(BarTemp, "0.00"), SmallFont, BlackBrush, CSng(StartZumSaeulenanfang_x - (ax.MeasureString("X.XX", SmallFont).Width / 2)), CSng(90 - BarTemp / MaxWert_kosten * SaeulenHoehe - ax.MeasureString("X", SmallFont).Height - 2))
+                            ax.DrawString(Format(BarTemp, "0.00"), SmallFont, BlackBrush, StartZumSaeulenanfang_x - (ax.MeasureString("X.XX", SmallFont).Width / 2), 90 - BarTemp / MaxWert_kosten * SaeulenHoehe - ax.MeasureString("X", SmallFont).Height - 2)
                         End If
                     End If
 
                     ' The date goes just below the lower axis only when "XX.XX." fits within two
                     ' bar widths; it is written even for entries without a point.
                     If ax.MeasureString("XX.XX.", SmallFont).Width <= 2 * SaeulenBreit Then
-                        ax.DrawString(Format(MonatVerbr(i).Datum.Day, "00") & "." & Format(MonatVerbr(i).Datum.Month, "00") & ".", SmallFont, BlackBrush, CSng(StartZumSaeulenanfang_x - (SaeulenBreit / 2)), 91)
+                        ax.DrawString(Format(MonatVerbr(i).Datum.Day, "00") & "." & Format(MonatVerbr(i).Datum.Month, "00") & ".", SmallFont, BlackBrush, StartZumSaeulenanfang_x - (SaeulenBreit / 2), 91)
                     End If
 
                     'Polygon erweitern
@@ -406,8 +406,8 @@ Partial Public Class frmAuswertung
                         ' A segment is drawn only when both neighbouring entries have litres and
                         ' known costs, so gaps appear around entries without a point.
                         If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 And MonatVerbr(i - 1).Kosten > -1 Then
-                            ax.DrawLine(myTextPen, CSng(StartZumSaeulenanfang_x), CSng(90 - ((MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor)) / MaxWert_kosten * SaeulenHoehe)) _
-                                , CSng(StartZumSaeulenanfang_x + 2 * SaeulenBreit), CSng(90 - (MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor)) / MaxWert_kosten * SaeulenHoehe))
+                            ax.DrawLine(myTextPen, StartZumSaeulenanfang_x, 90 - ((MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor)) / MaxWert_kosten * SaeulenHoehe) _
+                                , StartZumSaeulenanfang_x + 2 * SaeulenBreit, 90 - (MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor)) / MaxWert_kosten * SaeulenHoehe)
                         End If
                         'Polygon erweitern
                         StartZumSaeulenanfang_x += 2 * SaeulenBreit
@@ -422,7 +422,7 @@ Partial Public Class frmAuswertung
                     myTextPen.DashStyle = Drawing2D.DashStyle.Dash
                     ' The average line runs from just right of the axis to x 129, near the right
                     ' end of the axes.
-                    ax.DrawLine(myTextPen, Links + 1, CSng(90 - (KostenMittelwert) / MaxWert_kosten * SaeulenHoehe), CSng(110 + 19), CSng(90 - ((KostenMittelwert) / MaxWert_kosten) * SaeulenHoehe))
+                    ax.DrawLine(myTextPen, Links + 1, 90 - (KostenMittelwert) / MaxWert_kosten * SaeulenHoehe, CSng(110 + 19), 90 - ((KostenMittelwert) / MaxWert_kosten) * SaeulenHoehe)
                     'Und den Wert ausgeben
                     SecBrush.Color = GrafikOptionen.Farbe_Hintergrund
                     ' A rectangle in the background colour, as wide as the template "Mittelwert:
