@@ -34,21 +34,21 @@ Partial Public Class frmAuswertung
         grafik.ScaleTransform(picGrafik.Width / 135, picGrafik.Height / 100)
 
         '//////// Achsen und Skala
-        grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(45), CSng(130), CSng(45))
-        grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(90), CSng(130), CSng(90))
-        grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(45), CSng(coMinAbstand), CSng(10)) 'mittlere Y-Achse
-        grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(90), CSng(coMinAbstand), CSng(55)) ' untere Y-Achse
+        grafik.DrawLine(penAchse, coMinAbstand, CSng(45), CSng(130), CSng(45))
+        grafik.DrawLine(penAchse, coMinAbstand, CSng(90), CSng(130), CSng(90))
+        grafik.DrawLine(penAchse, coMinAbstand, CSng(45), coMinAbstand, CSng(10)) 'mittlere Y-Achse
+        grafik.DrawLine(penAchse, coMinAbstand, CSng(90), coMinAbstand, CSng(55)) ' untere Y-Achse
 
         Select Case Optionen.Sprache
             Case "Deutsch"
-                grafik.DrawString("Kraftstoffverbrauch", fontTitel, Brush_text, CSng(coMinAbstand), CSng(5)) ' Titel
-                grafik.DrawString("Kosten pro Liter", fontTitel, Brush_text, CSng(coMinAbstand), CSng(50)) ' Titel
+                grafik.DrawString("Kraftstoffverbrauch", fontTitel, Brush_text, coMinAbstand, CSng(5)) ' Titel
+                grafik.DrawString("Kosten pro Liter", fontTitel, Brush_text, coMinAbstand, CSng(50)) ' Titel
             Case "English"
-                grafik.DrawString("Fuel consumption", fontTitel, Brush_text, CSng(coMinAbstand), CSng(5)) ' Titel
-                grafik.DrawString("Cost per Liter", fontTitel, Brush_text, CSng(coMinAbstand), CSng(50)) ' Titel
+                grafik.DrawString("Fuel consumption", fontTitel, Brush_text, coMinAbstand, CSng(5)) ' Titel
+                grafik.DrawString("Cost per Liter", fontTitel, Brush_text, coMinAbstand, CSng(50)) ' Titel
             Case Else
-                grafik.DrawString("Kraftstoffverbrauch", fontTitel, Brush_text, CSng(coMinAbstand), CSng(5)) ' Titel
-                grafik.DrawString("Kosten pro Liter", fontTitel, Brush_text, CSng(coMinAbstand), CSng(50)) ' Titel
+                grafik.DrawString("Kraftstoffverbrauch", fontTitel, Brush_text, coMinAbstand, CSng(5)) ' Titel
+                grafik.DrawString("Kosten pro Liter", fontTitel, Brush_text, coMinAbstand, CSng(50)) ' Titel
         End Select
         grafik.RotateTransform(270) ' Text drehen
         ' Under the 270° rotation a point (x, y) lands at (y, -x). So x = -30 puts this label at
@@ -93,10 +93,10 @@ Partial Public Class frmAuswertung
                 ' Y-Marke malen
                 For i = 1 To 5
                     fltY = 45 - coScaleY / 5 * i
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
                     ' Subtracting one character width puts the label just left of the axis, and
                     ' half a line height centres it on the tick.
-                    grafik.DrawString(CStr(i), fontText, Brush_text, CSng(coMinAbstand) - grafik.MeasureString("X", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawString(CStr(i), fontText, Brush_text, coMinAbstand - grafik.MeasureString("X", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
 
             ElseIf fltVerbrauch > 5.0 And fltVerbrauch <= 10.0 Then
@@ -106,24 +106,24 @@ Partial Public Class frmAuswertung
                     ' Ticks every 2.5 up to 10, at y = 45 - 3 * 2.5 * i, that is 37.5, 30, 22.5
                     ' and 15.
                     fltY = 45 - coScaleY / 10 * (i * 2.5)
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
-                    grafik.DrawString(CStr(i * 2.5), fontText, Brush_text, CSng(coMinAbstand) - grafik.MeasureString("X.X", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
+                    grafik.DrawString(CStr(i * 2.5), fontText, Brush_text, coMinAbstand - grafik.MeasureString("X.X", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
             ElseIf fltVerbrauch > 10 And fltVerbrauch <= 15 Then
                 fltScaleSpanne = 15
                 ' Y-Marke malen
                 For i = 1 To 3
                     fltY = 45 - coScaleY / 15 * (i * 5)
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
-                    grafik.DrawString(CStr(i * 5), fontText, Brush_text, CSng(coMinAbstand) - grafik.MeasureString("XX", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
+                    grafik.DrawString(CStr(i * 5), fontText, Brush_text, coMinAbstand - grafik.MeasureString("XX", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
             ElseIf fltVerbrauch > 15 And fltVerbrauch <= 20 Then
                 fltScaleSpanne = 20
                 ' Y-Marke malen
                 For i = 1 To 4
                     fltY = 45 - coScaleY / 20 * (i * 5)
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
-                    grafik.DrawString(CStr(i * 5), fontText, Brush_text, CSng(coMinAbstand) - grafik.MeasureString("XX", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
+                    grafik.DrawString(CStr(i * 5), fontText, Brush_text, coMinAbstand - grafik.MeasureString("XX", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
             Else
                 ' Above 20 the span is the value itself, and no ticks or labels are drawn.
@@ -151,8 +151,8 @@ Partial Public Class frmAuswertung
                                                     ' 7.5 l/100km. On a span of 10 the bar is 7.5 / 10 *
                                                     ' 30 = 22.5 units tall, with its top at y = 22.5.
                                                     fltTagVerbrauch = 100 * .Liter(0) / (.KmStand(0) - JahrVerbr(j).KmStand(UBound(JahrVerbr(j).KmStand)))
-                                                    grafik.FillRectangle(Brush_Linie, fltRandbreite, CSng(45 - fltTagVerbrauch / fltScaleSpanne * coScaleY), CSng(fltXZwischenraum), CSng(fltTagVerbrauch / fltScaleSpanne * coScaleY))
-                                                    grafik.DrawRectangle(penAchse, fltRandbreite, CSng(45 - fltTagVerbrauch / fltScaleSpanne * coScaleY), CSng(fltXZwischenraum), CSng(fltTagVerbrauch / fltScaleSpanne * coScaleY))
+                                                    grafik.FillRectangle(Brush_Linie, fltRandbreite, 45 - fltTagVerbrauch / fltScaleSpanne * coScaleY, fltXZwischenraum, fltTagVerbrauch / fltScaleSpanne * coScaleY)
+                                                    grafik.DrawRectangle(penAchse, fltRandbreite, 45 - fltTagVerbrauch / fltScaleSpanne * coScaleY, fltXZwischenraum, fltTagVerbrauch / fltScaleSpanne * coScaleY)
 
                                                     ' wenn man die Zahl der aktuellen Zahl noch mit unterbringen kann (immer noch nur eine Stelle nach dem Komma)
                                                     If GrafikOptionen.Check_WerteAnzeigen_Kraftst And grafik.MeasureString("X.XX", fontText).Width <= 2 * fltXZwischenraum Then
@@ -172,8 +172,8 @@ Partial Public Class frmAuswertung
                                 Else
                                     If .KmStand(iTag) > 0 And .Liter(iTag) > 0 And .KmStand(iTag - 1) > 0 And .KmStand(iTag) > .KmStand(iTag - 1) Then ' km_Stände > 0 und höher als die KmStände zuvor
                                         fltTagVerbrauch = 100 * .Liter(iTag) / (.KmStand(iTag) - .KmStand(iTag - 1))
-                                        grafik.FillRectangle(Brush_Linie, fltRandbreite, CSng(45 - fltTagVerbrauch / fltScaleSpanne * coScaleY), CSng(fltXZwischenraum), CSng(fltTagVerbrauch / fltScaleSpanne * coScaleY))
-                                        grafik.DrawRectangle(penAchse, fltRandbreite, CSng(45 - fltTagVerbrauch / fltScaleSpanne * coScaleY), CSng(fltXZwischenraum), CSng(fltTagVerbrauch / fltScaleSpanne * coScaleY))
+                                        grafik.FillRectangle(Brush_Linie, fltRandbreite, 45 - fltTagVerbrauch / fltScaleSpanne * coScaleY, fltXZwischenraum, fltTagVerbrauch / fltScaleSpanne * coScaleY)
+                                        grafik.DrawRectangle(penAchse, fltRandbreite, 45 - fltTagVerbrauch / fltScaleSpanne * coScaleY, fltXZwischenraum, fltTagVerbrauch / fltScaleSpanne * coScaleY)
 
                                         ' wenn man die Zahl der aktuellen Zahl noch mit unterbringen kann (immer noch nur eine Stelle nach dem Komma)
                                         If GrafikOptionen.Check_WerteAnzeigen_Kraftst And grafik.MeasureString("X.XX", fontText).Width <= 2 * fltXZwischenraum Then
@@ -226,8 +226,8 @@ Partial Public Class frmAuswertung
                 ' Y-Marke malen
                 For i = 1 To 4
                     fltY = 90 - coScaleY / 1.0 * i * 0.25
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
-                    grafik.DrawString(CStr(i * 0.25), fontText, Brush_text, CSng(10) - grafik.MeasureString("X.XX", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
+                    grafik.DrawString(CStr(i * 0.25), fontText, Brush_text, CSng(10) - grafik.MeasureString("X.XX", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
 
             ElseIf fltVerbrauch > 1 And fltVerbrauch <= 2 Then
@@ -237,16 +237,16 @@ Partial Public Class frmAuswertung
                     ' Example for a span of 2: ticks at 0.5, 1, 1.5 and 2 land at y = 82.5, 75,
                     ' 67.5 and 60.
                     fltY = 90 - coScaleY / 2.0 * (i * 0.5)
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
-                    grafik.DrawString(CStr(i * 0.5), fontText, Brush_text, CSng(coMinAbstand) - grafik.MeasureString("X.X", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
+                    grafik.DrawString(CStr(i * 0.5), fontText, Brush_text, coMinAbstand - grafik.MeasureString("X.X", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
             ElseIf fltVerbrauch > 2 And fltVerbrauch <= 3 Then
                 fltScaleSpanne = 3.0
                 ' Y-Marke malen
                 For i = 1 To 3
                     fltY = 90 - coScaleY / 3 * i
-                    grafik.DrawLine(penAchse, CSng(coMinAbstand), CSng(fltY), CSng(coMinAbstand + 1), CSng(fltY))
-                    grafik.DrawString(CStr(i), fontText, Brush_text, CSng(coMinAbstand) - grafik.MeasureString("X", fontText).Width, CSng(fltY) - grafik.MeasureString("X", fontText).Height / 2)
+                    grafik.DrawLine(penAchse, coMinAbstand, fltY, coMinAbstand + 1, fltY)
+                    grafik.DrawString(CStr(i), fontText, Brush_text, coMinAbstand - grafik.MeasureString("X", fontText).Width, fltY - grafik.MeasureString("X", fontText).Height / 2)
                 Next i
             Else
                 fltScaleSpanne = fltVerbrauch
@@ -274,7 +274,7 @@ Partial Public Class frmAuswertung
 
                                     ' wenn man die Zahl der aktuellen Zahl noch mit unterbringen kann (immer noch nur eine Stelle nach dem Komma)
                                     If GrafikOptionen.Check_WerteAnzeigen_Kraftst And grafik.MeasureString("X.XX", fontText).Width <= 2 * fltXZwischenraum Then
-                                        grafik.DrawString(Format(fltKostenpL, "0.00"), fontText, Brush_text, CSng(fltRandbreite - grafik.MeasureString("X.XX", fontText).Width / 2), CSng((90 - (fltKostenpL / fltScaleSpanne * coScaleY)) - grafik.MeasureString("X", fontText).Height - 2))
+                                        grafik.DrawString(Format(fltKostenpL, "0.00"), fontText, Brush_text, fltRandbreite - grafik.MeasureString("X.XX", fontText).Width / 2, (90 - (fltKostenpL / fltScaleSpanne * coScaleY)) - grafik.MeasureString("X", fontText).Height - 2)
                                     End If
                                 End If
                                 fltRandbreite += 2 * fltXZwischenraum ' wieder der linke Rand
@@ -307,7 +307,7 @@ Partial Public Class frmAuswertung
                                                     ' fltXZwischenraum to the left, even across months.
                                                     ' Slots run on without a break over all months, and
                                                     ' the months skipped by the search have no entries.
-                                                    grafik.DrawLine(penKostenMittelw, CSng(fltRandbreite - 2 * fltXZwischenraum), CSng(90 - (fltKostenpL / fltScaleSpanne * coScaleY)), CSng(fltRandbreite), CSng(90 - (fltKosten / fltScaleSpanne * coScaleY)))
+                                                    grafik.DrawLine(penKostenMittelw, fltRandbreite - 2 * fltXZwischenraum, 90 - (fltKostenpL / fltScaleSpanne * coScaleY), fltRandbreite, 90 - (fltKosten / fltScaleSpanne * coScaleY))
                                                 End If
                                                 Exit For
                                             End If
@@ -318,11 +318,11 @@ Partial Public Class frmAuswertung
                                     ' litres or cost, the segment is left out and the curve shows
                                     ' a gap.
                                     If .Liter(iTag) > 0 And .Liter(iTag - 1) > 0 And .Kosten(iTag) > -1 And .Kosten(iTag - 1) > -1 Then
-                                        fltKostenpL = CSng(.Kosten(iTag - 1) / .Liter(iTag - 1))  '  letzter Tag (iTag -1)
+                                        fltKostenpL = .Kosten(iTag - 1) / .Liter(iTag - 1)  '  letzter Tag (iTag -1)
                                         fltKostenpL /= Optionen.StdWaehrung.Faktor
                                         fltKosten = .Kosten(iTag) / .Liter(iTag) ' heutiger Tag (iTag)
                                         fltKosten /= Optionen.StdWaehrung.Faktor
-                                        grafik.DrawLine(penKostenMittelw, CSng(fltRandbreite - 2 * fltXZwischenraum), CSng(90 - (fltKostenpL / fltScaleSpanne * coScaleY)), CSng(fltRandbreite), CSng(90 - (fltKosten / fltScaleSpanne * coScaleY)))
+                                        grafik.DrawLine(penKostenMittelw, fltRandbreite - 2 * fltXZwischenraum, 90 - (fltKostenpL / fltScaleSpanne * coScaleY), fltRandbreite, 90 - (fltKosten / fltScaleSpanne * coScaleY))
                                     End If
                                 End If
                                 fltRandbreite += 2 * fltXZwischenraum ' wieder der linke Rand
@@ -339,12 +339,12 @@ Partial Public Class frmAuswertung
                     penKostenMittelw.Color = GrafikOptionen.Farbe_Linie_Mittelwert
                     penKostenMittelw.DashStyle = Drawing2D.DashStyle.Dash
 
-                    grafik.DrawLine(penKostenMittelw, coMinAbstand + 1, CSng(90 - (fltMittelwert / fltScaleSpanne * coScaleY)), 129, CSng(90 - (fltMittelwert / fltScaleSpanne * coScaleY)))
+                    grafik.DrawLine(penKostenMittelw, coMinAbstand + 1, 90 - (fltMittelwert / fltScaleSpanne * coScaleY), 129, 90 - (fltMittelwert / fltScaleSpanne * coScaleY))
 
                     ' The rectangle blanks the dashed line under the label so the text stays
                     ' readable. Its width is measured from the German template for both languages.
                     Brush_Linie.Color = GrafikOptionen.Farbe_Hintergrund_Kraftst
-                    grafik.FillRectangle(Brush_Linie, CSng(90), CSng(90 - (fltMittelwert / fltScaleSpanne * coScaleY) + grafik.MeasureString("X", fontText).Height * 0.3), CSng(grafik.MeasureString("Mittelwert: X.XX XXX/l", fontText).Width), CSng(grafik.MeasureString("X", fontText).Height))
+                    grafik.FillRectangle(Brush_Linie, CSng(90), CSng(90 - (fltMittelwert / fltScaleSpanne * coScaleY) + grafik.MeasureString("X", fontText).Height * 0.3), grafik.MeasureString("Mittelwert: X.XX XXX/l", fontText).Width, grafik.MeasureString("X", fontText).Height)
 
                     Select Case Optionen.Sprache
                         Case "Deutsch"
