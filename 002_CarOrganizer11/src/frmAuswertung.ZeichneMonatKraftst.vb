@@ -36,25 +36,25 @@ Partial Public Class frmAuswertung
         objGraphic.ScaleTransform(CType(picGrafik.Width / 135, Single), CType(picGrafik.Height / 100, Single))
 
         'Zeichne Achsen
-        objGraphic.DrawLine(pnAchse, 11, 45, 130, 45)
+        objGraphic.DrawLine(pnAchse, sng_PosX_Saeulen, 45, 130, 45)
         ' Baseline of the lower cost chart at y = 90 (sng_Einheit_y * 3); the upper consumption
         ' chart uses y = 45, each 30 units high.
-        objGraphic.DrawLine(pnAchse, 11, 90, 130, 90)
-        objGraphic.DrawLine(pnAchse, 11, 45, 11, 10)
-        objGraphic.DrawLine(pnAchse, 11, 90, 11, 55)
+        objGraphic.DrawLine(pnAchse, sng_PosX_Saeulen, 90, 130, 90)
+        objGraphic.DrawLine(pnAchse, sng_PosX_Saeulen, 45, sng_PosX_Saeulen, 10)
+        objGraphic.DrawLine(pnAchse, sng_PosX_Saeulen, 90, sng_PosX_Saeulen, 55)
 
         'Zeichne Ueberschrift
         Select Case Optionen.Sprache
             Case "Deutsch"
-                objGraphic.DrawString("Kraftstoffverbrauch", frFettSchrift, bsSchwarz, 11, 5)
-                objGraphic.DrawString("Kosten pro Liter", frFettSchrift, bsSchwarz, 11, 50)
+                objGraphic.DrawString("Kraftstoffverbrauch", frFettSchrift, bsSchwarz, sng_PosX_Saeulen, 5)
+                objGraphic.DrawString("Kosten pro Liter", frFettSchrift, bsSchwarz, sng_PosX_Saeulen, 50)
             Case "English"
-                objGraphic.DrawString("Fuel consumption", frFettSchrift, bsSchwarz, 11, 5)
-                objGraphic.DrawString("Cost per Liter", frFettSchrift, bsSchwarz, 11, 50)
+                objGraphic.DrawString("Fuel consumption", frFettSchrift, bsSchwarz, sng_PosX_Saeulen, 5)
+                objGraphic.DrawString("Cost per Liter", frFettSchrift, bsSchwarz, sng_PosX_Saeulen, 50)
             ' Any other language setting falls back to the German labels.
             Case Else
-                objGraphic.DrawString("Kraftstoffverbrauch", frFettSchrift, bsSchwarz, 11, 5)
-                objGraphic.DrawString("Kosten pro Liter", frFettSchrift, bsSchwarz, 11, 50)
+                objGraphic.DrawString("Kraftstoffverbrauch", frFettSchrift, bsSchwarz, sng_PosX_Saeulen, 5)
+                objGraphic.DrawString("Kosten pro Liter", frFettSchrift, bsSchwarz, sng_PosX_Saeulen, 50)
         End Select
 
         'Zeichne Achseneinheiten
