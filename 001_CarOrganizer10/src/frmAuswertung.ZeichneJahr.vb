@@ -9,7 +9,7 @@ Partial Public Class frmAuswertung
         Dim HMonat As Integer
         Dim KrVerbr_Mittel As Single
         Dim y As Single
-        Dim Rand As Single = 30
+        Dim SaeulenHoehe As Single = 30
         Dim KrVerbr_Max_Rundung As Single
         Dim Kosten_Max_Rundung As Single
         Dim Kosten_Gesamt, Kosten_Mittel As Single
@@ -34,7 +34,7 @@ Partial Public Class frmAuswertung
         Dim g As Graphics = picGrafik.CreateGraphics
         ' Maps the box onto a fixed 135 x 100 grid, so all coordinates below are in these units
         ' whatever the control size. The upper chart has its baseline at 45 and the lower one at
-        ' 90, each Rand (30) units high.
+        ' 90, each SaeulenHoehe (30) units high.
         g.ScaleTransform(picGrafik.Width() / 135, picGrafik.Height() / 100)
         g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, 45, 130, 45)
         g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, 90, 130, 90)
@@ -88,28 +88,28 @@ Partial Public Class frmAuswertung
             If KrVerbr_Max > 0 And KrVerbr_Max <= 5 Then
                 KrVerbr_Max_Rundung = 5
                 For y = 1 To 5
-                    yPos = 45 - (Rand / 5) * y
+                    yPos = 45 - (SaeulenHoehe / 5) * y
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y), FontNormal, hPinsel, Abstand_Rand - g.MeasureString("X", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
                 Next y
             ElseIf KrVerbr_Max > 5 And KrVerbr_Max <= 10 Then
                 KrVerbr_Max_Rundung = 10
                 For y = 1 To 4
-                    yPos = 45 - (Rand / 10) * (y * 2.5)
+                    yPos = 45 - (SaeulenHoehe / 10) * (y * 2.5)
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y * 2.5), FontNormal, hPinsel, Abstand_Rand - g.MeasureString("X.X", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
                 Next y
             ElseIf KrVerbr_Max > 10 And KrVerbr_Max <= 15 Then
                 KrVerbr_Max_Rundung = 15
                 For y = 1 To 3
-                    yPos = 45 - (Rand / 15) * (y * 5)
+                    yPos = 45 - (SaeulenHoehe / 15) * (y * 5)
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y * 5), FontNormal, hPinsel, Abstand_Rand - g.MeasureString("XX", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
                 Next y
             ElseIf KrVerbr_Max > 15 And KrVerbr_Max <= 20 Then
                 KrVerbr_Max_Rundung = 20
                 For y = 1 To 4
-                    yPos = 45 - (Rand / 20) * (y * 5)
+                    yPos = 45 - (SaeulenHoehe / 20) * (y * 5)
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y * 5), FontNormal, hPinsel, Abstand_Rand - g.MeasureString("XX", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
                 Next y
@@ -147,12 +147,12 @@ Partial Public Class frmAuswertung
                                             ' high.
                                             KrVerbr = 100 * JahrVerbr(HMonat).Liter(0) / (JahrVerbr(HMonat).KmStand(0) - JahrVerbr(HMonat - 1).KmStand(UBound(JahrVerbr(HMonat - 1).KmStand)))
 
-                                            g.FillRectangle(hPinselhintergrund, x, 45 - KrVerbr / KrVerbr_Max_Rundung * Rand, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * Rand)
-                                            g.DrawRectangle(hStiftRahmen_Saeulen, x, 45 - KrVerbr / KrVerbr_Max_Rundung * Rand, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * Rand)
+                                            g.FillRectangle(hPinselhintergrund, x, 45 - KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe)
+                                            g.DrawRectangle(hStiftRahmen_Saeulen, x, 45 - KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe)
                                             ' Value labels appear only if "X.XX" fits within one
                                             ' bar plus its gap.
                                             If GrafikOptionen.Check_WerteAnzeigen = True And g.MeasureString("X.XX", FontNormal).Width <= 2 * SpaltenWidth Then
-                                                g.DrawString(Format(KrVerbr, "0.00"), FontNormal, hPinsel, x, 45 - KrVerbr / KrVerbr_Max_Rundung * Rand - g.MeasureString("X", FontNormal).Height)
+                                                g.DrawString(Format(KrVerbr, "0.00"), FontNormal, hPinsel, x, 45 - KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe - g.MeasureString("X", FontNormal).Height)
                                             End If
 
                                         End If
@@ -162,10 +162,10 @@ Partial Public Class frmAuswertung
                                 If JahrVerbr(HMonat).KmStand(j) > 0 And JahrVerbr(HMonat).Liter(j) > 0 And JahrVerbr(HMonat).KmStand(j - 1) > 0 And JahrVerbr(HMonat).KmStand(j) > JahrVerbr(HMonat).KmStand(j - 1) Then
                                     KrVerbr = 100 * JahrVerbr(HMonat).Liter(j) / (JahrVerbr(HMonat).KmStand(j) - JahrVerbr(HMonat).KmStand(j - 1))
 
-                                    g.FillRectangle(hPinselhintergrund, x, 45 - KrVerbr / KrVerbr_Max_Rundung * Rand, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * Rand)
-                                    g.DrawRectangle(hStiftRahmen_Saeulen, x, 45 - KrVerbr / KrVerbr_Max_Rundung * Rand, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * Rand)
+                                    g.FillRectangle(hPinselhintergrund, x, 45 - KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe)
+                                    g.DrawRectangle(hStiftRahmen_Saeulen, x, 45 - KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe, SpaltenWidth, KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe)
                                     If GrafikOptionen.Check_WerteAnzeigen = True And g.MeasureString("X.XX", FontNormal).Width <= 2 * SpaltenWidth Then
-                                        g.DrawString(Format(KrVerbr, "0.00"), FontNormal, hPinsel, x, 45 - KrVerbr / KrVerbr_Max_Rundung * Rand - g.MeasureString("X", FontNormal).Height)
+                                        g.DrawString(Format(KrVerbr, "0.00"), FontNormal, hPinsel, x, 45 - KrVerbr / KrVerbr_Max_Rundung * SaeulenHoehe - g.MeasureString("X", FontNormal).Height)
                                     End If
                                 End If
                             End If
@@ -205,7 +205,7 @@ Partial Public Class frmAuswertung
             If KrVerbr_Max > 0 And KrVerbr_Max <= 1 Then
                 Kosten_Max_Rundung = 1
                 For y = 1 To 4
-                    yPos = 90 - (Rand / 1) * y * 0.25
+                    yPos = 90 - (SaeulenHoehe / 1) * y * 0.25
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y * 0.25), FontNormal, hPinsel, 10 - g.MeasureString("X.XX", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
 
@@ -213,7 +213,7 @@ Partial Public Class frmAuswertung
             ElseIf KrVerbr_Max > 1 And KrVerbr_Max <= 2 Then
                 Kosten_Max_Rundung = 2
                 For y = 1 To 4
-                    yPos = 90 - (Rand / 2) * (y * 0.5)
+                    yPos = 90 - (SaeulenHoehe / 2) * (y * 0.5)
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y * 0.5), FontNormal, hPinsel, Abstand_Rand - g.MeasureString("X.X", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
                 Next y
@@ -221,7 +221,7 @@ Partial Public Class frmAuswertung
             ElseIf KrVerbr_Max > 2 And KrVerbr_Max <= 3 Then
                 Kosten_Max_Rundung = 3
                 For y = 1 To 3
-                    yPos = 90 - (Rand / 3) * y
+                    yPos = 90 - (SaeulenHoehe / 3) * y
                     g.DrawLine(hStiftRahmen_Saeulen, Abstand_Rand, yPos, Abstand_Rand + 1, yPos)
                     g.DrawString(CStr(y), FontNormal, hPinsel, Abstand_Rand - g.MeasureString("X", FontNormal).Width, yPos - g.MeasureString("X", FontNormal).Height / 2)
                 Next y
@@ -255,11 +255,11 @@ Partial Public Class frmAuswertung
                                 Kosten_alteWert = JahrVerbr(HMonat).Kosten(j) / JahrVerbr(HMonat).Liter(j)
                                 Kosten_alteWert /= Optionen.StdWaehrung.Faktor
                                 ' The dot is 1 unit across, centred on the value.
-                                g.FillEllipse(hPinselhintergrund, x - 0.5F, 90 - Kosten_alteWert / Kosten_Max_Rundung * Rand - 0.5F, 1, 1)
-                                g.DrawEllipse(hStiftRahmen_Punkte, x - 0.5F, 90 - Kosten_alteWert / Kosten_Max_Rundung * Rand - 0.5F, 1, 1)
+                                g.FillEllipse(hPinselhintergrund, x - 0.5F, 90 - Kosten_alteWert / Kosten_Max_Rundung * SaeulenHoehe - 0.5F, 1, 1)
+                                g.DrawEllipse(hStiftRahmen_Punkte, x - 0.5F, 90 - Kosten_alteWert / Kosten_Max_Rundung * SaeulenHoehe - 0.5F, 1, 1)
 
                                 If GrafikOptionen.Check_WerteAnzeigen = True And g.MeasureString("X.XX", FontNormal).Width <= 2 * SpaltenWidth Then
-                                    g.DrawString(Format(Kosten_alteWert, "0.00"), FontNormal, hPinsel, x - g.MeasureString("X.XX", FontNormal).Width / 2, 90 - Kosten_alteWert / Kosten_Max_Rundung * Rand - g.MeasureString("X", FontNormal).Height - 2)
+                                    g.DrawString(Format(Kosten_alteWert, "0.00"), FontNormal, hPinsel, x - g.MeasureString("X.XX", FontNormal).Width / 2, 90 - Kosten_alteWert / Kosten_Max_Rundung * SaeulenHoehe - g.MeasureString("X", FontNormal).Height - 2)
                                 End If
 
                             End If
@@ -287,7 +287,7 @@ Partial Public Class frmAuswertung
                                             Kosten_alteWert /= Optionen.StdWaehrung.Faktor
                                             Kosten_neueWert = JahrVerbr(HMonat).Kosten(0) / JahrVerbr(HMonat).Liter(0)
                                             Kosten_neueWert /= Optionen.StdWaehrung.Faktor
-                                            g.DrawLine(hStiftRahmen_Punkte, x - 2 * SpaltenWidth, 90 - Kosten_alteWert / Kosten_Max_Rundung * Rand, x, 90 - Kosten_neueWert / Kosten_Max_Rundung * Rand)
+                                            g.DrawLine(hStiftRahmen_Punkte, x - 2 * SpaltenWidth, 90 - Kosten_alteWert / Kosten_Max_Rundung * SaeulenHoehe, x, 90 - Kosten_neueWert / Kosten_Max_Rundung * SaeulenHoehe)
                                         End If
                                     End If
                                 End If
@@ -298,7 +298,7 @@ Partial Public Class frmAuswertung
                                     Kosten_alteWert /= Optionen.StdWaehrung.Faktor
                                     Kosten_neueWert = JahrVerbr(HMonat).Kosten(j) / JahrVerbr(HMonat).Liter(j)
                                     Kosten_neueWert /= Optionen.StdWaehrung.Faktor
-                                    g.DrawLine(hStiftRahmen_Punkte, x - 2 * SpaltenWidth, 90 - Kosten_alteWert / Kosten_Max_Rundung * Rand, x, 90 - Kosten_neueWert / Kosten_Max_Rundung * Rand)
+                                    g.DrawLine(hStiftRahmen_Punkte, x - 2 * SpaltenWidth, 90 - Kosten_alteWert / Kosten_Max_Rundung * SaeulenHoehe, x, 90 - Kosten_neueWert / Kosten_Max_Rundung * SaeulenHoehe)
                                 End If
                             End If
                             x += 2 * SpaltenWidth
@@ -314,22 +314,22 @@ Partial Public Class frmAuswertung
                     hStiftRahmen_Punkte.Width = 0.1
                     hStiftRahmen_Punkte.Color = GrafikOptionen.Farbe_Linie_Mittelwert
                     hStiftRahmen_Punkte.DashStyle = Drawing2D.DashStyle.Dash
-                    g.DrawLine(hStiftRahmen_Punkte, Abstand_Rand + 1, 90 - Kosten_Mittel / Kosten_Max_Rundung * Rand, 129, 90 - Kosten_Mittel / Kosten_Max_Rundung * Rand)
+                    g.DrawLine(hStiftRahmen_Punkte, Abstand_Rand + 1, 90 - Kosten_Mittel / Kosten_Max_Rundung * SaeulenHoehe, 129, 90 - Kosten_Mittel / Kosten_Max_Rundung * SaeulenHoehe)
 
                     ' Fills a background-coloured box behind the label so the dashed line doesn't
                     ' run through the text. Its width is measured from a template string.
                     hPinselhintergrund.Color = GrafikOptionen.Farbe_Hintergrund
-                    g.FillRectangle(hPinselhintergrund, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * Rand + g.MeasureString("X", FontNormal).Height * 0.3F, g.MeasureString("Mittelwert: X.XX XXX/l", FontNormal).Width, g.MeasureString("X", FontNormal).Height)
+                    g.FillRectangle(hPinselhintergrund, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * SaeulenHoehe + g.MeasureString("X", FontNormal).Height * 0.3F, g.MeasureString("Mittelwert: X.XX XXX/l", FontNormal).Width, g.MeasureString("X", FontNormal).Height)
 
                     Select Case Optionen.Sprache
                         Case "Deutsch"
                             ' The label sits 0.3 text heights below the mean line, starting at x =
                             ' 90.
-                            g.DrawString("Mittelwert: " & Format(Kosten_Mittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontNormal, hPinsel, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * Rand + g.MeasureString("X", FontNormal).Height * 0.3)
+                            g.DrawString("Mittelwert: " & Format(Kosten_Mittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontNormal, hPinsel, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * SaeulenHoehe + g.MeasureString("X", FontNormal).Height * 0.3)
                         Case "English"
-                            g.DrawString("Average: " & Format(Kosten_Mittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontNormal, hPinsel, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * Rand + g.MeasureString("X", FontNormal).Height * 0.3)
+                            g.DrawString("Average: " & Format(Kosten_Mittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontNormal, hPinsel, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * SaeulenHoehe + g.MeasureString("X", FontNormal).Height * 0.3)
                         Case Else
-                            g.DrawString("Mittelwert: " & Format(Kosten_Mittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontNormal, hPinsel, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * Rand + g.MeasureString("X", FontNormal).Height * 0.3)
+                            g.DrawString("Mittelwert: " & Format(Kosten_Mittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontNormal, hPinsel, 90, 90 - Kosten_Mittel / Kosten_Max_Rundung * SaeulenHoehe + g.MeasureString("X", FontNormal).Height * 0.3)
                     End Select
                 End If
 
