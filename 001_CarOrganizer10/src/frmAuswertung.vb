@@ -457,11 +457,11 @@ Partial Public Class frmAuswertung
     Private Sub mnuOptionen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOptionen.Click
 
         'Neue Form erstellen
-        Dim frmAuswertung As New frmAuswertungOptionen
+        Dim objOptFormAusw As New frmAuswertungOptionen
 
         'Form modal anzeigen
-        frmAuswertung.ShowDialog()
-        frmAuswertung.Dispose()
+        objOptFormAusw.ShowDialog()
+        objOptFormAusw.Dispose()
 
         'Zeichnet das Diagramm
         Zeichne_Diagramm()
@@ -481,7 +481,7 @@ Partial Public Class frmAuswertung
     Private Sub cmdDrucken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDrucken.Click
 
         'Deklarationsteil
-        Dim ct_fltSumme As Single = 0
+        Dim sumkosten As Single = 0
         Dim i As Integer
 
         If mnuMonat.Checked = True Then
@@ -496,12 +496,12 @@ Partial Public Class frmAuswertung
                 ' Adds the four cost sums of all twelve months, so JahresUebersicht must hold at
                 ' least entries 0 to 11. For example, a single month with SummeTanken 50 gives a
                 ' total of 50, which is enough to print.
-                ct_fltSumme = ct_fltSumme + JahresUebersicht(i).SummeTanken + JahresUebersicht(i).SummeService + JahresUebersicht(i).SummeFixKosten + JahresUebersicht(i).SummeSonstiges
+                sumkosten = sumkosten + JahresUebersicht(i).SummeTanken + JahresUebersicht(i).SummeService + JahresUebersicht(i).SummeFixKosten + JahresUebersicht(i).SummeSonstiges
             Next i
 
             ' Only a total of exactly zero counts as "no data" for the year view. In that case
             ' nothing is printed and no dialog appears.
-            If ct_fltSumme = 0 Then Exit Sub
+            If sumkosten = 0 Then Exit Sub
 
         End If
 
