@@ -29,7 +29,7 @@ Partial Public Class frmAuswertung
         Dim SBrushSchwarz, SBrushHell As SolidBrush
         Dim Stift As Pen
         Dim Filename As String
-        Dim NeuesBlatt As Boolean, ExistDatei As Boolean
+        Dim DruckFertig As Boolean, ExistDatei As Boolean
         Dim MaxSpaltBreite(3) As Single
         Dim Summe As Single
         Dim aktPos As Single = 0
@@ -38,7 +38,7 @@ Partial Public Class frmAuswertung
         Dim AktHoehe As Single
         Dim Counter As Integer
         Dim Zwischen As Integer
-        Dim Sprache As String
+        Dim Beschriftung As String
         Dim Tabelle As New DataTable
         Dim vTab As New DataView(Tabelle)
 
@@ -91,22 +91,22 @@ Partial Public Class frmAuswertung
 
             Case "Deutsch"
                 If mnuMonat.Checked Then
-                    Sprache = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & MonthName(Datum.Month) & " " & CStr(Datum.Year) & ")"
+                    Beschriftung = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & MonthName(Datum.Month) & " " & CStr(Datum.Year) & ")"
                 Else
-                    Sprache = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & CStr(Datum.Year) & ")"
+                    Beschriftung = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & CStr(Datum.Year) & ")"
                 End If
 
             Case "English"
                 If mnuMonat.Checked Then
-                    Sprache = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & MonthName(Datum.Month) & " " & CStr(Datum.Year) & ")"
+                    Beschriftung = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & MonthName(Datum.Month) & " " & CStr(Datum.Year) & ")"
                 Else
-                    Sprache = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & CStr(Datum.Year) & ")"
+                    Beschriftung = "Overview for " & Erm_FzgName(Optionen.DefFzgID) & " (" & CStr(Datum.Year) & ")"
                 End If
             Case Else
                 If mnuMonat.Checked Then
-                    Sprache = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & MonthName(Datum.Month) & " " & CStr(Datum.Year) & ")"
+                    Beschriftung = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & MonthName(Datum.Month) & " " & CStr(Datum.Year) & ")"
                 Else
-                    Sprache = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & CStr(Datum.Year) & ")"
+                    Beschriftung = "Übersicht für " & Erm_FzgName(Optionen.DefFzgID) & " (" & CStr(Datum.Year) & ")"
                 End If
 
         End Select
@@ -114,7 +114,7 @@ Partial Public Class frmAuswertung
         'Titel drucken
         e.Graphics.FillRectangle(SBrushHell, Titel)
         e.Graphics.DrawRectangle(Stift, Titel)
-        e.Graphics.DrawString(Sprache, FontTitel, SBrushSchwarz, LRand + (SeitenBreite - LRand - RRand - e.Graphics.MeasureString(Sprache, FontTitel).Width) / 2, ORand + (Titel.Height - e.Graphics.MeasureString(Sprache, FontTitel).Height) / 2)
+        e.Graphics.DrawString(Beschriftung, FontTitel, SBrushSchwarz, LRand + (SeitenBreite - LRand - RRand - e.Graphics.MeasureString(Beschriftung, FontTitel).Width) / 2, ORand + (Titel.Height - e.Graphics.MeasureString(Beschriftung, FontTitel).Height) / 2)
 
         'Gesamtkosten drucken
         If GesamtSeite <= 0 Then
@@ -174,7 +174,7 @@ Partial Public Class frmAuswertung
                 Do
                     'Abbruchbedingung der Seite
                     If AuswSeite > TabelleKosten.Rows.Count - 1 Then
-                        NeuesBlatt = True
+                        DruckFertig = True
                         Exit Do
                     Else
                         Daten(0) = CStr(ViewTabelleKostenAnzeige(AuswSeite)(0))
@@ -203,10 +203,10 @@ Partial Public Class frmAuswertung
 
                 ' On the first list page in year mode this forces the January heading.
                 If GesamtSeite = 1 And MonatsSeite = 0 Then AuswSeite = -1
-                ' The loop stops after December, or once December's total has set NeuesBlatt.
+                ' The loop stops after December, or once December's total has set DruckFertig.
                 Do
                     'Kosten der einzelnen Monate laden
-                    If MonatsSeite > 11 Or (MonatsSeite = 11 And NeuesBlatt) Then
+                    If MonatsSeite > 11 Or (MonatsSeite = 11 And DruckFertig) Then
                         Exit Do
                     End If
 
@@ -281,22 +281,22 @@ Partial Public Class frmAuswertung
                                     If aktPos1 <= Monat.Height Then
                                         If MonatsSeite >= 11 Then
                                             ' December's total, once printed, marks the last page.
-                                            NeuesBlatt = True
+                                            DruckFertig = True
                                         End If
 
                                         'Summentext drucken
                                         Select Case Optionen.Sprache
                                             Case "Deutsch"
-                                                Sprache = "Summe: "
+                                                Beschriftung = "Summe: "
                                             Case "English"
-                                                Sprache = "Total: "
+                                                Beschriftung = "Total: "
                                             Case Else
-                                                Sprache = "Summe: "
+                                                Beschriftung = "Summe: "
                                         End Select
                                         ' The label ends at the right edge of the description
                                         ' column. The amount starts in the third column and the
                                         ' currency name in the fourth.
-                                        e.Graphics.DrawString(Sprache, FontDruckenFett, SBrushSchwarz, Monat.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) - e.Graphics.MeasureString(Sprache, FontDruckenFett).Width, aktY)
+                                        e.Graphics.DrawString(Beschriftung, FontDruckenFett, SBrushSchwarz, Monat.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) - e.Graphics.MeasureString(Beschriftung, FontDruckenFett).Width, aktY)
 
                                         If Summe < 0 Then
                                             Select Case Optionen.Sprache
@@ -377,7 +377,7 @@ Partial Public Class frmAuswertung
                     MonatsSeite += 1
                     'Seitenrüberlauf und Monatanzahl überprüfen
                     If MonatsSeite > 11 Then
-                        NeuesBlatt = True
+                        DruckFertig = True
                     End If
 
                     'Wenn ein neuer Monat dazwischenkommt, den Zähler auf -1 setzen, damit die Überschrift für den Monat gedruckt wird
@@ -399,7 +399,7 @@ Partial Public Class frmAuswertung
         e.Graphics.DrawString("www.vendor.example", FontDrucken, SBrushSchwarz, SeitenBreite - RRand - e.Graphics.MeasureString("www.vendor.example", FontDrucken).Width, Kraftst.Bottom + SeitenHoehe * 0.015)
 
         'gucken, ob es eine weitere Seite gibt
-        If NeuesBlatt Then
+        If DruckFertig Then
             'zurücksetzen
             AuswSeite = 0
             MonatsSeite = 0

@@ -82,11 +82,11 @@ Partial Public Class frmAuswertung
         Else
             SaeulenRahmenX = (Rahmen.Width - yAbstand - xAbstand) / ((UBound(MonatVerbr) + 1) * 2 + 1)
         End If
-        Dim GesamtVerbr As Single
+        Dim GesamtKost As Single
         Dim MittelwVerbr As Single
         Dim MittelwVerbrKosten As Single
         Dim MaxDurchschnVerbr As Single
-        Kraftstoffmonatsverbrauch(MonatVerbr, GesamtVerbr, MittelwVerbrKosten, MittelwVerbr, MaxDurchschnVerbr, MinDurchschnVerbr)
+        Kraftstoffmonatsverbrauch(MonatVerbr, GesamtKost, MittelwVerbrKosten, MittelwVerbr, MaxDurchschnVerbr, MinDurchschnVerbr)
 
         Dim Faktor_Achse As Single
 
