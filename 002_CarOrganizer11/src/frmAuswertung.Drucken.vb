@@ -10,11 +10,11 @@ Partial Public Class frmAuswertung
     Private Page_aktuell As Integer
     ''' <summary>
     ''' These persist between PrintPage calls. Page_aktuell is the page index, and 0 is the summary
-    ''' page. Zeile_aktuell is the month index 0 to 11 in the yearly view. Monat_aktuell is the next
+    ''' page. Monat_aktuell is the month index 0 to 11 in the yearly view. Zeile_aktuell is the next
     ''' row to print, and -1 means the month's title and column header are still due.
     ''' </summary>
-    Private Zeile_aktuell As Integer
     Private Monat_aktuell As Integer
+    Private Zeile_aktuell As Integer
 #End Region
 
 #Region "Drucken"
@@ -224,7 +224,7 @@ Partial Public Class frmAuswertung
                 ' Durchlauf der Daten Druck
                 Do
                     ' Abfrage ob Ende der Daten
-                    If Monat_aktuell > TabelleKosten.Rows.Count - 1 Then
+                    If Zeile_aktuell > TabelleKosten.Rows.Count - 1 Then
 
                         Zeile_fertig = True
                         Exit Do
@@ -232,10 +232,10 @@ Partial Public Class frmAuswertung
                     End If
 
                     ' Einlesung Daten in Druck Datenbereich
-                    Zeile_DocAusw(0) = ViewTabelleKostenAnzeige(Monat_aktuell).Item(0)
-                    Zeile_DocAusw(1) = ViewTabelleKostenAnzeige(Monat_aktuell).Item(2)
-                    Zeile_DocAusw(2) = ViewTabelleKostenAnzeige(Monat_aktuell).Item(3)
-                    Zeile_DocAusw(3) = ViewTabelleKostenAnzeige(Monat_aktuell).Item(4)
+                    Zeile_DocAusw(0) = ViewTabelleKostenAnzeige(Zeile_aktuell).Item(0)
+                    Zeile_DocAusw(1) = ViewTabelleKostenAnzeige(Zeile_aktuell).Item(2)
+                    Zeile_DocAusw(2) = ViewTabelleKostenAnzeige(Zeile_aktuell).Item(3)
+                    Zeile_DocAusw(3) = ViewTabelleKostenAnzeige(Zeile_aktuell).Item(4)
 
                     ' Erm endgültige höhe der Drucklinie.
                     Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(Tabellen_Kaltstart, Zeile_DocAusw, FirmenText_Font, sender, e)
@@ -253,8 +253,8 @@ Partial Public Class frmAuswertung
                     ' Drucken der Zeile.
                     Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, Tabellen_Kaltstart, False, sender, e)
 
-                    ' Erhöhung Monat um eins
-                    Monat_aktuell += 1
+                    ' Erhöhung Zeile um eins
+                    Zeile_aktuell += 1
 
                 Loop
 
@@ -263,19 +263,19 @@ Partial Public Class frmAuswertung
                 Zeile_Y_Folgezeile = Rect_Druckbereich1.Top
                 ' The yearly table starts on the second page. Starting at -1 makes the first month
                 ' begin with its title and column header.
-                If Page_aktuell = 1 And Zeile_aktuell = 0 Then
-                    Monat_aktuell = -1
+                If Page_aktuell = 1 And Monat_aktuell = 0 Then
+                    Zeile_aktuell = -1
                 End If
                 Do
 
                     ' A month index above 11, or month 11 once its total is done, ends the year.
-                    If Zeile_aktuell > 11 Or (Zeile_aktuell = 11 And Zeile_fertig) Then
+                    If Monat_aktuell > 11 Or (Monat_aktuell = 11 And Zeile_fertig) Then
                         Exit Do
                     End If
 
                     ' There is one file per month, numbered 1 to 12 without padding. Month index 0
                     ' reads the file ending in _1.km.
-                    path = HomePfad & "Costs\" & Optionen.DefFzgID & "_Kosten_" & Datum.Year & "_" & (Zeile_aktuell + 1) & ".km"
+                    path = HomePfad & "Costs\" & Optionen.DefFzgID & "_Kosten_" & Datum.Year & "_" & (Monat_aktuell + 1) & ".km"
                     ' The flag is set before the call and checked after it. The month prints only
                     ' if the flag is still True and the table has rows, so an empty month prints
                     ' neither header nor total.
@@ -289,14 +289,14 @@ Partial Public Class frmAuswertung
                         tmp_DataViewKosten = New DataView(tmp_TabelleKosten)
                         tmp_DataViewKosten.Sort = "Kostenart"
                         Do
-                            If Monat_aktuell < 0 Then
+                            If Zeile_aktuell < 0 Then
                                 ' This reserves room for both the month title and the column
-                                ' header before drawing either. If they don't fit, Monat_aktuell
+                                ' header before drawing either. If they don't fit, Zeile_aktuell
                                 ' stays -1 and the next page starts this month again with its
                                 ' header.
                                 Folgezeile_Y += 2 * Zeilen_Hoehe
                                 If Folgezeile_Y <= Rect_Druckbereich1.Height Then
-                                    e.Graphics.DrawString(Format(Zeile_aktuell + 1, "00") & "." & Datum.Year, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile)
+                                    e.Graphics.DrawString(Format(Monat_aktuell + 1, "00") & "." & Datum.Year, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile)
                                     Zeile_Y_Folgezeile += Zeilen_Hoehe
 
                                     e.Graphics.FillRectangle(Pen_Punktfarbe1, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, Rect_Druckbereich1.Width, Zeilen_Hoehe)
@@ -315,7 +315,7 @@ Partial Public Class frmAuswertung
                                         Spalte_begin = Spalte_begin + Tabellen_Kaltstart(Temp_i)
 
                                     Next
-                                    Monat_aktuell = 0
+                                    Zeile_aktuell = 0
                                     ' The header loop added up all four widths. Without this
                                     ' reset, a second month on the same page would draw its header
                                     ' shifted to the right.
@@ -330,7 +330,7 @@ Partial Public Class frmAuswertung
 
                                 ' All rows of the month are printed, so this branch adds the total
                                 ' line and a blank gap row, then leaves for the next month.
-                                If Monat_aktuell >= tmp_TabelleKosten.Rows.Count Then
+                                If Zeile_aktuell >= tmp_TabelleKosten.Rows.Count Then
 
                                     Dim colTanken As Single = 0.0F
 
@@ -344,13 +344,13 @@ Partial Public Class frmAuswertung
                                     Next
 
                                     Folgezeile_Y += Zeilen_Hoehe
-                                    ' If the total doesn't fit, Monat_aktuell keeps pointing past
+                                    ' If the total doesn't fit, Zeile_aktuell keeps pointing past
                                     ' the last row, so the next page prints only this month's
                                     ' total.
                                     If Folgezeile_Y <= Rect_Druckbereich1.Height Then
                                         ' Month 11 is the last one. Setting the flag once its total
                                         ' is printed lets the outer loop stop after it.
-                                        If Zeile_aktuell >= 11 Then
+                                        If Monat_aktuell >= 11 Then
                                             Zeile_fertig = True
                                         End If
 
@@ -404,25 +404,25 @@ Partial Public Class frmAuswertung
                                 End If
 
                                 ' Einlesung Daten in Druck Datenbereich
-                                Zeile_DocAusw(0) = tmp_DataViewKosten(Monat_aktuell).Item(0)
+                                Zeile_DocAusw(0) = tmp_DataViewKosten(Zeile_aktuell).Item(0)
                                 ' Fuel rows combine distance and litres in the second column, for
                                 ' example "450 km (38 l)". An empty part is left out.
                                 If Zeile_DocAusw(0) = "Tanken" Or Zeile_DocAusw(0) = "Fuel" Then
-                                    If tmp_DataViewKosten(Monat_aktuell).Item(2) <> "" And tmp_DataViewKosten(Monat_aktuell).Item(3) <> "" Then
-                                        Zeile_DocAusw(1) = tmp_DataViewKosten(Monat_aktuell).Item(2) & " km (" & tmp_DataViewKosten(Monat_aktuell).Item(3) & " l)"
-                                    ElseIf tmp_DataViewKosten(Monat_aktuell).Item(2) <> "" And tmp_DataViewKosten(Monat_aktuell).Item(3) = "" Then
-                                        Zeile_DocAusw(1) = tmp_DataViewKosten(Monat_aktuell).Item(2) & " km"
-                                    ElseIf tmp_DataViewKosten(Monat_aktuell).Item(2) = "" And tmp_DataViewKosten(Monat_aktuell).Item(3) <> "" Then
-                                        Zeile_DocAusw(1) = tmp_DataViewKosten(Monat_aktuell).Item(3) & " l"
+                                    If tmp_DataViewKosten(Zeile_aktuell).Item(2) <> "" And tmp_DataViewKosten(Zeile_aktuell).Item(3) <> "" Then
+                                        Zeile_DocAusw(1) = tmp_DataViewKosten(Zeile_aktuell).Item(2) & " km (" & tmp_DataViewKosten(Zeile_aktuell).Item(3) & " l)"
+                                    ElseIf tmp_DataViewKosten(Zeile_aktuell).Item(2) <> "" And tmp_DataViewKosten(Zeile_aktuell).Item(3) = "" Then
+                                        Zeile_DocAusw(1) = tmp_DataViewKosten(Zeile_aktuell).Item(2) & " km"
+                                    ElseIf tmp_DataViewKosten(Zeile_aktuell).Item(2) = "" And tmp_DataViewKosten(Zeile_aktuell).Item(3) <> "" Then
+                                        Zeile_DocAusw(1) = tmp_DataViewKosten(Zeile_aktuell).Item(3) & " l"
                                     Else
                                         Zeile_DocAusw(1) = ""
                                     End If
                                 Else
-                                    Zeile_DocAusw(1) = tmp_DataViewKosten(Monat_aktuell).Item(2)
+                                    Zeile_DocAusw(1) = tmp_DataViewKosten(Zeile_aktuell).Item(2)
                                 End If
 
-                                Zeile_DocAusw(2) = tmp_DataViewKosten(Monat_aktuell).Item(4)
-                                Zeile_DocAusw(3) = tmp_DataViewKosten(Monat_aktuell).Item(5)
+                                Zeile_DocAusw(2) = tmp_DataViewKosten(Zeile_aktuell).Item(4)
+                                Zeile_DocAusw(3) = tmp_DataViewKosten(Zeile_aktuell).Item(5)
 
                                 ' Erm endgültige höhe der Drucklinie.
                                 Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(Tabellen_Kaltstart, Zeile_DocAusw, FirmenText_Font, sender, e)
@@ -434,7 +434,7 @@ Partial Public Class frmAuswertung
                                 If Folgezeile_Y <= Rect_Druckbereich1.Height Then
 
                                     Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, Tabellen_Kaltstart, False, sender, e)
-                                    Monat_aktuell += 1
+                                    Zeile_aktuell += 1
 
                                 Else
                                     Exit Do
@@ -443,7 +443,7 @@ Partial Public Class frmAuswertung
                         Loop
 
                         ' The inner loop left because the page is full. Leaving here keeps
-                        ' Zeile_aktuell and Monat_aktuell, so the next page resumes at the same
+                        ' Monat_aktuell and Zeile_aktuell, so the next page resumes at the same
                         ' row.
                         If Folgezeile_Y > Rect_Druckbereich1.Height Then
                             Exit Do
@@ -451,12 +451,12 @@ Partial Public Class frmAuswertung
 
                     End If
 
-                    Zeile_aktuell = Zeile_aktuell + 1
-                    If Zeile_aktuell > 11 Then
+                    Monat_aktuell = Monat_aktuell + 1
+                    If Monat_aktuell > 11 Then
                         Zeile_fertig = True
                     End If
                     ' Every new month starts with its title and column header.
-                    Monat_aktuell = -1
+                    Zeile_aktuell = -1
 
                 Loop
 
@@ -481,9 +481,9 @@ Partial Public Class frmAuswertung
         ' Abfrage des Endes der Zeile
         If Zeile_fertig Then
             ' Resetting these lets the next print job start again at the summary page.
-            Monat_aktuell = 0
-            Page_aktuell = 0
             Zeile_aktuell = 0
+            Page_aktuell = 0
+            Monat_aktuell = 0
             e.HasMorePages = False
         Else
             Page_aktuell = Page_aktuell + 1
