@@ -25,8 +25,8 @@ Partial Public Class frmAuswertung
         Dim Zeilen_Hoehe As Single  ' Deklaration Zeilenhöhe
         Dim Zeilen_Hoehe_Druck As Single  ' Deklaration Höhe der Druckzeile
         Dim Zeile_Y_Folgezeile As Single      ' Deklaration für Y-Koordinate Lage Druck Pos.
-        Dim Zeile_fertig As Boolean = False    ' Deklaration für Abbruchkriterium.
-        Dim i_AndererMonat_Flag As Boolean
+        Dim DruckFertig As Boolean = False    ' Deklaration für Abbruchkriterium.
+        Dim ExistDatei As Boolean
 
         Dim path As String
 
@@ -38,7 +38,7 @@ Partial Public Class frmAuswertung
         Dim Breite_Seite, Hoehe_Seite As Integer
         Dim Rand_links, Rand_rechts, Rand_oben, Rand_unten As Integer
         Dim Rect_Kopfzeile, Rect_Druckbereich1, Rect_Druckbereich2 As Rectangle
-        Dim Tabellen_Kaltstart(3) As Single
+        Dim MaxSpaltBreite(3) As Single
         Dim Folgezeile_Y As Single
         Dim Spalte_begin As Single = 0.0F
 
@@ -56,7 +56,7 @@ Partial Public Class frmAuswertung
 
         Dim b_Querformat As Boolean
         Dim temp_i As Integer
-        Dim str_Monat, str_Text As String
+        Dim str_Summe, str_Text As String
         Dim rect_Monat As Rectangle
 
         'Informationen über das Dokument von der Objektvariable "prtDocAusw".
@@ -111,12 +111,12 @@ Partial Public Class frmAuswertung
         Pen_Farbe_rand = New Pen(Color.Black)
 
         'Errechnung Spaltenbreite
-        Tabellen_Kaltstart(0) = (Breite_Seite - Rand_links - Rand_rechts) * 0.25
+        MaxSpaltBreite(0) = (Breite_Seite - Rand_links - Rand_rechts) * 0.25
         ' The columns split the printable width 25/45/15/15, totalling 100%. For example, 650
         ' units give 162.5, 292.5, 97.5 and 97.5.
-        Tabellen_Kaltstart(1) = (Breite_Seite - Rand_links - Rand_rechts) * 0.45
-        Tabellen_Kaltstart(2) = (Breite_Seite - Rand_links - Rand_rechts) * 0.15
-        Tabellen_Kaltstart(3) = (Breite_Seite - Rand_links - Rand_rechts) * 0.15
+        MaxSpaltBreite(1) = (Breite_Seite - Rand_links - Rand_rechts) * 0.45
+        MaxSpaltBreite(2) = (Breite_Seite - Rand_links - Rand_rechts) * 0.15
+        MaxSpaltBreite(3) = (Breite_Seite - Rand_links - Rand_rechts) * 0.15
 
         Dim text_size As SizeF = e.Graphics.MeasureString("X", FirmenText_Font)
         ' The base row height is 1.2 times the height of one line in the 12 pt font. Headers,
@@ -190,7 +190,7 @@ Partial Public Class frmAuswertung
                 ' Durchlauf der Kopfspalten.
                 For Temp_i = 0 To 3
                     ' Grafik Rahmen  Kopfzeile
-                    e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top, Tabellen_Kaltstart(Temp_i), Zeilen_Hoehe)
+                    e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top, MaxSpaltBreite(Temp_i), Zeilen_Hoehe)
 
                     ' Column 1 of the display table is not printed. Captions come from columns 0,
                     ' 2, 3 and 4, matching the items read below.
@@ -201,7 +201,7 @@ Partial Public Class frmAuswertung
                     End If
 
                     ' Erhöhung der aktuellen Spaltenausgabe.
-                    Spalte_begin = Spalte_begin + Tabellen_Kaltstart(Temp_i)
+                    Spalte_begin = Spalte_begin + MaxSpaltBreite(Temp_i)
 
                 Next
 
@@ -226,7 +226,7 @@ Partial Public Class frmAuswertung
                     ' Abfrage ob Ende der Daten
                     If Zeile_aktuell > TabelleKosten.Rows.Count - 1 Then
 
-                        Zeile_fertig = True
+                        DruckFertig = True
                         Exit Do
 
                     End If
@@ -238,7 +238,7 @@ Partial Public Class frmAuswertung
                     Zeile_DocAusw(3) = ViewTabelleKostenAnzeige(Zeile_aktuell).Item(4)
 
                     ' Erm endgültige höhe der Drucklinie.
-                    Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(Tabellen_Kaltstart, Zeile_DocAusw, FirmenText_Font, sender, e)
+                    Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Zeile_DocAusw, FirmenText_Font, sender, e)
 
                     ' Addition der einzelnen Druckzeilenhöhe
                     Folgezeile_Y += Zeilen_Hoehe_Druck
@@ -251,7 +251,7 @@ Partial Public Class frmAuswertung
                     End If
 
                     ' Drucken der Zeile.
-                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, Tabellen_Kaltstart, False, sender, e)
+                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, MaxSpaltBreite, False, sender, e)
 
                     ' Erhöhung Zeile um eins
                     Zeile_aktuell += 1
@@ -269,7 +269,7 @@ Partial Public Class frmAuswertung
                 Do
 
                     ' A month index above 11, or month 11 once its total is done, ends the year.
-                    If Monat_aktuell > 11 Or (Monat_aktuell = 11 And Zeile_fertig) Then
+                    If Monat_aktuell > 11 Or (Monat_aktuell = 11 And DruckFertig) Then
                         Exit Do
                     End If
 
@@ -279,11 +279,11 @@ Partial Public Class frmAuswertung
                     ' The flag is set before the call and checked after it. The month prints only
                     ' if the flag is still True and the table has rows, so an empty month prints
                     ' neither header nor total.
-                    i_AndererMonat_Flag = True
+                    ExistDatei = True
 
-                    Read_TempKosten(tmp_TabelleKosten, path, i_AndererMonat_Flag)
+                    Read_TempKosten(tmp_TabelleKosten, path, ExistDatei)
 
-                    If i_AndererMonat_Flag And tmp_TabelleKosten.Rows.Count > 0 Then
+                    If ExistDatei And tmp_TabelleKosten.Rows.Count > 0 Then
                         ' The view is rebuilt after each read so that it sorts the month just
                         ' loaded.
                         tmp_DataViewKosten = New DataView(tmp_TabelleKosten)
@@ -303,7 +303,7 @@ Partial Public Class frmAuswertung
 
                                     For Temp_i = 0 To 3
                                         ' Grafik Rahmen  Kopfzeile
-                                        e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile, Tabellen_Kaltstart(Temp_i), Zeilen_Hoehe)
+                                        e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile, MaxSpaltBreite(Temp_i), Zeilen_Hoehe)
 
                                         If Temp_i = 0 Then
                                             e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
@@ -312,7 +312,7 @@ Partial Public Class frmAuswertung
                                         End If
 
                                         ' Erhöhung der aktuellen Spaltenausgabe.
-                                        Spalte_begin = Spalte_begin + Tabellen_Kaltstart(Temp_i)
+                                        Spalte_begin = Spalte_begin + MaxSpaltBreite(Temp_i)
 
                                     Next
                                     Zeile_aktuell = 0
@@ -332,13 +332,13 @@ Partial Public Class frmAuswertung
                                 ' line and a blank gap row, then leaves for the next month.
                                 If Zeile_aktuell >= tmp_TabelleKosten.Rows.Count Then
 
-                                    Dim colTanken As Single = 0.0F
+                                    Dim Summe As Single = 0.0F
 
                                     For i = 0 To tmp_TabelleKosten.Rows.Count - 1
-                                        Berechne_Summe(colTanken, tmp_TabelleKosten.Rows(i).Item(4), tmp_TabelleKosten.Rows(i).Item(5))
+                                        Berechne_Summe(Summe, tmp_TabelleKosten.Rows(i).Item(4), tmp_TabelleKosten.Rows(i).Item(5))
                                         ' A negative running sum is printed as "Fehler" or "Error"
                                         ' instead of an amount.
-                                        If colTanken < 0 Then
+                                        If Summe < 0 Then
                                             Exit For
                                         End If
                                     Next
@@ -351,39 +351,39 @@ Partial Public Class frmAuswertung
                                         ' Month 11 is the last one. Setting the flag once its total
                                         ' is printed lets the outer loop stop after it.
                                         If Monat_aktuell >= 11 Then
-                                            Zeile_fertig = True
+                                            DruckFertig = True
                                         End If
 
                                         Select Case Optionen.Sprache
                                             Case "Deutsch"
-                                                str_Monat = "Summe: "
+                                                str_Summe = "Summe: "
                                             Case "English"
-                                                str_Monat = "Total: "
+                                                str_Summe = "Total: "
                                             Case Else
-                                                str_Monat = "Summe: "
+                                                str_Summe = "Summe: "
                                         End Select
 
                                         ' The label is right-aligned to end where the third column
                                         ' begins. The amount ends at the end of the third column,
                                         ' and the currency name follows in the fourth.
-                                        e.Graphics.DrawString(str_Monat, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Tabellen_Kaltstart(0) + Tabellen_Kaltstart(1) - e.Graphics.MeasureString(str_Monat, Fett_Font).Width, Zeile_Y_Folgezeile)
+                                        e.Graphics.DrawString(str_Summe, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) - e.Graphics.MeasureString(str_Summe, Fett_Font).Width, Zeile_Y_Folgezeile)
 
-                                        If colTanken < 0 Then
+                                        If Summe < 0 Then
                                             Select Case Optionen.Sprache
                                                 Case "Deutsch"
-                                                    e.Graphics.DrawString("Fehler", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Tabellen_Kaltstart(0) + Tabellen_Kaltstart(1), Zeile_Y_Folgezeile)
+                                                    e.Graphics.DrawString("Fehler", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
                                                 Case "English"
-                                                    e.Graphics.DrawString("Error", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Tabellen_Kaltstart(0) + Tabellen_Kaltstart(1), Zeile_Y_Folgezeile)
+                                                    e.Graphics.DrawString("Error", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
                                                 Case Else
-                                                    e.Graphics.DrawString("Fehler", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Tabellen_Kaltstart(0) + Tabellen_Kaltstart(1), Zeile_Y_Folgezeile)
+                                                    e.Graphics.DrawString("Fehler", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
                                             End Select
                                         Else
                                             ' The sum is divided by the factor of the default
                                             ' currency. For example, a sum of 100 with factor 2
                                             ' prints as 50.00.
-                                            colTanken = colTanken / Optionen.StdWaehrung.Faktor
-                                            e.Graphics.DrawString(Format(colTanken, "0.00"), Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Tabellen_Kaltstart(0) + Tabellen_Kaltstart(1) + Tabellen_Kaltstart(2) - e.Graphics.MeasureString(Format(colTanken, "0.00"), Fett_Font).Width, Zeile_Y_Folgezeile)
-                                            e.Graphics.DrawString(Optionen.StdWaehrung.Name, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Tabellen_Kaltstart(0) + Tabellen_Kaltstart(1) + Tabellen_Kaltstart(2), Zeile_Y_Folgezeile)
+                                            Summe = Summe / Optionen.StdWaehrung.Faktor
+                                            e.Graphics.DrawString(Format(Summe, "0.00"), Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) + MaxSpaltBreite(2) - e.Graphics.MeasureString(Format(Summe, "0.00"), Fett_Font).Width, Zeile_Y_Folgezeile)
+                                            e.Graphics.DrawString(Optionen.StdWaehrung.Name, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) + MaxSpaltBreite(2), Zeile_Y_Folgezeile)
                                         End If
                                         Zeile_Y_Folgezeile += Zeilen_Hoehe
 
@@ -425,7 +425,7 @@ Partial Public Class frmAuswertung
                                 Zeile_DocAusw(3) = tmp_DataViewKosten(Zeile_aktuell).Item(5)
 
                                 ' Erm endgültige höhe der Drucklinie.
-                                Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(Tabellen_Kaltstart, Zeile_DocAusw, FirmenText_Font, sender, e)
+                                Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Zeile_DocAusw, FirmenText_Font, sender, e)
 
                                 ' Addition der einzelnen Druckzeilenhöhe
                                 Folgezeile_Y += Zeilen_Hoehe_Druck
@@ -433,7 +433,7 @@ Partial Public Class frmAuswertung
                                 ' Abfrage ob druckbar oder neue Seite.
                                 If Folgezeile_Y <= Rect_Druckbereich1.Height Then
 
-                                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, Tabellen_Kaltstart, False, sender, e)
+                                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, MaxSpaltBreite, False, sender, e)
                                     Zeile_aktuell += 1
 
                                 Else
@@ -453,7 +453,7 @@ Partial Public Class frmAuswertung
 
                     Monat_aktuell = Monat_aktuell + 1
                     If Monat_aktuell > 11 Then
-                        Zeile_fertig = True
+                        DruckFertig = True
                     End If
                     ' Every new month starts with its title and column header.
                     Zeile_aktuell = -1
@@ -479,7 +479,7 @@ Partial Public Class frmAuswertung
         e.Graphics.DrawString("www.autokosten.example", Text_Font, Pen_Punktfarbe, Breite_Seite - Rand_rechts - e.Graphics.MeasureString("www.autokosten.example", Text_Font).Width, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
 
         ' Abfrage des Endes der Zeile
-        If Zeile_fertig Then
+        If DruckFertig Then
             ' Resetting these lets the next print job start again at the summary page.
             Zeile_aktuell = 0
             Page_aktuell = 0
