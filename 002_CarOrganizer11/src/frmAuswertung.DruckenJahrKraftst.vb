@@ -24,13 +24,12 @@ Partial Public Class frmAuswertung
         Dim j As Integer ' weiterer Zähler
         Dim k As Integer ' noch ein weiterer Zähler
         Dim MaxWert As Single
-        Dim MinWert As Single
         Dim MaxKraftst As Single
         Dim Differenz As Single
         Dim DifferenzTemp As Single
         Dim lastKm As Integer
-        Dim SummeKraftst As Single
-        Dim SummeKosten As Single
+        Dim KraftstMittel As Single
+        Dim KostenMittel As Single
         Dim DruckPosX As Single
         Dim drucky As Single
         Dim Größe As SizeF
@@ -105,12 +104,12 @@ Partial Public Class frmAuswertung
                 Abstand = (Rahmen.Width - endPositionX - StartPositionX) / (2 * AnzahlDaten + 1)
             End If
             ' Minimum und Maximum des Kraftstoffverbrauchs auslesen:
-            Call Kraftstoffjahresverbrauch(JahrVerbr, MaxKraftst, SummeKosten, SummeKraftst, MinWert, MaxKraftst2)
+            Call Kraftstoffjahresverbrauch(JahrVerbr, MaxKraftst, KostenMittel, KraftstMittel, MaxWert, MaxKraftst2)
 
             ' Differenz berechnen
             ' Schritt 1: 0..5:
-            If MinWert > 0 And MinWert <= 5 Then
-                ' The scale top Differenz is chosen from MinWert as returned by
+            If MaxWert > 0 And MaxWert <= 5 Then
+                ' The scale top Differenz is chosen from MaxWert as returned by
                 ' Kraftstoffjahresverbrauch. Bar height is value / Differenz * DiagrammHoehe, e.g.
                 ' 7.5 with Differenz 10 and DiagrammHoehe 200 gives 150 px.
                 Differenz = 5
@@ -122,7 +121,7 @@ Partial Public Class frmAuswertung
                     meinPrint.DrawString(j, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 2:  5..10:
-            ElseIf MinWert > 5 And MinWert <= 10 Then
+            ElseIf MaxWert > 5 And MaxWert <= 10 Then
                 Differenz = 10
                 For j = 1 To 4
                     ' Ticks are placed at 2.5, 5, 7.5 and 10, which is why the label is measured
@@ -132,7 +131,7 @@ Partial Public Class frmAuswertung
                     meinPrint.DrawString(j * 2.5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X.X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 3:  10..15:
-            ElseIf MinWert > 10 And MinWert <= 15 Then
+            ElseIf MaxWert > 10 And MaxWert <= 15 Then
                 Differenz = 15
                 For j = 1 To 3
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / 15 * (j * 5)
@@ -140,7 +139,7 @@ Partial Public Class frmAuswertung
                     meinPrint.DrawString(j * 5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("XX", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 4:  15..20:
-            ElseIf MinWert > 15 And MinWert <= 20 Then
+            ElseIf MaxWert > 15 And MaxWert <= 20 Then
                 Differenz = 20
                 For j = 1 To 4
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / Differenz * (j * 5)
@@ -148,11 +147,11 @@ Partial Public Class frmAuswertung
                     meinPrint.DrawString(j * 5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("XX", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
             Else
-                ' Outside 0..20 no tick marks are drawn and MinWert itself is the scale top, so a
-                ' bar of value MinWert reaches the full DiagrammHoehe.
-                Differenz = MinWert
+                ' Outside 0..20 no tick marks are drawn and MaxWert itself is the scale top, so a
+                ' bar of value MaxWert reaches the full DiagrammHoehe.
+                Differenz = MaxWert
             End If
-            If MinWert > 0 Then
+            If MaxWert > 0 Then
                 DruckPosX = Rahmen.Left + StartPositionX + Abstand
                 Pinsel_Punkte.Color = GrafikOptionen.Farbe_Saeule_KraftstVerbr
                 For i = 0 To 11
@@ -208,14 +207,14 @@ Partial Public Class frmAuswertung
                 ' rectangle clears bars and grid beneath it first.
                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width > 2 * Abstand Then
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
-                            meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                         Case "English"
-                            meinPrint.DrawString("Average: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                         Case Else
-                            meinPrint.DrawString("Mittelwert: " & Format(SummeKraftst, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (SummeKraftst / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                     End Select
                 End If
             End If
@@ -338,21 +337,21 @@ Partial Public Class frmAuswertung
                         Next j
                     End If
                 Next i
-                If SummeKosten > -1 Then
+                If KostenMittel > -1 Then
                     Stift_Linie.Color = GrafikOptionen.Farbe_Linie_Mittelwert
                     ' The dash style is set only after all connecting lines are drawn, because
                     ' they share this pen.
                     Stift_Linie.DashStyle = DashStyle.Dash
-                    meinPrint.DrawLine(Stift_Linie, Rahmen.Left + StartPositionX + Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (SummeKosten / Differenz * DiagrammHoehe), Rahmen.Left + Rahmen.Width - endPositionX - Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (SummeKosten / Differenz * DiagrammHoehe))
+                    meinPrint.DrawLine(Stift_Linie, Rahmen.Left + StartPositionX + Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / Differenz * DiagrammHoehe), Rahmen.Left + Rahmen.Width - endPositionX - Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / Differenz * DiagrammHoehe))
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.9F) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3F, meinPrint.MeasureString("Mittelwert: X.XX XXX/l", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3F, meinPrint.MeasureString("Mittelwert: X.XX XXX/l", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
-                            meinPrint.DrawString("Mittelwert: " & Format(SummeKosten, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
+                            meinPrint.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
                         Case "English"
-                            meinPrint.DrawString("Average: " & Format(SummeKosten, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
+                            meinPrint.DrawString("Average: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
                         Case Else
-                            meinPrint.DrawString("Mittelwert: " & Format(SummeKosten, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (SummeKosten / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
+                            meinPrint.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
                     End Select
                 End If 'Mittelwert
             End If 'Differenz

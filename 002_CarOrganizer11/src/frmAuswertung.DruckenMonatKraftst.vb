@@ -20,13 +20,13 @@ Partial Public Class frmAuswertung
         Dim i As Integer
         Dim MaxWert As Single, Wert As Single
         Dim KraftstMittel As Single, KostenMittel As Single, KostenWert As Single
-        'm3: Ganze Maßeinheit der Skalierung
-        Dim m3 As Single
+        'Faktor_Achse: Ganze Maßeinheit der Skalierung
+        Dim Faktor_Achse As Single
         Dim Startpunkt As Single
         Dim Hoehe As Single
         Dim z As Single, y As Single
-        Dim SumKraftstMittel As Single 'ZwischenWert
-        Dim SumKostenMittel As Single 'ZwischenWert
+        Dim GesamtKost As Single 'ZwischenWert
+        Dim MinWert As Single 'ZwischenWert
 
         'Höhe eines Diagrammabschnitts
         Hoehe = Rahmen.Height * 0.25
@@ -84,12 +84,12 @@ Partial Public Class frmAuswertung
 
             ' The bar scale and the averages printed below come from MaxWert, KraftstMittel and
             ' KostenMittel after this call.
-            Call Kraftstoffmonatsverbrauch(MonatVerbr, SumKraftstMittel, KostenMittel, KraftstMittel, MaxWert, SumKostenMittel)
+            Call Kraftstoffmonatsverbrauch(MonatVerbr, GesamtKost, KostenMittel, KraftstMittel, MaxWert, MinWert)
 
             'Eigentliches Kraftstoffverbrauchs-Diagramm ausgeben
             If MaxWert > 0 And MaxWert <= 5 Then
                 'Hauptmaße des Diagramms festlegen
-                m3 = 5
+                Faktor_Achse = 5
                 For i = 1 To 5
                     ' The baseline is at 45 % of the height, and tick i lies i / 5 of Hoehe above
                     ' it. The top tick therefore reaches 20 %.
@@ -99,7 +99,7 @@ Partial Public Class frmAuswertung
                 Next
             ElseIf MaxWert > 5 And MaxWert <= 10 Then
                 'Skalierung: 2,5 l je Strich
-                m3 = 10
+                Faktor_Achse = 10
                 For i = 1 To 4
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 10 * (i * 2.5))
                     G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
@@ -107,7 +107,7 @@ Partial Public Class frmAuswertung
                 Next
             ElseIf MaxWert > 10 And MaxWert <= 15 Then
                 'Skalierung: 5 l je Strich
-                m3 = 15
+                Faktor_Achse = 15
                 For i = 1 To 3
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 15 * (i * 5))
                     G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
@@ -115,7 +115,7 @@ Partial Public Class frmAuswertung
                 Next
             ElseIf MaxWert > 15 And MaxWert <= 20 Then
                 'Skalierung: 5 l je Strich
-                m3 = 20
+                Faktor_Achse = 20
                 For i = 1 To 4
                     Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 20 * (i * 5))
                     G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
@@ -124,7 +124,7 @@ Partial Public Class frmAuswertung
             Else
                 ' Above 20 l / 100 km no ticks are drawn, and the largest value fills the full
                 ' height. At zero or below, nothing is drawn because of the check that follows.
-                m3 = MaxWert
+                Faktor_Achse = MaxWert
             End If
 
 
@@ -148,13 +148,13 @@ Partial Public Class frmAuswertung
                                 ' Litres per 100 km over the distance since the previous reading.
                                 ' Example: 45 l after 600 km gives 7.5.
                                 y = 100 * MonatVerbr(0).Liter / (MonatVerbr(0).KmStand - JahrVerbr(i).KmStand(UBound(JahrVerbr(i).KmStand)))
-                                G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
-                                G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
+                                G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
+                                G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
 
                                 ' Values are written on the bars only when a label like "XX.XX"
                                 ' fits within bar plus gap.
                                 If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width <= (2 * Z) Then
-                                    G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe - G.MeasureString("X", FontStandard).Height)
+                                    G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height)
                                 End If
 
                             End If
@@ -176,10 +176,10 @@ Partial Public Class frmAuswertung
                         If MonatVerbr(i).KmStand > 0 And MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).KmStand > 0 And MonatVerbr(i).KmStand > MonatVerbr(i - 1).KmStand Then
                             y = 100 * MonatVerbr(i).Liter / (MonatVerbr(i).KmStand - MonatVerbr(i - 1).KmStand)
 
-                            G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
-                            G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / m3 * Hoehe, Z, y / m3 * Hoehe)
+                            G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
+                            G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
                             If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width <= (2 * Z) Then
-                                G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / m3 * Hoehe - G.MeasureString("X", FontStandard).Height)
+                                G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height)
                             End If
                         End If
                         Startpunkt += (2 * Z)
@@ -189,14 +189,14 @@ Partial Public Class frmAuswertung
                 ' printed once, on a white box, instead.
                 If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width > (2 * Z) Then
                     BrushGray.Color = Color.White
-                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height * 0.75F, G.MeasureString("Mittelwert: XX.XX l / 100 km", FontStandard).Width, G.MeasureString("X", FontStandard).Height * 1.5F)
+                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.43F - KraftstMittel / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height * 0.75F, G.MeasureString("Mittelwert: XX.XX l / 100 km", FontStandard).Width, G.MeasureString("X", FontStandard).Height * 1.5F)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
+                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
                         Case "English"
-                            G.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
+                            G.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
                         Case Else
-                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / m3 * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
+                            G.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.43 - KraftstMittel / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height / 2)
                     End Select
                 End If
             End If
@@ -218,7 +218,7 @@ Partial Public Class frmAuswertung
             'Hauptmaße des Diagramms festlegen
             If MaxWert > 0 And MaxWert <= 1 Then
                 'Skalierung: 0.25 je Strich (<=1)
-                m3 = 1
+                Faktor_Achse = 1
                 For i = 1 To 4
                     Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 1 * i * 0.25
                     G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
@@ -226,7 +226,7 @@ Partial Public Class frmAuswertung
                 Next
             ElseIf MaxWert > 1 And MaxWert <= 2 Then
                 'Skalierung: 0.5 je Strich (<= 2)
-                m3 = 2
+                Faktor_Achse = 2
                 For i = 1 To 4
                     Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 2 * (i * 0.5)
                     G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
@@ -234,7 +234,7 @@ Partial Public Class frmAuswertung
                 Next
             ElseIf MaxWert > 2 And MaxWert <= 3 Then
                 'Skalierung: 1 je Strich (<= 3)
-                m3 = 3
+                Faktor_Achse = 3
                 For i = 1 To 3
                     Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 3 * i
                     G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
@@ -243,7 +243,7 @@ Partial Public Class frmAuswertung
             Else
                 ' Above 3 per litre no ticks are drawn, and the highest price sits at the top of
                 ' the chart.
-                m3 = MaxWert
+                Faktor_Achse = MaxWert
             End If
 
 
@@ -259,10 +259,10 @@ Partial Public Class frmAuswertung
                     If MonatVerbr(i).Liter > 0 And MonatVerbr(i).Kosten > -1 Then
                         KostenWert = MonatVerbr(i).Kosten / MonatVerbr(i).Liter
                         KostenWert = KostenWert / Optionen.StdWaehrung.Faktor
-                        G.FillEllipse(BrushGray, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9F - KostenWert / m3 * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
-                        G.DrawEllipse(RedPen, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9F - KostenWert / m3 * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
+                        G.FillEllipse(BrushGray, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9F - KostenWert / Faktor_Achse * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
+                        G.DrawEllipse(RedPen, Startpunkt - sp_Kreis / 2, Rahmen.Top + Rahmen.Height * 0.9F - KostenWert / Faktor_Achse * Hoehe - sp_Kreis / 2, sp_Kreis, sp_Kreis)
                         If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("X.XX", FontStandard).Width <= (2 * Z) Then
-                            G.DrawString(Format(KostenWert, "0.00"), FontStandard, BrushBlack, Startpunkt - G.MeasureString("X.XX", FontStandard).Width / 2, Rahmen.Top + Rahmen.Height * 0.9 - KostenWert / m3 * Hoehe - G.MeasureString("X", FontStandard).Height - 2)
+                            G.DrawString(Format(KostenWert, "0.00"), FontStandard, BrushBlack, Startpunkt - G.MeasureString("X.XX", FontStandard).Width / 2, Rahmen.Top + Rahmen.Height * 0.9 - KostenWert / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height - 2)
                         End If
                     End If
                     ' The date is printed for every entry, plotted or not, so the axis lists all
@@ -282,7 +282,7 @@ Partial Public Class frmAuswertung
                         If MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).Liter > 0 And MonatVerbr(i).Kosten > -1 And MonatVerbr(i - 1).Kosten > -1 Then
                             ' The price is divided by the currency factor here as well, so the
                             ' segments meet the points drawn above.
-                            G.DrawLine(RedPen, Startpunkt, Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe, Startpunkt + (2 * Z), Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor) / m3 * Hoehe)
+                            G.DrawLine(RedPen, Startpunkt, Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i - 1).Kosten / (MonatVerbr(i - 1).Liter * Optionen.StdWaehrung.Faktor) / Faktor_Achse * Hoehe, Startpunkt + (2 * Z), Rahmen.Top + Rahmen.Height * 0.9F - MonatVerbr(i).Kosten / (MonatVerbr(i).Liter * Optionen.StdWaehrung.Faktor) / Faktor_Achse * Hoehe)
                         End If
                         Startpunkt += (2 * Z)
                     Next
@@ -293,19 +293,19 @@ Partial Public Class frmAuswertung
                     ' The dash style is set only after the solid segments are drawn, because the
                     ' same pen is reused.
                     RedPen.DashStyle = Drawing2D.DashStyle.Dash
-                    G.DrawLine(RedPen, Rahmen.Left + sp_X + Rahmen.Width * 0.05F, Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / m3 * Hoehe, Rahmen.Left + Rahmen.Width - sp_Y - (Rahmen.Width * 0.05F), Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / m3 * Hoehe)
+                    G.DrawLine(RedPen, Rahmen.Left + sp_X + Rahmen.Width * 0.05F, Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / Faktor_Achse * Hoehe, Rahmen.Left + Rahmen.Width - sp_Y - (Rahmen.Width * 0.05F), Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / Faktor_Achse * Hoehe)
 
                     BrushGray.Color = Color.White
                     ' The white box keeps the dashed average line from running through the label
                     ' text.
-                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3F), G.MeasureString("Mittelwert: X.XX XXX/l", FontStandard).Width, G.MeasureString("X", FontStandard).Height)
+                    G.FillRectangle(BrushGray, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + Rahmen.Height * 0.9F - KostenMittel / Faktor_Achse * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3F), G.MeasureString("Mittelwert: X.XX XXX/l", FontStandard).Width, G.MeasureString("X", FontStandard).Height)
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            G.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))
+                            G.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / Faktor_Achse * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))
                         Case "English"
-                            G.DrawString("Average: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))
+                            G.DrawString("Average: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / Faktor_Achse * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))
                         Case Else
-                            G.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / m3 * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))
+                            G.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & Optionen.StdWaehrung.Name & " / l", FontStandard, BrushBlack, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + Rahmen.Height * 0.9 - KostenMittel / Faktor_Achse * Hoehe + (G.MeasureString("X", FontStandard).Height * 0.3))
                     End Select
                 End If
             End If
