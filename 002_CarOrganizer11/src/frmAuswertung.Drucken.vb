@@ -118,10 +118,9 @@ Partial Public Class frmAuswertung
         MaxSpaltBreite(2) = (Breite_Seite - Rand_links - Rand_rechts) * 0.15
         MaxSpaltBreite(3) = (Breite_Seite - Rand_links - Rand_rechts) * 0.15
 
-        Dim text_size As SizeF = e.Graphics.MeasureString("X", FirmenText_Font)
         ' The base row height is 1.2 times the height of one line in the 12 pt font. Headers,
         ' month titles and totals all use it.
-        Zeilen_Hoehe = (text_size.Height * 1.2)
+        Zeilen_Hoehe = (e.Graphics.MeasureString("X", FirmenText_Font).Height * 1.2)
 
         ' Any language other than English falls back to the German title.
         If Optionen.Sprache = "Deutsch" Then
