@@ -3,10 +3,10 @@ Partial Public Class frmAuswertung
 
     ''' <summary>
     ''' Paging state kept between PrintPage calls. GesamtSeite counts printed pages from 0.
-    ''' MonatsSeite is the month index 0 to 11 in year mode. AuswSeite is the next row to print, and
+    ''' MonatsSeite is the month index 0 to 11 in year mode. AuswZeile is the next row to print, and
     ''' -1 means the month heading comes next.
     ''' </summary>
-    Dim GesamtSeite, AuswSeite, MonatsSeite As Integer
+    Dim GesamtSeite, AuswZeile, MonatsSeite As Integer
 
     ''' <summary>
     ''' Prints one page per call. Page 0 always holds the overview and never ends the job. Later
@@ -173,19 +173,19 @@ Partial Public Class frmAuswertung
                 ' ViewTabelleKostenAnzeige, so both must hold the same number of rows.
                 Do
                     'Abbruchbedingung der Seite
-                    If AuswSeite > TabelleKosten.Rows.Count - 1 Then
+                    If AuswZeile > TabelleKosten.Rows.Count - 1 Then
                         DruckFertig = True
                         Exit Do
                     Else
-                        Daten(0) = CStr(ViewTabelleKostenAnzeige(AuswSeite)(0))
-                        Daten(1) = CStr(ViewTabelleKostenAnzeige(AuswSeite)(2))
-                        Daten(2) = CStr(ViewTabelleKostenAnzeige(AuswSeite)(3))
-                        Daten(3) = CStr(ViewTabelleKostenAnzeige(AuswSeite)(4))
+                        Daten(0) = CStr(ViewTabelleKostenAnzeige(AuswZeile)(0))
+                        Daten(1) = CStr(ViewTabelleKostenAnzeige(AuswZeile)(2))
+                        Daten(2) = CStr(ViewTabelleKostenAnzeige(AuswZeile)(3))
+                        Daten(3) = CStr(ViewTabelleKostenAnzeige(AuswZeile)(4))
                     End If
 
                     AktHoehe = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Daten, FontUeberschrift, sender, e)
                     ' aktPos1 sums the height used on this page and is tested after adding. A row
-                    ' that does not fit leaves AuswSeite unchanged and is printed first on the
+                    ' that does not fit leaves AuswZeile unchanged and is printed first on the
                     ' next page.
                     aktPos1 += AktHoehe
 
@@ -195,14 +195,14 @@ Partial Public Class frmAuswertung
                     End If
 
                     Drucken_Zeile(aktX, aktY, FontUeberschrift, Daten, MaxSpaltBreite, False, sender, e)
-                    AuswSeite += 1
+                    AuswZeile += 1
                 Loop
             Else
                 aktX = Monat.Left
                 aktY = Monat.Top
 
                 ' On the first list page in year mode this forces the January heading.
-                If GesamtSeite = 1 And MonatsSeite = 0 Then AuswSeite = -1
+                If GesamtSeite = 1 And MonatsSeite = 0 Then AuswZeile = -1
                 ' The loop stops after December, or once December's total has set DruckFertig.
                 Do
                     'Kosten der einzelnen Monate laden
@@ -227,11 +227,11 @@ Partial Public Class frmAuswertung
 
                         Do
                             'wenn die Überschrift des Monats gedruckt werden soll
-                            If AuswSeite < 0 Then
+                            If AuswZeile < 0 Then
                                 ' The heading needs two rows: the month label and the column
                                 ' header. The height is added before the test so an overflow also
                                 ' trips the page check further down. MonatsSeite is then unchanged
-                                ' and AuswSeite stays -1, so the heading is repeated on the next
+                                ' and AuswZeile stays -1, so the heading is repeated on the next
                                 ' page.
                                 aktPos1 += 2 * ZeilenHoehe
                                 If aktPos1 <= Monat.Height Then
@@ -255,7 +255,7 @@ Partial Public Class frmAuswertung
                                     Next
 
                                     'einzelnen Kosten drucken
-                                    AuswSeite = 0
+                                    AuswZeile = 0
                                     ' aktPos goes back to 0 so the next month's header columns
                                     ' start at the left edge again.
                                     aktPos = 0
@@ -265,7 +265,7 @@ Partial Public Class frmAuswertung
                                 End If
                             Else
                                 'wenn alle Kosten bereits gedruckt sind, die Summe ausgeben, den nächsten Monat anzeigen und die Schleife am Ende abbrechen)
-                                If AuswSeite >= Tabelle.Rows.Count Then
+                                If AuswZeile >= Tabelle.Rows.Count Then
                                     'Summe ausrechnen
                                     Summe = 0
                                     ' Berechne_Summe signals failure with a negative Summe. The
@@ -327,30 +327,30 @@ Partial Public Class frmAuswertung
                                     Exit Do
                                 End If
                                 'nächste Zeile drucken
-                                Daten(0) = CStr(vTab(AuswSeite)(0))
+                                Daten(0) = CStr(vTab(AuswZeile)(0))
 
                                 'Kilometerstand und Kraftstoffverbrauch bei Tankfüllungen berücksichtigen
                                 If Daten(0) = "Tanken" Or Daten(0) = "Fuel" Then
                                     ' Fuel rows combine column 2 in km and column 3 in litres, for
                                     ' example "12345 km (40 l)". Either part appears alone when
                                     ' the other is empty, and the text is empty when both are.
-                                    If vTab(AuswSeite)(2) <> "" And vTab(AuswSeite)(3) <> "" Then
-                                        Daten(1) = vTab(AuswSeite)(2) & " km (" & vTab(AuswSeite)(3) & " l)"
-                                    ElseIf vTab(AuswSeite)(2) <> "" And vTab(AuswSeite)(3) = "" Then
-                                        Daten(1) = vTab(AuswSeite)(2) & " km"
-                                    ElseIf vTab(AuswSeite)(2) = "" And vTab(AuswSeite)(3) <> "" Then
-                                        Daten(1) = vTab(AuswSeite)(3) & " l"
+                                    If vTab(AuswZeile)(2) <> "" And vTab(AuswZeile)(3) <> "" Then
+                                        Daten(1) = vTab(AuswZeile)(2) & " km (" & vTab(AuswZeile)(3) & " l)"
+                                    ElseIf vTab(AuswZeile)(2) <> "" And vTab(AuswZeile)(3) = "" Then
+                                        Daten(1) = vTab(AuswZeile)(2) & " km"
+                                    ElseIf vTab(AuswZeile)(2) = "" And vTab(AuswZeile)(3) <> "" Then
+                                        Daten(1) = vTab(AuswZeile)(3) & " l"
                                     Else
                                         Daten(1) = ""
                                     End If
                                 Else
                                     ' Other categories take column 2 unchanged as the description.
-                                    Daten(1) = vTab(AuswSeite)(2)
+                                    Daten(1) = vTab(AuswZeile)(2)
                                 End If
                                 ' Year mode reads columns 4 and 5 of the month table, the same
                                 ' columns used for the total above.
-                                Daten(2) = vTab(AuswSeite)(4)
-                                Daten(3) = vTab(AuswSeite)(5)
+                                Daten(2) = vTab(AuswZeile)(4)
+                                Daten(3) = vTab(AuswZeile)(5)
 
                                 AktHoehe = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Daten, FontUeberschrift, sender, e)
 
@@ -359,7 +359,7 @@ Partial Public Class frmAuswertung
                                 'Die nächste Zeile drucken, wenn sie überhaupt reinpasst
                                 If aktPos1 <= Monat.Height Then
                                     Drucken_Zeile(aktX, aktY, FontUeberschrift, Daten, MaxSpaltBreite, False, sender, e)
-                                    AuswSeite += 1
+                                    AuswZeile += 1
                                 Else
                                     Exit Do
                                 End If
@@ -381,7 +381,7 @@ Partial Public Class frmAuswertung
                     End If
 
                     'Wenn ein neuer Monat dazwischenkommt, den Zähler auf -1 setzen, damit die Überschrift für den Monat gedruckt wird
-                    AuswSeite = -1
+                    AuswZeile = -1
                 Loop
             End If
         End If
@@ -401,7 +401,7 @@ Partial Public Class frmAuswertung
         'gucken, ob es eine weitere Seite gibt
         If DruckFertig Then
             'zurücksetzen
-            AuswSeite = 0
+            AuswZeile = 0
             MonatsSeite = 0
             ' Resetting the counters makes a later print start with the overview again.
             GesamtSeite = 0
