@@ -421,7 +421,7 @@ Partial Public Class frmAuswertung
     ''' </summary>
     Private Sub Drucken_Monat_Gesamt(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Rahmen As Rectangle)
         Dim KostenSumme As Single = 0
-        Dim Werte(3) As Single, SBrush(3) As System.Drawing.Color
+        Dim Werte(3) As Single, Farbe(3) As System.Drawing.Color
         Dim SBrushSchwarz As SolidBrush, Counter As Integer
         Dim FontTitel As Font, FontUntertitel As Font, FontFett As Font
         Dim aktX As Single, aktY As Single, aktEnde As Single
@@ -450,13 +450,13 @@ Partial Public Class frmAuswertung
         'zeichnen, wenn Werte vorhanden sind
         If MonatsUebersicht.SummeTanken > -1 And MonatsUebersicht.SummeService > -1 And MonatsUebersicht.SummeFixKosten > -1 And MonatsUebersicht.SummeSonstiges > -1 And MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges > 0 Then
             'Farben der Kostenarten für den Kuchen setzen
-            SBrush(0) = GrafikOptionen.Farbe_Saeule_KraftstVerbr
+            Farbe(0) = GrafikOptionen.Farbe_Saeule_KraftstVerbr
             ' Colours, Werte and Kostenarten_De/Kostenarten_Eng must share one index order: fuel,
             ' service, fixed costs, other. The chart is drawn only when all four sums are above
             ' -1 and their total above 0, and a sum of 0 gives an empty slice.
-            SBrush(1) = GrafikOptionen.Farbe_Saeule_Service
-            SBrush(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
-            SBrush(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
+            Farbe(1) = GrafikOptionen.Farbe_Saeule_Service
+            Farbe(2) = GrafikOptionen.Farbe_Saeule_FixeKosten
+            Farbe(3) = GrafikOptionen.Farbe_Saeule_Sonstiges
 
             'Kostensumme errechnen, um 100% bzw. 360° zu erhalten
             KostenSumme = MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges
@@ -468,7 +468,7 @@ Partial Public Class frmAuswertung
             'Ausgabe des Diagramms
             For Counter = 0 To 3
                 'Brush neu setzen
-                SBrushHell.Color = SBrush(Counter)
+                SBrushHell.Color = Farbe(Counter)
                 ' Faktor cancels out of the share. Example: sums of 60, 20, 15 and 5 give slices
                 ' of 216°, 72°, 54° and 18°, each starting where the previous one ended.
                 aktEnde = Start + ((Werte(Counter) / (KostenSumme / Optionen.StdWaehrung.Faktor)) * 360)
@@ -485,7 +485,7 @@ Partial Public Class frmAuswertung
             aktX = Rahmen.Left + Rahmen.Width * 0.46
             aktY = Rahmen.Top + Rahmen.Height * 0.3
             For Counter = 0 To 3
-                SBrushHell.Color = SBrush(Counter)
+                SBrushHell.Color = Farbe(Counter)
                 'aktuelle Farbe ausgeben. Dann die Kostenart und die Summe der aktuellen Kostenart
                 gr.FillRectangle(SBrushHell, aktX, aktY, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
                 gr.DrawRectangle(Stift, aktX, aktY, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
