@@ -129,7 +129,7 @@ Partial Public Class frmAuswertung
         Dim SaeulenHoehe As Single = 30 'Hoehe der Diagrammflaeche
         Dim i As Integer
         Dim abweichung As Single 'Y-Koordinate des Hilfsstrichs
-        Dim GesamtKost As Single 'Mittelwert
+        Dim GesamtKost As Single 'Gesamtkosten
         Dim KostenMittelwert As Single 'Kosten pro Liter Mittelwert
         Dim DurchSchnVerbr As Single
         Dim MaxWert_kosten As Single 'Skalenmaximum
