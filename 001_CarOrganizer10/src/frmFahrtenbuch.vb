@@ -471,8 +471,8 @@ Public Class frmFahrtenbuch
         Dim StiftSchwarz As Pen
         Dim Woerter As String
         Dim Zeichen As String
-        Dim BuchItem As String
-        Dim BuchText As String
+        Dim TextZeile As String
+        Dim Wort As String
         Dim Blattbreite, BlattHoehe As Integer
         Dim Oben, Unten, Links, Rechts As Integer
         Dim TitelBereich As Rectangle
@@ -584,40 +584,40 @@ Public Class frmFahrtenbuch
         End Select
 
 
-        ' Word wrap for the tax office note. Characters build a word in BuchText. At each space
-        ' the word joins the line in BuchItem, unless the line would get wider than the title
+        ' Word wrap for the tax office note. Characters build a word in Wort. At each space
+        ' the word joins the line in TextZeile, unless the line would get wider than the title
         ' band; then the line is drawn and the word starts the next one. Line J is drawn J × 1.2
         ' line heights below a point 3% of the paper height under the body.
-        BuchText = ""
+        Wort = ""
         I = 1
         J = 1
         Do
             ' Past the last character, the line still being built is drawn before leaving the
             ' loop.
             If I = Len(SeitenVerlaufFuss) + 1 Then
-                e.Graphics.DrawString(BuchItem, Schriftf_10, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
+                e.Graphics.DrawString(TextZeile, Schriftf_10, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
                 Exit Do
             End If
             Zeichen = Mid(SeitenVerlaufFuss, I, 1)
             ' The last character ends a word even without a trailing space.
             If Zeichen = " " Or Len(SeitenVerlaufFuss) = I Then
                 If Len(SeitenVerlaufFuss) = I Then
-                    BuchText = BuchText & Zeichen
+                    Wort = Wort & Zeichen
                 End If
-                If e.Graphics.MeasureString(BuchItem & " " & BuchText, Schriftf_10).Width > TitelBereich.Width Or Len(SeitenVerlaufFuss) = (I + 1) Then
-                    e.Graphics.DrawString(BuchItem, Schriftf_10, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
+                If e.Graphics.MeasureString(TextZeile & " " & Wort, Schriftf_10).Width > TitelBereich.Width Or Len(SeitenVerlaufFuss) = (I + 1) Then
+                    e.Graphics.DrawString(TextZeile, Schriftf_10, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
                     J += 1
-                    BuchItem = BuchText
+                    TextZeile = Wort
                 Else
-                    If BuchItem <> "" Then
-                        BuchItem = BuchItem & " " & BuchText
+                    If TextZeile <> "" Then
+                        TextZeile = TextZeile & " " & Wort
                     Else
-                        BuchItem = BuchText
+                        TextZeile = Wort
                     End If
                 End If
-                BuchText = ""
+                Wort = ""
             Else
-                BuchText = BuchText & Zeichen
+                Wort = Wort & Zeichen
             End If
             I += 1
         Loop
