@@ -580,9 +580,9 @@ Public Class frmFahrtenbuch
 
         Dim CountTXT As New StringFormat(StringFormatFlags.LineLimit)
 
-        Dim Tmp As String
-        Dim TxTStr As String = ""
-        Dim ContentStr As String = ""
+        Dim Zeichen As String
+        Dim TextZeile As String = ""
+        Dim Wort As String = ""
 
         Dim TitleLine As Single
         Dim rowHeightContent As Single
@@ -695,41 +695,41 @@ Public Class frmFahrtenbuch
 
         End Select
 
-        ' Zeile is the 1-based character position in the notice text and Spalte the output line
-        ' number. Words collect in ContentStr and are appended to TxTStr until the line would be
-        ' wider than the title box, then the line is drawn.
-        Dim Zeile As Integer = 1
-        Dim Spalte As Integer = 1
+        ' ZeichenPos is the 1-based character position in the notice text and TextZeilenNr the
+        ' output line number. Words collect in Wort and are appended to TextZeile until the line
+        ' would be wider than the title box, then the line is drawn.
+        Dim ZeichenPos As Integer = 1
+        Dim TextZeilenNr As Integer = 1
 
         Do
-            ' Past the last character, whatever is still in TxTStr is drawn as the final line.
-            If Zeile = Len(strPrintText) + 1 Then
-                e.Graphics.DrawString(TxTStr, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperWidth + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * Spalte))
+            ' Past the last character, whatever is still in TextZeile is drawn as the final line.
+            If ZeichenPos = Len(strPrintText) + 1 Then
+                e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperWidth + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
                 Exit Do
             End If
 
-            Tmp = Mid(strPrintText, Zeile, 1)
-            If Tmp = " " Or Len(strPrintText) = Zeile Then
-                If Len(strPrintText) = Zeile Then
-                    ContentStr = ContentStr & Tmp
+            Zeichen = Mid(strPrintText, ZeichenPos, 1)
+            If Zeichen = " " Or Len(strPrintText) = ZeichenPos Then
+                If Len(strPrintText) = ZeichenPos Then
+                    Wort = Wort & Zeichen
                 End If
-                If e.Graphics.MeasureString(TxTStr & " " & ContentStr, HeadingFont).Width > rect_Titel.Width Or Len(strPrintText) = Zeile + 1 Then
-                    e.Graphics.DrawString(TxTStr, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperWidth + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * Spalte))
-                    Spalte = Spalte + 1
-                    TxTStr = ContentStr
+                If e.Graphics.MeasureString(TextZeile & " " & Wort, HeadingFont).Width > rect_Titel.Width Or Len(strPrintText) = ZeichenPos + 1 Then
+                    e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperWidth + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                    TextZeilenNr = TextZeilenNr + 1
+                    TextZeile = Wort
                 Else
-                    If TxTStr <> "" Then
-                        TxTStr = TxTStr & " " & ContentStr
+                    If TextZeile <> "" Then
+                        TextZeile = TextZeile & " " & Wort
                     Else
-                        TxTStr = ContentStr
+                        TextZeile = Wort
                     End If
 
                 End If
-                ContentStr = ""
+                Wort = ""
             Else
-                ContentStr = ContentStr & Tmp
+                Wort = Wort & Zeichen
             End If
-            Zeile = Zeile + 1
+            ZeichenPos = ZeichenPos + 1
 
         Loop
 
