@@ -590,11 +590,11 @@ Public Class frmFahrtenbuch
         Dim XPos, YPos As Single
 
         'Seitendefinition
-        PaperHeight = prtDocHaupt.DefaultPageSettings.PaperSize.Width
-        ' PaperHeight holds the sheet's PaperSize.Width and PaperWidth holds its Height, so
-        ' PaperHeight is the horizontal extent and PaperWidth the vertical one. Sizes and margins
+        PaperWidth = prtDocHaupt.DefaultPageSettings.PaperSize.Width
+        ' PaperWidth holds the sheet's PaperSize.Width and PaperHeight holds its Height, so
+        ' PaperWidth is the horizontal extent and PaperHeight the vertical one. Sizes and margins
         ' are in hundredths of an inch, which matches the default unit of the print Graphics.
-        PaperWidth = prtDocHaupt.DefaultPageSettings.PaperSize.Height
+        PaperHeight = prtDocHaupt.DefaultPageSettings.PaperSize.Height
 
         'Seitenränder definieren
         M_Left = prtDocHaupt.DefaultPageSettings.Margins.Left
@@ -608,29 +608,29 @@ Public Class frmFahrtenbuch
             ' from them. Example: A4 portrait (827 x 1169) with 100 margins gives a title of
             ' 627 x 58 and a content height of about 736.
             If .Landscape Then
-                w = PaperHeight
-                PaperHeight = PaperWidth
-                PaperWidth = w
+                w = PaperWidth
+                PaperWidth = PaperHeight
+                PaperHeight = w
             End If
         End With
 
         'Rechteck für die Überschrift definieren
-        rect_Titel = New Rectangle(M_Left, M_Top, PaperHeight - M_Left - M_Right, PaperWidth * 0.05)
+        rect_Titel = New Rectangle(M_Left, M_Top, PaperWidth - M_Left - M_Right, PaperHeight * 0.05)
 
         'Rechteck für den Inhalt definieren
-        rect_Inhalt = New Rectangle(M_Left, M_Top + rect_Titel.Height + PaperWidth * 0.02, rect_Titel.Width, PaperWidth - M_Top - rect_Titel.Height - PaperWidth * 0.02 - M_Bottom - PaperWidth * 0.13)
+        rect_Inhalt = New Rectangle(M_Left, M_Top + rect_Titel.Height + PaperHeight * 0.02, rect_Titel.Width, PaperHeight - M_Top - rect_Titel.Height - PaperHeight * 0.02 - M_Bottom - PaperHeight * 0.13)
 
         'Spaltenbreiten festlegen
-        ColWidths(0) = (PaperHeight - M_Left - M_Right) * 0.0875
+        ColWidths(0) = (PaperWidth - M_Left - M_Right) * 0.0875
         ' The eight factors add up to exactly 1.0 (2 x 0.0875 + 3 x 0.1 + 3 x 0.175), so the
         ' columns fill the width between the margins; keep that sum when changing a factor.
-        ColWidths(1) = (PaperHeight - M_Left - M_Right) * 0.0875
-        ColWidths(2) = (PaperHeight - M_Left - M_Right) * 0.1
-        ColWidths(3) = (PaperHeight - M_Left - M_Right) * 0.1
-        ColWidths(4) = (PaperHeight - M_Left - M_Right) * 0.1
-        ColWidths(5) = (PaperHeight - M_Left - M_Right) * 0.175
-        ColWidths(6) = (PaperHeight - M_Left - M_Right) * 0.175
-        ColWidths(7) = (PaperHeight - M_Left - M_Right) * 0.175
+        ColWidths(1) = (PaperWidth - M_Left - M_Right) * 0.0875
+        ColWidths(2) = (PaperWidth - M_Left - M_Right) * 0.1
+        ColWidths(3) = (PaperWidth - M_Left - M_Right) * 0.1
+        ColWidths(4) = (PaperWidth - M_Left - M_Right) * 0.1
+        ColWidths(5) = (PaperWidth - M_Left - M_Right) * 0.175
+        ColWidths(6) = (PaperWidth - M_Left - M_Right) * 0.175
+        ColWidths(7) = (PaperWidth - M_Left - M_Right) * 0.175
 
         'Beschriftung der Spaltenüberschrift festlegen (mit Tabellen abgleichen!)
         For i = 0 To 7
@@ -668,7 +668,7 @@ Public Class frmFahrtenbuch
         'Überschrift einzeichnen
         e.Graphics.FillRectangle(Color_Schwarz, rect_Titel)
         e.Graphics.DrawRectangle(PenSchwarz, rect_Titel)
-        e.Graphics.DrawString(strPrintText, RowsFontB, Color_Grau, M_Left + ((PaperHeight - M_Left - M_Right - (e.Graphics.MeasureString(strPrintText, RowsFontB).Width)) / 2), M_Top + (rect_Titel.Height - e.Graphics.MeasureString(strPrintText, RowsFontB).Height) / 2)
+        e.Graphics.DrawString(strPrintText, RowsFontB, Color_Grau, M_Left + ((PaperWidth - M_Left - M_Right - (e.Graphics.MeasureString(strPrintText, RowsFontB).Width)) / 2), M_Top + (rect_Titel.Height - e.Graphics.MeasureString(strPrintText, RowsFontB).Height) / 2)
 
         'Seitenzahl einzeichnen: aktuelle Seite
 
@@ -676,11 +676,11 @@ Public Class frmFahrtenbuch
 
             Case "Deutsch"
                 ' pAktSeite is zero-based, so 1 is added for display.
-                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperWidth * 0.01)
+                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
             Case "English"
-                e.Graphics.DrawString("Page " & pAktSeite + 1 & " of " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperWidth * 0.01)
+                e.Graphics.DrawString("Page " & pAktSeite + 1 & " of " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
             Case Else
-                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperWidth * 0.01)
+                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
 
         End Select
 
@@ -704,7 +704,7 @@ Public Class frmFahrtenbuch
         Do
             ' Past the last character, whatever is still in TextZeile is drawn as the final line.
             If ZeichenPos = Len(strPrintText) + 1 Then
-                e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperWidth + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
                 Exit Do
             End If
 
@@ -714,7 +714,7 @@ Public Class frmFahrtenbuch
                     Wort = Wort & Zeichen
                 End If
                 If e.Graphics.MeasureString(TextZeile & " " & Wort, HeadingFont).Width > rect_Titel.Width Or Len(strPrintText) = ZeichenPos + 1 Then
-                    e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperWidth + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                    e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
                     TextZeilenNr = TextZeilenNr + 1
                     TextZeile = Wort
                 Else
