@@ -568,10 +568,10 @@ Public Class frmFahrtenbuch
         Dim HeadingFontB As New Font("Arial", 14, FontStyle.Regular)
         Dim RowsFontB As New Font("Arial", 16, FontStyle.Bold)
 
-        ' Color_Grau paints black and Color_Schwarz paints gray: the title box is filled gray and
+        ' Color_Schwarz paints black and Color_Grau paints gray: the title box is filled gray and
         ' all text is drawn black.
-        Dim Color_Grau As New SolidBrush(Color.Black)
-        Dim Color_Schwarz As New SolidBrush(Color.Gray)
+        Dim Color_Schwarz As New SolidBrush(Color.Black)
+        Dim Color_Grau As New SolidBrush(Color.Gray)
         Dim PenSchwarz As New Pen(Color.Black)
 
         Dim w As Integer
@@ -666,9 +666,9 @@ Public Class frmFahrtenbuch
         End Select
 
         'Überschrift einzeichnen
-        e.Graphics.FillRectangle(Color_Schwarz, rect_Titel)
+        e.Graphics.FillRectangle(Color_Grau, rect_Titel)
         e.Graphics.DrawRectangle(PenSchwarz, rect_Titel)
-        e.Graphics.DrawString(strPrintText, RowsFontB, Color_Grau, M_Left + ((PaperWidth - M_Left - M_Right - (e.Graphics.MeasureString(strPrintText, RowsFontB).Width)) / 2), M_Top + (rect_Titel.Height - e.Graphics.MeasureString(strPrintText, RowsFontB).Height) / 2)
+        e.Graphics.DrawString(strPrintText, RowsFontB, Color_Schwarz, M_Left + ((PaperWidth - M_Left - M_Right - (e.Graphics.MeasureString(strPrintText, RowsFontB).Width)) / 2), M_Top + (rect_Titel.Height - e.Graphics.MeasureString(strPrintText, RowsFontB).Height) / 2)
 
         'Seitenzahl einzeichnen: aktuelle Seite
 
@@ -676,11 +676,11 @@ Public Class frmFahrtenbuch
 
             Case "Deutsch"
                 ' pAktSeite is zero-based, so 1 is added for display.
-                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
+                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Schwarz, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
             Case "English"
-                e.Graphics.DrawString("Page " & pAktSeite + 1 & " of " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
+                e.Graphics.DrawString("Page " & pAktSeite + 1 & " of " & pSeitenMax, HeadingFontGr, Color_Schwarz, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
             Case Else
-                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Grau, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
+                e.Graphics.DrawString("Seite " & pAktSeite + 1 & " von " & pSeitenMax, HeadingFontGr, Color_Schwarz, M_Left, rect_Inhalt.Bottom + PaperHeight * 0.01)
 
         End Select
 
@@ -704,7 +704,7 @@ Public Class frmFahrtenbuch
         Do
             ' Past the last character, whatever is still in TextZeile is drawn as the final line.
             If ZeichenPos = Len(strPrintText) + 1 Then
-                e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                e.Graphics.DrawString(TextZeile, HeadingFont, Color_Schwarz, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
                 Exit Do
             End If
 
@@ -714,7 +714,7 @@ Public Class frmFahrtenbuch
                     Wort = Wort & Zeichen
                 End If
                 If e.Graphics.MeasureString(TextZeile & " " & Wort, HeadingFont).Width > rect_Titel.Width Or Len(strPrintText) = ZeichenPos + 1 Then
-                    e.Graphics.DrawString(TextZeile, HeadingFont, Color_Grau, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                    e.Graphics.DrawString(TextZeile, HeadingFont, Color_Schwarz, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
                     TextZeilenNr = TextZeilenNr + 1
                     TextZeile = Wort
                 Else
@@ -788,7 +788,7 @@ Public Class frmFahrtenbuch
 
         End If
 
-        HeadingFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : RowsFontB.Dispose() : Color_Grau.Dispose() : Color_Schwarz.Dispose() : PenSchwarz.Dispose() : CountTXT.Dispose()
+        HeadingFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : RowsFontB.Dispose() : Color_Schwarz.Dispose() : Color_Grau.Dispose() : PenSchwarz.Dispose() : CountTXT.Dispose()
     End Sub
 
 #End Region
