@@ -562,11 +562,11 @@ Public Class frmFahrtenbuch
         Dim cols(7) As String
         Dim rowHeight As Single
 
-        Dim HeadingFont As New Font("Arial", 10, FontStyle.Regular)
+        Dim RowsFont As New Font("Arial", 10, FontStyle.Regular)
         Dim HeadingFontGr As New Font("Arial", 12, FontStyle.Regular)
         Dim HeadingFontGr_Bold As New Font("Arial", 12, FontStyle.Bold)
         Dim HeadingFontB As New Font("Arial", 14, FontStyle.Regular)
-        Dim RowsFontB As New Font("Arial", 16, FontStyle.Bold)
+        Dim TitleFont As New Font("Arial", 16, FontStyle.Bold)
 
         ' Color_Schwarz paints black and Color_Grau paints gray: the title box is filled gray and
         ' all text is drawn black.
@@ -650,8 +650,8 @@ Public Class frmFahrtenbuch
             Next
             ' Pages are counted as the loop below fills them: a row that reaches the available
             ' height starts the next page.
-            rowHeightContent = rowHeightContent + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFont, sender, e)
-            If rowHeightContent >= rect_Inhalt.Height - TitleLine Then pSeitenMax += 1 : rowHeightContent = Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFont, sender, e)
+            rowHeightContent = rowHeightContent + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, RowsFont, sender, e)
+            If rowHeightContent >= rect_Inhalt.Height - TitleLine Then pSeitenMax += 1 : rowHeightContent = Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, RowsFont, sender, e)
         Next
 
         Select Case Optionen.Sprache
@@ -668,7 +668,7 @@ Public Class frmFahrtenbuch
         'Überschrift einzeichnen
         e.Graphics.FillRectangle(Color_Grau, rect_Titel)
         e.Graphics.DrawRectangle(PenSchwarz, rect_Titel)
-        e.Graphics.DrawString(strPrintText, RowsFontB, Color_Schwarz, M_Left + ((PaperWidth - M_Left - M_Right - (e.Graphics.MeasureString(strPrintText, RowsFontB).Width)) / 2), M_Top + (rect_Titel.Height - e.Graphics.MeasureString(strPrintText, RowsFontB).Height) / 2)
+        e.Graphics.DrawString(strPrintText, TitleFont, Color_Schwarz, M_Left + ((PaperWidth - M_Left - M_Right - (e.Graphics.MeasureString(strPrintText, TitleFont).Width)) / 2), M_Top + (rect_Titel.Height - e.Graphics.MeasureString(strPrintText, TitleFont).Height) / 2)
 
         'Seitenzahl einzeichnen: aktuelle Seite
 
@@ -704,7 +704,7 @@ Public Class frmFahrtenbuch
         Do
             ' Past the last character, whatever is still in TextZeile is drawn as the final line.
             If ZeichenPos = Len(strPrintText) + 1 Then
-                e.Graphics.DrawString(TextZeile, HeadingFont, Color_Schwarz, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                e.Graphics.DrawString(TextZeile, RowsFont, Color_Schwarz, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", RowsFont).Height * 1.2 * TextZeilenNr))
                 Exit Do
             End If
 
@@ -713,8 +713,8 @@ Public Class frmFahrtenbuch
                 If Len(strPrintText) = ZeichenPos Then
                     Wort = Wort & Zeichen
                 End If
-                If e.Graphics.MeasureString(TextZeile & " " & Wort, HeadingFont).Width > rect_Titel.Width Or Len(strPrintText) = ZeichenPos + 1 Then
-                    e.Graphics.DrawString(TextZeile, HeadingFont, Color_Schwarz, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", HeadingFont).Height * 1.2 * TextZeilenNr))
+                If e.Graphics.MeasureString(TextZeile & " " & Wort, RowsFont).Width > rect_Titel.Width Or Len(strPrintText) = ZeichenPos + 1 Then
+                    e.Graphics.DrawString(TextZeile, RowsFont, Color_Schwarz, M_Left, rect_Inhalt.Bottom + 0.03 * PaperHeight + (e.Graphics.MeasureString("XX", RowsFont).Height * 1.2 * TextZeilenNr))
                     TextZeilenNr = TextZeilenNr + 1
                     TextZeile = Wort
                 Else
@@ -754,20 +754,20 @@ Public Class frmFahrtenbuch
                 For i = 0 To 7
                     cols(i) = TabelleFahrtenbuch.Rows(iDruckZeile)(i)
                 Next
-                rowHeight = rowHeight + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFont, sender, e)
+                rowHeight = rowHeight + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, RowsFont, sender, e)
                 ' A row that would reach the available height is not drawn and iDruckZeile stays
                 ' on it, so it starts the next page.
                 If rowHeight >= rect_Inhalt.Height - TitleLine Then Exit Do
-                Drucken_Zeile(XPos, YPos, HeadingFont, cols, ColWidths, False, sender, e)
+                Drucken_Zeile(XPos, YPos, RowsFont, cols, ColWidths, False, sender, e)
                 iDruckZeile = iDruckZeile + 1
                 Exit Do
             Else
                 For i = 0 To 7
                     cols(i) = TabelleFahrtenbuch.Rows(iDruckZeile)(i)
                 Next
-                rowHeight = rowHeight + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, HeadingFont, sender, e)
+                rowHeight = rowHeight + Drucken_ZeilenHoehe_Ermitteln(ColWidths, cols, RowsFont, sender, e)
                 If rowHeight >= rect_Inhalt.Height - TitleLine Then Exit Do
-                Drucken_Zeile(XPos, YPos, HeadingFont, cols, ColWidths, False, sender, e)
+                Drucken_Zeile(XPos, YPos, RowsFont, cols, ColWidths, False, sender, e)
                 iDruckZeile = iDruckZeile + 1
 
             End If
@@ -788,7 +788,7 @@ Public Class frmFahrtenbuch
 
         End If
 
-        HeadingFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : RowsFontB.Dispose() : Color_Schwarz.Dispose() : Color_Grau.Dispose() : PenSchwarz.Dispose() : CountTXT.Dispose()
+        RowsFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : TitleFont.Dispose() : Color_Schwarz.Dispose() : Color_Grau.Dispose() : PenSchwarz.Dispose() : CountTXT.Dispose()
     End Sub
 
 #End Region
