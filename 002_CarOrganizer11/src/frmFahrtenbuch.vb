@@ -578,7 +578,7 @@ Public Class frmFahrtenbuch
 
         Dim j As Integer
 
-        Dim CountTXT As New StringFormat(StringFormatFlags.LineLimit)
+        Dim DruckLayout As New StringFormat(StringFormatFlags.LineLimit)
 
         Dim Zeichen As String
         Dim TextZeile As String = ""
@@ -788,7 +788,7 @@ Public Class frmFahrtenbuch
 
         End If
 
-        RowsFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : TitleFont.Dispose() : Color_Schwarz.Dispose() : Color_Grau.Dispose() : PenSchwarz.Dispose() : CountTXT.Dispose()
+        RowsFont.Dispose() : HeadingFontGr.Dispose() : HeadingFontGr_Bold.Dispose() : HeadingFontB.Dispose() : TitleFont.Dispose() : Color_Schwarz.Dispose() : Color_Grau.Dispose() : PenSchwarz.Dispose() : DruckLayout.Dispose()
     End Sub
 
 #End Region
