@@ -135,7 +135,7 @@ Public Class frmFahrtenbuch
     Private Sub cmdHinzufuegen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdHinzufuegen.Click
 
         Dim msg(3) As String
-        Dim lngNew As DataRow
+        Dim Zeile As DataRow
         Dim iSelZeile As Integer
 
         ' Any language other than German or English falls back to German.
@@ -197,25 +197,25 @@ Public Class frmFahrtenbuch
             txtStartZeit.Focus()
         Else
             'Neue Zeile einfügen
-            lngNew = TabelleFahrtenbuch.NewRow
+            Zeile = TabelleFahrtenbuch.NewRow
             'Startzeit
-            lngNew(0) = dtpStart.Value.Day & "." & dtpStart.Value.Month & " - " & txtStartZeit.Text
+            Zeile(0) = dtpStart.Value.Day & "." & dtpStart.Value.Month & " - " & txtStartZeit.Text
             'Endzeit
-            lngNew(1) = dtpEnde.Value.Day & "." & dtpEnde.Value.Month & " - " & txtEndeZeit.Text
+            Zeile(1) = dtpEnde.Value.Day & "." & dtpEnde.Value.Month & " - " & txtEndeZeit.Text
             'Km Start
-            lngNew(2) = txtKmStart.Text
+            Zeile(2) = txtKmStart.Text
             'Km Ende
-            lngNew(3) = txtKmEnde.Text
+            Zeile(3) = txtKmEnde.Text
 
             ' Start and end are stored as text "D.M - HH:mm" with no year and no leading zeros,
             ' e.g. "5.7 - 08:15". The distance is also text: 12345 to 12410 gives "65".
-            lngNew(4) = CStr(CInt(txtKmEnde.Text) - CInt(txtKmStart.Text))
+            Zeile(4) = CStr(CInt(txtKmEnde.Text) - CInt(txtKmStart.Text))
             'Reiseziel
-            lngNew(5) = txtReiseZiel.Text
+            Zeile(5) = txtReiseZiel.Text
             'Reisezweck
-            lngNew(6) = txtReiseZweck.Text
+            Zeile(6) = txtReiseZweck.Text
             'Besuchte Personen
-            lngNew(7) = txtBesPers.Text
+            Zeile(7) = txtBesPers.Text
 
             'Neue Zeile einfügen
             iSelZeile = Erm_SelZeile_Grd(grdFahrtenbuch, TabelleFahrtenbuch)
@@ -223,9 +223,9 @@ Public Class frmFahrtenbuch
             ' With no selection or the last row selected, the row is appended; otherwise it goes
             ' directly after the selected row r, at index r + 1.
             If iSelZeile = -1 Or iSelZeile = TabelleFahrtenbuch.Rows.Count - 1 Then
-                TabelleFahrtenbuch.Rows.Add(lngNew)
+                TabelleFahrtenbuch.Rows.Add(Zeile)
             Else
-                TabelleFahrtenbuch.Rows.InsertAt(lngNew, iSelZeile + 1)
+                TabelleFahrtenbuch.Rows.InsertAt(Zeile, iSelZeile + 1)
             End If
 
             'Ladedaten aktualisieren
