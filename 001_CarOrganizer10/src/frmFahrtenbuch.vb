@@ -476,7 +476,7 @@ Public Class frmFahrtenbuch
         Dim Blattbreite, BlattHoehe As Integer
         Dim Oben, Unten, Links, Rechts As Integer
         Dim TitelBereich As Rectangle
-        Dim ZelleAnDruckbereich As Rectangle
+        Dim InhaltsBereich As Rectangle
 
         Dim SpaltenBreite(7) As Single
         Dim DruckLayout As StringFormat
@@ -505,7 +505,7 @@ Public Class frmFahrtenbuch
         ' the bottom margin, which leaves room for the page number and the tax office note.
         ' Example: height 1100 with margins of 100 gives a title of 55 and a body from 177 to 857.
         TitelBereich = New Rectangle(Links, Oben, Blattbreite - Links - Rechts, BlattHoehe * 0.05)
-        ZelleAnDruckbereich = New Rectangle(Links, Oben + TitelBereich.Height + BlattHoehe * 0.02, TitelBereich.Width, BlattHoehe - Oben - TitelBereich.Height - BlattHoehe * 0.02 - Unten - BlattHoehe * 0.13)
+        InhaltsBereich = New Rectangle(Links, Oben + TitelBereich.Height + BlattHoehe * 0.02, TitelBereich.Width, BlattHoehe - Oben - TitelBereich.Height - BlattHoehe * 0.02 - Unten - BlattHoehe * 0.13)
 
         Schriftf_10 = New Font("Arial", 10, FontStyle.Regular)
         Schriftf_12Std = New Font("Arial", 12, FontStyle.Regular)
@@ -544,7 +544,7 @@ Public Class frmFahrtenbuch
             ZeilenHoeheTotal += Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
             ' Pages are counted as the loop below fills them: a row that does not fit starts the
             ' next page. The end-of-page check below stops on this value.
-            If ZeilenHoeheTotal >= ZelleAnDruckbereich.Height - ZeilenHoeheSeite Then SeitenNum += 1 : ZeilenHoeheTotal = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
+            If ZeilenHoeheTotal >= InhaltsBereich.Height - ZeilenHoeheSeite Then SeitenNum += 1 : ZeilenHoeheTotal = Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
         Next
 
         Select Case Optionen.Sprache
@@ -565,11 +565,11 @@ Public Class frmFahrtenbuch
         Select Case Optionen.Sprache
 
             Case "Deutsch"
-                e.Graphics.DrawString("Seite " & SeitenNr + 1 & " von " & SeitenNum, Schriftf_12Std, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + BlattHoehe * 0.01)
+                e.Graphics.DrawString("Seite " & SeitenNr + 1 & " von " & SeitenNum, Schriftf_12Std, SchwarzerBrush, Links, InhaltsBereich.Bottom + BlattHoehe * 0.01)
             Case "English"
-                e.Graphics.DrawString("Page " & SeitenNr + 1 & " of " & SeitenNum, Schriftf_12Std, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + BlattHoehe * 0.01)
+                e.Graphics.DrawString("Page " & SeitenNr + 1 & " of " & SeitenNum, Schriftf_12Std, SchwarzerBrush, Links, InhaltsBereich.Bottom + BlattHoehe * 0.01)
             Case Else
-                e.Graphics.DrawString("Seite " & SeitenNr + 1 & " von " & SeitenNum, Schriftf_12Std, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + BlattHoehe * 0.01)
+                e.Graphics.DrawString("Seite " & SeitenNr + 1 & " von " & SeitenNum, Schriftf_12Std, SchwarzerBrush, Links, InhaltsBereich.Bottom + BlattHoehe * 0.01)
 
         End Select
 
@@ -595,7 +595,7 @@ Public Class frmFahrtenbuch
             ' Past the last character, the line still being built is drawn before leaving the
             ' loop.
             If I = Len(SeitenVerlaufFuss) + 1 Then
-                e.Graphics.DrawString(TextZeile, Schriftf_10, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
+                e.Graphics.DrawString(TextZeile, Schriftf_10, SchwarzerBrush, Links, InhaltsBereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
                 Exit Do
             End If
             Zeichen = Mid(SeitenVerlaufFuss, I, 1)
@@ -605,7 +605,7 @@ Public Class frmFahrtenbuch
                     Wort = Wort & Zeichen
                 End If
                 If e.Graphics.MeasureString(TextZeile & " " & Wort, Schriftf_10).Width > TitelBereich.Width Or Len(SeitenVerlaufFuss) = (I + 1) Then
-                    e.Graphics.DrawString(TextZeile, Schriftf_10, SchwarzerBrush, Links, ZelleAnDruckbereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
+                    e.Graphics.DrawString(TextZeile, Schriftf_10, SchwarzerBrush, Links, InhaltsBereich.Bottom + 0.03 * BlattHoehe + (e.Graphics.MeasureString("XX", Schriftf_10).Height * 1.2 * J))
                     J += 1
                     TextZeile = Wort
                 Else
@@ -629,7 +629,7 @@ Public Class frmFahrtenbuch
         Next
 
         DruckPosX = Links
-        DruckPosY = ZelleAnDruckbereich.Top
+        DruckPosY = InhaltsBereich.Top
         Drucken_Zeile(DruckPosX, DruckPosY, Schriftf_12Std, Druckzeile, SpaltenBreite, True, sender, e)
 
         ZeilenHöhe = 0
@@ -644,7 +644,7 @@ Public Class frmFahrtenbuch
                     Druckzeile(J) = TabelleFahrtenbuch.Rows(ZeilenNr).Item(J)
                 Next
                 ZeilenHöhe += Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
-                If ZeilenHöhe < ZelleAnDruckbereich.Height - ZeilenHoeheSeite Then
+                If ZeilenHöhe < InhaltsBereich.Height - ZeilenHoeheSeite Then
                     Drucken_Zeile(DruckPosX, DruckPosY, Schriftf_10, Druckzeile, SpaltenBreite, False, sender, e)
                     ZeilenNr += 1
                 End If
@@ -654,7 +654,7 @@ Public Class frmFahrtenbuch
                     Druckzeile(J) = TabelleFahrtenbuch.Rows(ZeilenNr).Item(J)
                 Next
                 ZeilenHöhe += Drucken_ZeilenHoehe_Ermitteln(SpaltenBreite, Druckzeile, Schriftf_10, sender, e)
-                If ZeilenHöhe < (ZelleAnDruckbereich.Height - ZeilenHoeheSeite) Then
+                If ZeilenHöhe < (InhaltsBereich.Height - ZeilenHoeheSeite) Then
                     Drucken_Zeile(DruckPosX, DruckPosY, Schriftf_10, Druckzeile, SpaltenBreite, False, sender, e)
                     ZeilenNr += 1
                 Else
