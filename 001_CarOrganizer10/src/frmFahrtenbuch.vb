@@ -484,7 +484,7 @@ Public Class frmFahrtenbuch
         Dim ZeilenHöhe As Single
         Dim DruckPosX, DruckPosY As Single
 
-        Dim Auflösung_breit As Integer
+        Dim Tausch As Integer
 
         Blattbreite = prtDocHaupt.DefaultPageSettings.PaperSize.Width
         BlattHoehe = prtDocHaupt.DefaultPageSettings.PaperSize.Height
@@ -496,9 +496,9 @@ Public Class frmFahrtenbuch
         ' In landscape, width and height are swapped first, so that every value below is built
         ' from the landscape width and height.
         If prtDocHaupt.DefaultPageSettings.Landscape = True Then
-            Auflösung_breit = Blattbreite
+            Tausch = Blattbreite
             Blattbreite = BlattHoehe
-            BlattHoehe = Auflösung_breit
+            BlattHoehe = Tausch
         End If
 
         ' The title band is 5% of the paper height. The body starts 2% below it and ends 13% above
