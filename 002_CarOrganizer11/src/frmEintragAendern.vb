@@ -228,7 +228,7 @@ Public Class frmEintragAendern
 
     Private Sub Fenster_Anzeigen()
 
-        Dim errStr As Exception
+        Dim ex As Exception
 
         ' The category text comes from the display table, but the field values come from
         ' TabelleKosten.
@@ -237,7 +237,7 @@ Public Class frmEintragAendern
         Try
             ' Datum in Datumsformat umwandeln
             dtpDatum.Value = CDate(TabelleKostenAnzeige.Rows(SelTabelleZeile)(1))
-        Catch errStr
+        Catch ex
             ' Falls back to today when the stored date cannot be parsed.
             dtpDatum.Value = Today
         End Try
