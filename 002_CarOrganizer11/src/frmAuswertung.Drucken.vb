@@ -50,8 +50,8 @@ Partial Public Class frmAuswertung
         Dim Bold_font As Font
 
         ' Deklaration der benötigten Stifte (Farbe)
-        Dim Pen_Punktfarbe As SolidBrush
-        Dim Pen_Punktfarbe1 As SolidBrush
+        Dim SBrushSchwarz As SolidBrush
+        Dim SBrushHell As SolidBrush
         Dim Pen_Farbe_rand As Pen
 
         Dim b_Querformat As Boolean
@@ -105,8 +105,8 @@ Partial Public Class frmAuswertung
         Bold_font = New Font("Arial", 16, FontStyle.Bold)
 
         ' Festlegung des Stiftes zur Punktübertragung und Lage.
-        Pen_Punktfarbe = New SolidBrush(Color.Black)
-        Pen_Punktfarbe1 = New SolidBrush(Color.Gray)
+        SBrushSchwarz = New SolidBrush(Color.Black)
+        SBrushHell = New SolidBrush(Color.Gray)
         ' Farbe der Rahmen.
         Pen_Farbe_rand = New Pen(Color.Black)
 
@@ -146,13 +146,13 @@ Partial Public Class frmAuswertung
         End If
 
         ' GRAFIK Bereich mit der Aufschrift füllen.
-        e.Graphics.FillRectangle(Pen_Punktfarbe1, Rect_Kopfzeile)
+        e.Graphics.FillRectangle(SBrushHell, Rect_Kopfzeile)
 
         ' GRAFIK Freiraum Rechteck in der Kopfzeile.
         e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Kopfzeile)
 
         ' GRAFIK Lage Text in Kopfzeile.
-        e.Graphics.DrawString(str_Text, Bold_font, Pen_Punktfarbe, Rand_links + ((Breite_Seite - Rand_links - Rand_rechts) - e.Graphics.MeasureString(str_Text, Bold_font).Width) / 2, Rand_oben + ((Rect_Kopfzeile.Height - e.Graphics.MeasureString(str_Text, Bold_font).Height) / 2))
+        e.Graphics.DrawString(str_Text, Bold_font, SBrushSchwarz, Rand_links + ((Breite_Seite - Rand_links - Rand_rechts) - e.Graphics.MeasureString(str_Text, Bold_font).Width) / 2, Rand_oben + ((Rect_Kopfzeile.Height - e.Graphics.MeasureString(str_Text, Bold_font).Height) / 2))
 
 
         ' Abfrage ob Druckposition erste Seite
@@ -184,7 +184,7 @@ Partial Public Class frmAuswertung
             If mnuMonat.Checked Then
 
                 ' Grafik Ausfüllhintergrund für Kopfzeile Druck.
-                e.Graphics.FillRectangle(Pen_Punktfarbe1, Rect_Druckbereich1.Left, Rect_Druckbereich1.Top, Rect_Druckbereich1.Width, Zeilen_Hoehe)
+                e.Graphics.FillRectangle(SBrushHell, Rect_Druckbereich1.Left, Rect_Druckbereich1.Top, Rect_Druckbereich1.Width, Zeilen_Hoehe)
 
                 ' Durchlauf der Kopfspalten.
                 For Temp_i = 0 To 3
@@ -194,9 +194,9 @@ Partial Public Class frmAuswertung
                     ' Column 1 of the display table is not printed. Captions come from columns 0,
                     ' 2, 3 and 4, matching the items read below.
                     If Temp_i = 0 Then
-                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
                     Else
-                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, FirmenText_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
                     End If
 
                     ' Erhöhung der aktuellen Spaltenausgabe.
@@ -295,19 +295,19 @@ Partial Public Class frmAuswertung
                                 ' header.
                                 Folgezeile_Y += 2 * Zeilen_Hoehe
                                 If Folgezeile_Y <= Rect_Druckbereich1.Height Then
-                                    e.Graphics.DrawString(Format(Monat_aktuell + 1, "00") & "." & Datum.Year, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile)
+                                    e.Graphics.DrawString(Format(Monat_aktuell + 1, "00") & "." & Datum.Year, Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile)
                                     Zeile_Y_Folgezeile += Zeilen_Hoehe
 
-                                    e.Graphics.FillRectangle(Pen_Punktfarbe1, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, Rect_Druckbereich1.Width, Zeilen_Hoehe)
+                                    e.Graphics.FillRectangle(SBrushHell, Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, Rect_Druckbereich1.Width, Zeilen_Hoehe)
 
                                     For Temp_i = 0 To 3
                                         ' Grafik Rahmen  Kopfzeile
                                         e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile, MaxSpaltBreite(Temp_i), Zeilen_Hoehe)
 
                                         If Temp_i = 0 Then
-                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
                                         Else
-                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, FirmenText_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
                                         End If
 
                                         ' Erhöhung der aktuellen Spaltenausgabe.
@@ -365,24 +365,24 @@ Partial Public Class frmAuswertung
                                         ' The label is right-aligned to end where the third column
                                         ' begins. The amount ends at the end of the third column,
                                         ' and the currency name follows in the fourth.
-                                        e.Graphics.DrawString(str_Summe, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) - e.Graphics.MeasureString(str_Summe, Fett_Font).Width, Zeile_Y_Folgezeile)
+                                        e.Graphics.DrawString(str_Summe, Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) - e.Graphics.MeasureString(str_Summe, Fett_Font).Width, Zeile_Y_Folgezeile)
 
                                         If Summe < 0 Then
                                             Select Case Optionen.Sprache
                                                 Case "Deutsch"
-                                                    e.Graphics.DrawString("Fehler", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
+                                                    e.Graphics.DrawString("Fehler", Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
                                                 Case "English"
-                                                    e.Graphics.DrawString("Error", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
+                                                    e.Graphics.DrawString("Error", Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
                                                 Case Else
-                                                    e.Graphics.DrawString("Fehler", Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
+                                                    e.Graphics.DrawString("Fehler", Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1), Zeile_Y_Folgezeile)
                                             End Select
                                         Else
                                             ' The sum is divided by the factor of the default
                                             ' currency. For example, a sum of 100 with factor 2
                                             ' prints as 50.00.
                                             Summe = Summe / Optionen.StdWaehrung.Faktor
-                                            e.Graphics.DrawString(Format(Summe, "0.00"), Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) + MaxSpaltBreite(2) - e.Graphics.MeasureString(Format(Summe, "0.00"), Fett_Font).Width, Zeile_Y_Folgezeile)
-                                            e.Graphics.DrawString(Optionen.StdWaehrung.Name, Fett_Font, Pen_Punktfarbe, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) + MaxSpaltBreite(2), Zeile_Y_Folgezeile)
+                                            e.Graphics.DrawString(Format(Summe, "0.00"), Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) + MaxSpaltBreite(2) - e.Graphics.MeasureString(Format(Summe, "0.00"), Fett_Font).Width, Zeile_Y_Folgezeile)
+                                            e.Graphics.DrawString(Optionen.StdWaehrung.Name, Fett_Font, SBrushSchwarz, Rect_Druckbereich1.Left + MaxSpaltBreite(0) + MaxSpaltBreite(1) + MaxSpaltBreite(2), Zeile_Y_Folgezeile)
                                         End If
                                         Zeile_Y_Folgezeile += Zeilen_Hoehe
 
@@ -467,15 +467,15 @@ Partial Public Class frmAuswertung
             Case "Deutsch"
                 ' The page number sits 1.5% of the paper height below the print areas, inside the
                 ' strip reserved for the footer.
-                e.Graphics.DrawString("Seite " & Page_aktuell + 1, Text_Font, Pen_Punktfarbe, Rand_links, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
+                e.Graphics.DrawString("Seite " & Page_aktuell + 1, Text_Font, SBrushSchwarz, Rand_links, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
             Case "English"
-                e.Graphics.DrawString("Page " & Page_aktuell + 1, Text_Font, Pen_Punktfarbe, Rand_links, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
+                e.Graphics.DrawString("Page " & Page_aktuell + 1, Text_Font, SBrushSchwarz, Rand_links, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
             Case Else
-                e.Graphics.DrawString("Seite " & Page_aktuell + 1, Text_Font, Pen_Punktfarbe, Rand_links, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
+                e.Graphics.DrawString("Seite " & Page_aktuell + 1, Text_Font, SBrushSchwarz, Rand_links, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
         End Select
 
         ' GRAFIK Druckbereich der Internetadresse Fußzeile rechte Seite
-        e.Graphics.DrawString("www.autokosten.example", Text_Font, Pen_Punktfarbe, Breite_Seite - Rand_rechts - e.Graphics.MeasureString("www.autokosten.example", Text_Font).Width, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
+        e.Graphics.DrawString("www.autokosten.example", Text_Font, SBrushSchwarz, Breite_Seite - Rand_rechts - e.Graphics.MeasureString("www.autokosten.example", Text_Font).Width, Rect_Druckbereich2.Bottom + (Hoehe_Seite * 0.015))
 
         ' Abfrage des Endes der Zeile
         If DruckFertig Then
@@ -490,7 +490,7 @@ Partial Public Class frmAuswertung
             e.HasMorePages = True
         End If
 
-        Text_Font.Dispose() : FirmenText_Font.Dispose() : Fett_Font.Dispose() : KopfText_Font.Dispose() : Bold_font.Dispose() : Pen_Punktfarbe.Dispose() : Pen_Punktfarbe1.Dispose() : Pen_Farbe_rand.Dispose()
+        Text_Font.Dispose() : FirmenText_Font.Dispose() : Fett_Font.Dispose() : KopfText_Font.Dispose() : Bold_font.Dispose() : SBrushSchwarz.Dispose() : SBrushHell.Dispose() : Pen_Farbe_rand.Dispose()
     End Sub
 
 #End Region
