@@ -44,7 +44,7 @@ Partial Public Class frmAuswertung
 
         ' Deklaration der Schriftarten.
         Dim KopfText_Font As Font
-        Dim FirmenText_Font As Font
+        Dim Zeilen_Font As Font
         Dim Text_Font As Font
         Dim Fett_Font As Font
         Dim Bold_font As Font
@@ -99,7 +99,7 @@ Partial Public Class frmAuswertung
 
         ' Übernahme der Schriftarten in die Variablen.
         Text_Font = New Font("Arial", 10, FontStyle.Regular)
-        FirmenText_Font = New Font("Arial", 12, FontStyle.Regular)
+        Zeilen_Font = New Font("Arial", 12, FontStyle.Regular)
         Fett_Font = New Font("Arial", 12, FontStyle.Bold)
         KopfText_Font = New Font("Arial", 14, FontStyle.Regular)
         Bold_font = New Font("Arial", 16, FontStyle.Bold)
@@ -120,7 +120,7 @@ Partial Public Class frmAuswertung
 
         ' The base row height is 1.2 times the height of one line in the 12 pt font. Headers,
         ' month titles and totals all use it.
-        Zeilen_Hoehe = (e.Graphics.MeasureString("X", FirmenText_Font).Height * 1.2)
+        Zeilen_Hoehe = (e.Graphics.MeasureString("X", Zeilen_Font).Height * 1.2)
 
         ' Any language other than English falls back to the German title.
         If Optionen.Sprache = "Deutsch" Then
@@ -194,9 +194,9 @@ Partial Public Class frmAuswertung
                     ' Column 1 of the display table is not printed. Captions come from columns 0,
                     ' 2, 3 and 4, matching the items read below.
                     If Temp_i = 0 Then
-                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, Zeilen_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", Zeilen_Font).Height / 2)
                     Else
-                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                        e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, Zeilen_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Rect_Druckbereich1.Top + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", Zeilen_Font).Height / 2)
                     End If
 
                     ' Erhöhung der aktuellen Spaltenausgabe.
@@ -237,7 +237,7 @@ Partial Public Class frmAuswertung
                     Zeile_DocAusw(3) = ViewTabelleKostenAnzeige(Zeile_aktuell).Item(4)
 
                     ' Erm endgültige höhe der Drucklinie.
-                    Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Zeile_DocAusw, FirmenText_Font, sender, e)
+                    Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Zeile_DocAusw, Zeilen_Font, sender, e)
 
                     ' Addition der einzelnen Druckzeilenhöhe
                     Folgezeile_Y += Zeilen_Hoehe_Druck
@@ -250,7 +250,7 @@ Partial Public Class frmAuswertung
                     End If
 
                     ' Drucken der Zeile.
-                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, MaxSpaltBreite, False, sender, e)
+                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, Zeilen_Font, Zeile_DocAusw, MaxSpaltBreite, False, sender, e)
 
                     ' Erhöhung Zeile um eins
                     Zeile_aktuell += 1
@@ -305,9 +305,9 @@ Partial Public Class frmAuswertung
                                         e.Graphics.DrawRectangle(Pen_Farbe_rand, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile, MaxSpaltBreite(Temp_i), Zeilen_Hoehe)
 
                                         If Temp_i = 0 Then
-                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i).Caption, Zeilen_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", Zeilen_Font).Height / 2)
                                         Else
-                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, FirmenText_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", FirmenText_Font).Height / 2)
+                                            e.Graphics.DrawString(TabelleKostenAnzeige.Columns(Temp_i + 1).Caption, Zeilen_Font, SBrushSchwarz, Rect_Druckbereich1.Left + Spalte_begin, Zeile_Y_Folgezeile + Zeilen_Hoehe / 2 - e.Graphics.MeasureString("X", Zeilen_Font).Height / 2)
                                         End If
 
                                         ' Erhöhung der aktuellen Spaltenausgabe.
@@ -424,7 +424,7 @@ Partial Public Class frmAuswertung
                                 Zeile_DocAusw(3) = tmp_DataViewKosten(Zeile_aktuell).Item(5)
 
                                 ' Erm endgültige höhe der Drucklinie.
-                                Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Zeile_DocAusw, FirmenText_Font, sender, e)
+                                Zeilen_Hoehe_Druck = Drucken_ZeilenHoehe_Ermitteln(MaxSpaltBreite, Zeile_DocAusw, Zeilen_Font, sender, e)
 
                                 ' Addition der einzelnen Druckzeilenhöhe
                                 Folgezeile_Y += Zeilen_Hoehe_Druck
@@ -432,7 +432,7 @@ Partial Public Class frmAuswertung
                                 ' Abfrage ob druckbar oder neue Seite.
                                 If Folgezeile_Y <= Rect_Druckbereich1.Height Then
 
-                                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, FirmenText_Font, Zeile_DocAusw, MaxSpaltBreite, False, sender, e)
+                                    Drucken_Zeile(Rect_Druckbereich1.Left, Zeile_Y_Folgezeile, Zeilen_Font, Zeile_DocAusw, MaxSpaltBreite, False, sender, e)
                                     Zeile_aktuell += 1
 
                                 Else
@@ -490,7 +490,7 @@ Partial Public Class frmAuswertung
             e.HasMorePages = True
         End If
 
-        Text_Font.Dispose() : FirmenText_Font.Dispose() : Fett_Font.Dispose() : KopfText_Font.Dispose() : Bold_font.Dispose() : SBrushSchwarz.Dispose() : SBrushHell.Dispose() : Pen_Farbe_rand.Dispose()
+        Text_Font.Dispose() : Zeilen_Font.Dispose() : Fett_Font.Dispose() : KopfText_Font.Dispose() : Bold_font.Dispose() : SBrushSchwarz.Dispose() : SBrushHell.Dispose() : Pen_Farbe_rand.Dispose()
     End Sub
 
 #End Region
