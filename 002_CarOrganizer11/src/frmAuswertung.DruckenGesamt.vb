@@ -13,10 +13,10 @@ Partial Public Class frmAuswertung
     ''' </summary>
     Private Sub Drucken_Monat_Gesamt(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Rahmen As Rectangle)
 
-        Dim maxHoehe, winkelInGrad, dicke, Startwinkel, Summe As Single
+        Dim maxHoehe, winkelInGrad, aktY, Startwinkel, Summe As Single
         Dim summen_art(3) As Single
         Dim strProzent As String
-        Dim Kreisposition As Single
+        Dim aktX As Single
         Dim i As Integer
         Dim ausgefuellteFarben() As Color
         Dim pinsel As SolidBrush
@@ -103,52 +103,52 @@ Partial Public Class frmAuswertung
                     ' The legend starts at 46 % of the width. The circle stays clear of it only
                     ' while 0.7 × height fits within the 41 % of width between the left margin and
                     ' the legend.
-                    Kreisposition = Rahmen.Left + Rahmen.Width * 0.46
+                    aktX = Rahmen.Left + Rahmen.Width * 0.46
 
-                    dicke = Rahmen.Top + Rahmen.Height * 0.3
+                    aktY = Rahmen.Top + Rahmen.Height * 0.3
 
                     For i = 0 To 3
                         pinselFuellen.Color = ausgefuellteFarben(i)
-                        grafik.FillRectangle(pinselFuellen, Kreisposition, dicke, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
-                        grafik.DrawRectangle(stift, Kreisposition, dicke, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
+                        grafik.FillRectangle(pinselFuellen, aktX, aktY, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
+                        grafik.DrawRectangle(stift, aktX, aktY, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
 
                         Select Case Optionen.Sprache
                             Case "Deutsch"
-                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                             Case "English"
-                                grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                                grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                             Case Else
-                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                         End Select
 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
                             ' The amount is right-aligned to end at 33 % of the width by
                             ' subtracting its measured width. The currency name starts just after,
                             ' at 34 %.
-                            grafik.DrawString(Format(summen_art(i), "0.00"), schr, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(summen_art(i), "0.00"), schr).Width, dicke)
-                            grafik.DrawString(Optionen.StdWaehrung.Name & " (" & Format((summen_art(i) / Summe) * 100, "0") & " %)", schr, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
+                            grafik.DrawString(Format(summen_art(i), "0.00"), schr, pinsel, aktX + Rahmen.Width * 0.33 - grafik.MeasureString(Format(summen_art(i), "0.00"), schr).Width, aktY)
+                            grafik.DrawString(Optionen.StdWaehrung.Name & " (" & Format((summen_art(i) / Summe) * 100, "0") & " %)", schr, pinsel, aktX + Rahmen.Width * 0.34, aktY)
                         Else
-                            grafik.DrawString(Format((summen_art(i) / Summe) * 100, "0") & " %", schr, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
+                            grafik.DrawString(Format((summen_art(i) / Summe) * 100, "0") & " %", schr, pinsel, aktX + Rahmen.Width * 0.34, aktY)
 
                         End If
                         ' Rows are two text lines apart, leaving a blank line between entries.
-                        dicke += grafik.MeasureString("X", schr).Height * 2
+                        aktY += grafik.MeasureString("X", schr).Height * 2
                     Next
 
                     ' A rule under the four rows, followed by the total one text line lower.
-                    grafik.DrawLine(stift, Kreisposition, dicke, CSng(Kreisposition + Rahmen.Width * 0.5), dicke)
-                    dicke += grafik.MeasureString("X", schr).Height
+                    grafik.DrawLine(stift, aktX, aktY, CSng(aktX + Rahmen.Width * 0.5), aktY)
+                    aktY += grafik.MeasureString("X", schr).Height
 
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            grafik.DrawString("Summe:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                            grafik.DrawString("Summe:", schrBold, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                         Case "English"
-                            grafik.DrawString("Sum:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                            grafik.DrawString("Sum:", schrBold, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                         Case Else
-                            grafik.DrawString("Summe:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                            grafik.DrawString("Summe:", schrBold, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                     End Select
-                    grafik.DrawString(Format(Summe, "0.00"), schrBold, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe, "0.00"), schrBold).Width, dicke)
-                    grafik.DrawString(Optionen.StdWaehrung.Name, schrBold, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
+                    grafik.DrawString(Format(Summe, "0.00"), schrBold, pinsel, aktX + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe, "0.00"), schrBold).Width, aktY)
+                    grafik.DrawString(Optionen.StdWaehrung.Name, schrBold, pinsel, aktX + Rahmen.Width * 0.34, aktY)
                 End If
             Else
                 If maxHoehe > 0 Then
@@ -163,26 +163,26 @@ Partial Public Class frmAuswertung
                     ' Bar centres sit at 1/5, 2/5, 3/5 and 4/5 of the usable width. With width
                     ' 1000 the first bar's left edge is 50 + 180 − 67.5 = 162.5, and each later
                     ' bar is 180 further right.
-                    Kreisposition = Rahmen.Left + linkerRand + (Rahmen.Width - linkerRand - rechterRand) / 5 - dicke_ / 2
+                    aktX = Rahmen.Left + linkerRand + (Rahmen.Width - linkerRand - rechterRand) / 5 - dicke_ / 2
                     For i = 0 To 3
                         Select Case Optionen.Sprache
                             Case "Deutsch"
-                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition, Rahmen.Top + Rahmen.Height * 0.92)
+                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX, Rahmen.Top + Rahmen.Height * 0.92)
                             Case "English"
-                                grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, Kreisposition, Rahmen.Top + Rahmen.Height * 0.92)
+                                grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, aktX, Rahmen.Top + Rahmen.Height * 0.92)
                             Case Else
-                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition, Rahmen.Top + Rahmen.Height * 0.92)
+                                grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX, Rahmen.Top + Rahmen.Height * 0.92)
                         End Select
 
                         pinselFuellen.Color = ausgefuellteFarben(i)
                         ' The tallest bar spans 0.75 × height minus one heading line, so its top
                         ' stays below the heading drawn at 5 %. The other bars scale by their
                         ' share of maxHoehe.
-                        dicke = Rahmen.Top + Rahmen.Height * 0.9 - (summen_art(i) / maxHoehe) * (Rahmen.Height * 0.85 - grafik.MeasureString("X", schrUeberschrift).Height - (Rahmen.Height * 0.1))
+                        aktY = Rahmen.Top + Rahmen.Height * 0.9 - (summen_art(i) / maxHoehe) * (Rahmen.Height * 0.85 - grafik.MeasureString("X", schrUeberschrift).Height - (Rahmen.Height * 0.1))
                         ' The rectangle runs from the computed top down to the baseline, so its
                         ' height is baseline minus top.
-                        grafik.FillRectangle(pinselFuellen, Kreisposition, dicke, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - dicke))
-                        grafik.DrawRectangle(stift, Kreisposition, dicke, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - dicke))
+                        grafik.FillRectangle(pinselFuellen, aktX, aktY, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - aktY))
+                        grafik.DrawRectangle(stift, aktX, aktY, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - aktY))
 
 
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
@@ -192,8 +192,8 @@ Partial Public Class frmAuswertung
                         End If
                         ' The value label sits one text line plus 1 % of the height above the top
                         ' of the bar.
-                        grafik.DrawString(strProzent, schr, pinsel, Kreisposition, dicke - grafik.MeasureString("X", schr).Height - (Rahmen.Height * 0.01))
-                        Kreisposition += (Rahmen.Width - linkerRand - rechterRand) / 5
+                        grafik.DrawString(strProzent, schr, pinsel, aktX, aktY - grafik.MeasureString("X", schr).Height - (Rahmen.Height * 0.01))
+                        aktX += (Rahmen.Width - linkerRand - rechterRand) / 5
 
                     Next
                 End If
@@ -211,10 +211,10 @@ Partial Public Class frmAuswertung
     ''' then draws the same pie or bar layout as the month printout.
     ''' </summary>
     Private Sub Drucken_Jahr_Gesamt(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal Rahmen As Rectangle)
-        Dim maxHoehe, winkelInGrad, dicke, Startwinkel, Summe As Single
+        Dim maxHoehe, winkelInGrad, aktY, Startwinkel, Summe As Single
         Dim summen_art(3) As Single
         Dim strProzent As String
-        Dim Kreisposition As Single
+        Dim aktX As Single
         Dim i As Integer
         Dim ausgefuellteFarben() As Color
         Dim pinsel As SolidBrush
@@ -302,49 +302,49 @@ Partial Public Class frmAuswertung
                     grafik.DrawPie(stift, CSng(Rahmen.Left + Rahmen.Width * 0.05), CSng(Rahmen.Top + Rahmen.Height * 0.2), CSng(Rahmen.Height * 0.7), CSng(Rahmen.Height * 0.7), Startwinkel, winkelInGrad - Startwinkel)
                     Startwinkel = winkelInGrad
                 Next
-                Kreisposition = Rahmen.Left + Rahmen.Width * 0.46
+                aktX = Rahmen.Left + Rahmen.Width * 0.46
 
-                dicke = Rahmen.Top + Rahmen.Height * 0.3
+                aktY = Rahmen.Top + Rahmen.Height * 0.3
 
                 For i = 0 To 3
                     pinselFuellen.Color = ausgefuellteFarben(i)
-                    grafik.FillRectangle(pinselFuellen, Kreisposition, dicke, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
-                    grafik.DrawRectangle(stift, Kreisposition, dicke, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
+                    grafik.FillRectangle(pinselFuellen, aktX, aktY, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
+                    grafik.DrawRectangle(stift, aktX, aktY, CSng(Rahmen.Width * 0.05), CSng(Rahmen.Height * 0.03))
 
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                         Case "English"
-                            grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                            grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, aktX + Rahmen.Width * 0.07, aktY)
 
                         Case Else
-                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                     End Select
 
                     If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
-                        grafik.DrawString(Format(summen_art(i), "0.00"), schr, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(summen_art(i), "0.00"), schr).Width, dicke)
-                        grafik.DrawString(Optionen.StdWaehrung.Name & " (" & Format((summen_art(i) / Summe) * 100, "0") & " %)", schr, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
+                        grafik.DrawString(Format(summen_art(i), "0.00"), schr, pinsel, aktX + Rahmen.Width * 0.33 - grafik.MeasureString(Format(summen_art(i), "0.00"), schr).Width, aktY)
+                        grafik.DrawString(Optionen.StdWaehrung.Name & " (" & Format((summen_art(i) / Summe) * 100, "0") & " %)", schr, pinsel, aktX + Rahmen.Width * 0.34, aktY)
                     Else
-                        grafik.DrawString(Format((summen_art(i) / Summe) * 100, "0") & " %", schr, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
+                        grafik.DrawString(Format((summen_art(i) / Summe) * 100, "0") & " %", schr, pinsel, aktX + Rahmen.Width * 0.34, aktY)
 
                     End If
-                    dicke += grafik.MeasureString("X", schr).Height * 2
+                    aktY += grafik.MeasureString("X", schr).Height * 2
                 Next
 
                 ' A rule under the legend rows, followed by the bold total one line lower.
-                grafik.DrawLine(stift, Kreisposition, dicke, CSng(Kreisposition + Rahmen.Width * 0.5), dicke)
-                dicke += grafik.MeasureString("X", schr).Height
+                grafik.DrawLine(stift, aktX, aktY, CSng(aktX + Rahmen.Width * 0.5), aktY)
+                aktY += grafik.MeasureString("X", schr).Height
 
                 Select Case Optionen.Sprache
                     Case "Deutsch"
-                        grafik.DrawString("Summe:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                        grafik.DrawString("Summe:", schrBold, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                     Case "English"
-                        grafik.DrawString("Sum:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                        grafik.DrawString("Sum:", schrBold, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                     Case Else
-                        grafik.DrawString("Summe:", schrBold, pinsel, Kreisposition + Rahmen.Width * 0.07, dicke)
+                        grafik.DrawString("Summe:", schrBold, pinsel, aktX + Rahmen.Width * 0.07, aktY)
                 End Select
-                grafik.DrawString(Format(Summe, "0.00"), schrBold, pinsel, Kreisposition + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe, "0.00"), schrBold).Width, dicke)
-                grafik.DrawString(Optionen.StdWaehrung.Name, schrBold, pinsel, Kreisposition + Rahmen.Width * 0.34, dicke)
+                grafik.DrawString(Format(Summe, "0.00"), schrBold, pinsel, aktX + Rahmen.Width * 0.33 - grafik.MeasureString(Format(Summe, "0.00"), schrBold).Width, aktY)
+                grafik.DrawString(Optionen.StdWaehrung.Name, schrBold, pinsel, aktX + Rahmen.Width * 0.34, aktY)
 
             End If
         Else
@@ -355,23 +355,23 @@ Partial Public Class frmAuswertung
 
                 grafik.DrawLine(stift, Rahmen.Left + linkerRand, CSng(Rahmen.Top + Rahmen.Height * 0.9), Rahmen.Right - rechterRand, CSng(Rahmen.Top + Rahmen.Height * 0.9))
 
-                Kreisposition = Rahmen.Left + linkerRand + (Rahmen.Width - linkerRand - rechterRand) / 5 - dicke_ / 2
+                aktX = Rahmen.Left + linkerRand + (Rahmen.Width - linkerRand - rechterRand) / 5 - dicke_ / 2
                 For i = 0 To 3
                     Select Case Optionen.Sprache
                         Case "Deutsch"
-                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition, Rahmen.Top + Rahmen.Height * 0.92)
+                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX, Rahmen.Top + Rahmen.Height * 0.92)
                         Case "English"
-                            grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, Kreisposition, Rahmen.Top + Rahmen.Height * 0.92)
+                            grafik.DrawString(Kostenarten_Eng(i), schr, pinsel, aktX, Rahmen.Top + Rahmen.Height * 0.92)
                         Case Else
-                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, Kreisposition, Rahmen.Top + Rahmen.Height * 0.92)
+                            grafik.DrawString(Kostenarten_De(i), schr, pinsel, aktX, Rahmen.Top + Rahmen.Height * 0.92)
                     End Select
 
                     pinselFuellen.Color = ausgefuellteFarben(i)
                     ' Bar height is the part's fraction of maxHoehe times 0.75 × height minus one
                     ' heading line, measured up from the baseline at 90 %.
-                    dicke = Rahmen.Top + Rahmen.Height * 0.9 - (summen_art(i) / maxHoehe) * (Rahmen.Height * 0.85 - grafik.MeasureString("X", schrUeberschrift).Height - (Rahmen.Height * 0.1))
-                    grafik.FillRectangle(pinselFuellen, Kreisposition, dicke, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - dicke))
-                    grafik.DrawRectangle(stift, Kreisposition, dicke, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - dicke))
+                    aktY = Rahmen.Top + Rahmen.Height * 0.9 - (summen_art(i) / maxHoehe) * (Rahmen.Height * 0.85 - grafik.MeasureString("X", schrUeberschrift).Height - (Rahmen.Height * 0.1))
+                    grafik.FillRectangle(pinselFuellen, aktX, aktY, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - aktY))
+                    grafik.DrawRectangle(stift, aktX, aktY, dicke_, CSng(Rahmen.Top + Rahmen.Height * 0.9 - aktY))
 
 
                     If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
@@ -380,8 +380,8 @@ Partial Public Class frmAuswertung
                         strProzent = Format(((summen_art(i) / Summe) * 100), "0") & " %"
                     End If
                     ' The label is placed one text line plus 1 % of the height above the bar top.
-                    grafik.DrawString(strProzent, schr, pinsel, Kreisposition, dicke - grafik.MeasureString("X", schr).Height - (Rahmen.Height * 0.01))
-                    Kreisposition += (Rahmen.Width - linkerRand - rechterRand) / 5
+                    grafik.DrawString(strProzent, schr, pinsel, aktX, aktY - grafik.MeasureString("X", schr).Height - (Rahmen.Height * 0.01))
+                    aktX += (Rahmen.Width - linkerRand - rechterRand) / 5
 
                 Next
             End If
