@@ -25,8 +25,8 @@ Partial Public Class frmAuswertung
         Dim k As Integer ' noch ein weiterer Zähler
         Dim MaxWert As Single
         Dim MaxKraftst As Single
-        Dim Differenz As Single
-        Dim DifferenzTemp As Single
+        Dim MaxBzWert As Single
+        Dim Wert As Single
         Dim lastKm As Integer
         Dim KraftstMittel As Single
         Dim KostenMittel As Single
@@ -45,7 +45,7 @@ Partial Public Class frmAuswertung
         Dim Pinsel_Ueberschrift_Werte As New SolidBrush(Color.Black) ' Farbe der Schrift für Werte
         Dim Pinsel_Punkte As New SolidBrush(Color.Gray) ' Farbe der Punkte
         Dim meinPrint As Graphics = e.Graphics
-        Dim Differenz2 As Single
+        Dim Wert2 As Single
         Dim Differenz3 As Single
         Dim MaxKraftst2 As Single
         ' Größe des Bereichs für die Grafik anpassen:
@@ -106,13 +106,13 @@ Partial Public Class frmAuswertung
             ' Minimum und Maximum des Kraftstoffverbrauchs auslesen:
             Call Kraftstoffjahresverbrauch(JahrVerbr, MaxKraftst, KostenMittel, KraftstMittel, MaxWert, MaxKraftst2)
 
-            ' Differenz berechnen
+            ' MaxBzWert berechnen
             ' Schritt 1: 0..5:
             If MaxWert > 0 And MaxWert <= 5 Then
-                ' The scale top Differenz is chosen from MaxWert as returned by
-                ' Kraftstoffjahresverbrauch. Bar height is value / Differenz * DiagrammHoehe, e.g.
-                ' 7.5 with Differenz 10 and DiagrammHoehe 200 gives 150 px.
-                Differenz = 5
+                ' The scale top MaxBzWert is chosen from MaxWert as returned by
+                ' Kraftstoffjahresverbrauch. Bar height is value / MaxBzWert * DiagrammHoehe, e.g.
+                ' 7.5 with MaxBzWert 10 and DiagrammHoehe 200 gives 150 px.
+                MaxBzWert = 5
                 For j = 1 To 5
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / 5 * j
                     meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
@@ -122,7 +122,7 @@ Partial Public Class frmAuswertung
                 Next j
                 ' Schritt 2:  5..10:
             ElseIf MaxWert > 5 And MaxWert <= 10 Then
-                Differenz = 10
+                MaxBzWert = 10
                 For j = 1 To 4
                     ' Ticks are placed at 2.5, 5, 7.5 and 10, which is why the label is measured
                     ' as "X.X".
@@ -132,7 +132,7 @@ Partial Public Class frmAuswertung
                 Next j
                 ' Schritt 3:  10..15:
             ElseIf MaxWert > 10 And MaxWert <= 15 Then
-                Differenz = 15
+                MaxBzWert = 15
                 For j = 1 To 3
                     drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / 15 * (j * 5)
                     meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
@@ -140,16 +140,16 @@ Partial Public Class frmAuswertung
                 Next j
                 ' Schritt 4:  15..20:
             ElseIf MaxWert > 15 And MaxWert <= 20 Then
-                Differenz = 20
+                MaxBzWert = 20
                 For j = 1 To 4
-                    drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / Differenz * (j * 5)
+                    drucky = Rahmen.Top + (Rahmen.Height * 0.45) - DiagrammHoehe / MaxBzWert * (j * 5)
                     meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("XX", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
             Else
                 ' Outside 0..20 no tick marks are drawn and MaxWert itself is the scale top, so a
                 ' bar of value MaxWert reaches the full DiagrammHoehe.
-                Differenz = MaxWert
+                MaxBzWert = MaxWert
             End If
             If MaxWert > 0 Then
                 DruckPosX = Rahmen.Left + StartPositionX + Abstand
@@ -166,13 +166,13 @@ Partial Public Class frmAuswertung
                                                 ' earlier month, e.g. 40 l after 500 km gives 8.00.
                                                 ' The first entry of month 0 has no earlier month in
                                                 ' JahrVerbr and never gets a bar.
-                                                DifferenzTemp = (100 * JahrVerbr(i).Liter(0)) / (JahrVerbr(i).KmStand(0) - JahrVerbr(k).KmStand(UBound(JahrVerbr(k).KmStand)))
-                                                meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
-                                                meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
+                                                Wert = (100 * JahrVerbr(i).Liter(0)) / (JahrVerbr(i).KmStand(0) - JahrVerbr(k).KmStand(UBound(JahrVerbr(k).KmStand)))
+                                                meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (Wert / MaxBzWert * DiagrammHoehe), Abstand, Wert / MaxBzWert * DiagrammHoehe)
+                                                meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (Wert / MaxBzWert * DiagrammHoehe), Abstand, Wert / MaxBzWert * DiagrammHoehe)
                                                 ' A label may spill over the gap next to its bar, so
                                                 ' it is drawn only if "X.XX" fits into 2 * Abstand.
                                                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width <= 2 * Abstand Then
-                                                    meinPrint.DrawString(Format(DifferenzTemp, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height)
+                                                    meinPrint.DrawString(Format(Wert, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (Wert / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height)
                                                 End If ' Ende if
                                             End If ' Ende IF
                                             ' Only the nearest earlier month with KmStand is
@@ -189,11 +189,11 @@ Partial Public Class frmAuswertung
                                     ' over the km since the previous fill, e.g. 45 l after 600 km
                                     ' gives 7.50. Readings must be positive and rising, otherwise
                                     ' the slot stays empty.
-                                    DifferenzTemp = (100 * JahrVerbr(i).Liter(j)) / (JahrVerbr(i).KmStand(j) - JahrVerbr(i).KmStand(j - 1))
-                                    meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
-                                    meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (DifferenzTemp / Differenz * DiagrammHoehe), Abstand, DifferenzTemp / Differenz * DiagrammHoehe)
+                                    Wert = (100 * JahrVerbr(i).Liter(j)) / (JahrVerbr(i).KmStand(j) - JahrVerbr(i).KmStand(j - 1))
+                                    meinPrint.FillRectangle(Pinsel_Punkte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (Wert / MaxBzWert * DiagrammHoehe), Abstand, Wert / MaxBzWert * DiagrammHoehe)
+                                    meinPrint.DrawRectangle(Stift_Gitter, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45F) - (Wert / MaxBzWert * DiagrammHoehe), Abstand, Wert / MaxBzWert * DiagrammHoehe)
                                     If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width <= 2 * Abstand Then
-                                        meinPrint.DrawString(Format(DifferenzTemp, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (DifferenzTemp / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height)
+                                        meinPrint.DrawString(Format(Wert, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX, Rahmen.Top + (Rahmen.Height * 0.45) - (Wert / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height)
                                     End If
                                 End If
                             End If ' j = 0
@@ -207,14 +207,14 @@ Partial Public Class frmAuswertung
                 ' rectangle clears bars and grid beneath it first.
                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width > 2 * Abstand Then
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.43F) - (KraftstMittel / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height * 0.75F, meinPrint.MeasureString("Mittelwert: XX.XX l / 100 km", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height * 1.5F)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
-                            meinPrint.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                         Case "English"
-                            meinPrint.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Average: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                         Case Else
-                            meinPrint.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
+                            meinPrint.DrawString("Mittelwert: " & Format(KraftstMittel, "0.00") & " l / 100 km", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.43) - (KraftstMittel / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                     End Select
                 End If
             End If
@@ -236,13 +236,13 @@ Partial Public Class frmAuswertung
             ' Umwandeln in Ausgabewährung:
             MaxKraftst = MaxKraftst / mdlDateiInOut.Optionen.StdWaehrung.Faktor
 
-            ' Differenz berechnen
+            ' MaxBzWert berechnen
             ' Schritt 1: 0..1:
             If MaxKraftst > 0 And MaxKraftst <= 1 Then
                 ' MaxKraftst has already been divided by Faktor, as have the points and lines
                 ' below. All of them are in the output currency, e.g. 3.00 with Faktor 2 shows as
                 ' 1.50.
-                Differenz = 1
+                MaxBzWert = 1
                 For j = 1 To 4
                     ' Ticks are placed at 0.25, 0.5, 0.75 and 1.
                     drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / 1 * j * 0.25
@@ -251,23 +251,23 @@ Partial Public Class frmAuswertung
                 Next j
                 ' Schritt 2:  1..2:
             ElseIf MaxKraftst > 1 And MaxKraftst <= 2 Then
-                Differenz = 2
+                MaxBzWert = 2
                 For j = 1 To 4
-                    drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / Differenz * (j * 0.5)
+                    drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / MaxBzWert * (j * 0.5)
                     meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j * 0.5, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X.X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
                 ' Schritt 3: 2..3:
             ElseIf MaxKraftst > 2 And MaxKraftst <= 3 Then
-                Differenz = 3
+                MaxBzWert = 3
                 For j = 1 To 3
-                    drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / Differenz * j
+                    drucky = Rahmen.Top + (Rahmen.Height * 0.9) - DiagrammHoehe / MaxBzWert * j
                     meinPrint.DrawLine(Stift_Gitter, Rahmen.Left + StartPositionX, drucky, Rahmen.Left + StartPositionX + Rahmen.Width * 0.01F, drucky)
                     meinPrint.DrawString(j, Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + StartPositionX - meinPrint.MeasureString("X", Schrift_Normal).Width, drucky - meinPrint.MeasureString("X", Schrift_Normal).Height / 2)
                 Next j
             Else
                 ' Above 3 no ticks are drawn, and the highest price becomes full height.
-                Differenz = MaxKraftst
+                MaxBzWert = MaxKraftst
             End If
             If MaxKraftst > 0 Then
                 Pinsel_Punkte.Color = GrafikOptionen.Farbe_Linie_KraftstKosten
@@ -281,15 +281,15 @@ Partial Public Class frmAuswertung
                             ' A Kosten of -1 or less counts as missing. Such an entry gets no
                             ' point but still takes its slot.
                             If JahrVerbr(i).Kosten(j) > -1 And JahrVerbr(i).Liter(j) > 0 Then
-                                DifferenzTemp = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
+                                Wert = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
                                 ' Umrechnen in Ausgabewährung:
-                                DifferenzTemp = DifferenzTemp / mdlDateiInOut.Optionen.StdWaehrung.Faktor
-                                meinPrint.FillEllipse(Pinsel_Punkte, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
-                                meinPrint.DrawEllipse(Stift_Linie, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
+                                Wert = Wert / mdlDateiInOut.Optionen.StdWaehrung.Faktor
+                                meinPrint.FillEllipse(Pinsel_Punkte, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9F) - (Wert / MaxBzWert * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
+                                meinPrint.DrawEllipse(Stift_Linie, DruckPosX - PunktRadius / 2, Rahmen.Top + (Rahmen.Height * 0.9F) - (Wert / MaxBzWert * DiagrammHoehe) - PunktRadius / 2, PunktRadius, PunktRadius)
                                 If mdlDateiInOut.GrafikOptionen.Check_WerteAnzeigen_Kraftst = True And meinPrint.MeasureString("X.XX", Schrift_Normal).Width <= 2 * Abstand Then
                                     ' The label is centred on the point and lifted by one text
                                     ' height plus 2 px.
-                                    meinPrint.DrawString(Format(DifferenzTemp, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX - meinPrint.MeasureString("X.XX", Schrift_Normal).Width / 2, Rahmen.Top + (Rahmen.Height * 0.9) - (DifferenzTemp / Differenz * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height - 2)
+                                    meinPrint.DrawString(Format(Wert, "0.00"), Schrift_Normal, Pinsel_Ueberschrift_Werte, DruckPosX - meinPrint.MeasureString("X.XX", Schrift_Normal).Width / 2, Rahmen.Top + (Rahmen.Height * 0.9) - (Wert / MaxBzWert * DiagrammHoehe) - meinPrint.MeasureString("X", Schrift_Normal).Height - 2)
                                 End If ' Ende if
                             End If ' Ende Kosten > -1 
                             DruckPosX += 2 * Abstand
@@ -310,15 +310,15 @@ Partial Public Class frmAuswertung
                                             ' Both ends need litres above 0 and a cost above -1,
                                             ' otherwise that segment is left out.
                                             If JahrVerbr(k).Liter(UBound(JahrVerbr(k).Liter)) > 0 And JahrVerbr(i).Liter(0) > 0 And JahrVerbr(k).Kosten(UBound(JahrVerbr(k).Kosten)) > -1 And JahrVerbr(i).Kosten(0) > -1 Then
-                                                DifferenzTemp = JahrVerbr(k).Kosten(UBound(JahrVerbr(k).Kosten)) / JahrVerbr(k).Liter(UBound(JahrVerbr(k).Liter))
-                                                DifferenzTemp = DifferenzTemp / mdlDateiInOut.Optionen.StdWaehrung.Faktor
-                                                Differenz2 = JahrVerbr(i).Kosten(0) / JahrVerbr(i).Liter(0)
-                                                Differenz2 = Differenz2 / mdlDateiInOut.Optionen.StdWaehrung.Faktor
+                                                Wert = JahrVerbr(k).Kosten(UBound(JahrVerbr(k).Kosten)) / JahrVerbr(k).Liter(UBound(JahrVerbr(k).Liter))
+                                                Wert = Wert / mdlDateiInOut.Optionen.StdWaehrung.Faktor
+                                                Wert2 = JahrVerbr(i).Kosten(0) / JahrVerbr(i).Liter(0)
+                                                Wert2 = Wert2 / mdlDateiInOut.Optionen.StdWaehrung.Faktor
                                                 ' The previous entry's point sits exactly 2 *
                                                 ' Abstand to the left. Months with Nothing in Datum
                                                 ' take no slot, and k is the nearest earlier month
                                                 ' that has entries.
-                                                meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9F) - (Differenz2 / Differenz * DiagrammHoehe))
+                                                meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9F) - (Wert / MaxBzWert * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9F) - (Wert2 / MaxBzWert * DiagrammHoehe))
                                             End If
                                             Exit For
                                         End If
@@ -326,11 +326,11 @@ Partial Public Class frmAuswertung
                                 End If
                             Else
                                 If JahrVerbr(i).Liter(j) > 0 And JahrVerbr(i).Liter(j - 1) > 0 And JahrVerbr(i).Kosten(j) > -1 And JahrVerbr(i).Kosten(j - 1) > -1 Then
-                                    DifferenzTemp = JahrVerbr(i).Kosten(j - 1) / JahrVerbr(i).Liter(j - 1)
-                                    DifferenzTemp = DifferenzTemp / mdlDateiInOut.Optionen.StdWaehrung.Faktor
-                                    Differenz2 = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
-                                    Differenz2 = Differenz2 / mdlDateiInOut.Optionen.StdWaehrung.Faktor
-                                    meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9F) - (DifferenzTemp / Differenz * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9F) - (Differenz2 / Differenz * DiagrammHoehe))
+                                    Wert = JahrVerbr(i).Kosten(j - 1) / JahrVerbr(i).Liter(j - 1)
+                                    Wert = Wert / mdlDateiInOut.Optionen.StdWaehrung.Faktor
+                                    Wert2 = JahrVerbr(i).Kosten(j) / JahrVerbr(i).Liter(j)
+                                    Wert2 = Wert2 / mdlDateiInOut.Optionen.StdWaehrung.Faktor
+                                    meinPrint.DrawLine(Stift_Linie, DruckPosX - 2 * Abstand, Rahmen.Top + (Rahmen.Height * 0.9F) - (Wert / MaxBzWert * DiagrammHoehe), DruckPosX, Rahmen.Top + (Rahmen.Height * 0.9F) - (Wert2 / MaxBzWert * DiagrammHoehe))
                                 End If
                             End If ' j = 0
                             DruckPosX += 2 * Abstand
@@ -342,19 +342,19 @@ Partial Public Class frmAuswertung
                     ' The dash style is set only after all connecting lines are drawn, because
                     ' they share this pen.
                     Stift_Linie.DashStyle = DashStyle.Dash
-                    meinPrint.DrawLine(Stift_Linie, Rahmen.Left + StartPositionX + Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / Differenz * DiagrammHoehe), Rahmen.Left + Rahmen.Width - endPositionX - Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / Differenz * DiagrammHoehe))
+                    meinPrint.DrawLine(Stift_Linie, Rahmen.Left + StartPositionX + Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / MaxBzWert * DiagrammHoehe), Rahmen.Left + Rahmen.Width - endPositionX - Rahmen.Width * 0.05F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / MaxBzWert * DiagrammHoehe))
                     Pinsel_Punkte.Color = Color.White
-                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3F, meinPrint.MeasureString("Mittelwert: X.XX XXX/l", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height)
+                    meinPrint.FillRectangle(Pinsel_Punkte, Rahmen.Left + Rahmen.Width * 0.62F, Rahmen.Top + (Rahmen.Height * 0.9F) - (KostenMittel / MaxBzWert * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3F, meinPrint.MeasureString("Mittelwert: X.XX XXX/l", Schrift_Normal).Width, meinPrint.MeasureString("X", Schrift_Normal).Height)
                     Select Case mdlDateiInOut.Optionen.Sprache
                         Case "Deutsch"
-                            meinPrint.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
+                            meinPrint.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / MaxBzWert * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
                         Case "English"
-                            meinPrint.DrawString("Average: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
+                            meinPrint.DrawString("Average: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / MaxBzWert * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
                         Case Else
-                            meinPrint.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / Differenz * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
+                            meinPrint.DrawString("Mittelwert: " & Format(KostenMittel, "0.00") & " " & mdlDateiInOut.Optionen.StdWaehrung.Name & " / l", Schrift_Normal, Pinsel_Ueberschrift_Werte, Rahmen.Left + Rahmen.Width * 0.62, Rahmen.Top + (Rahmen.Height * 0.9) - (KostenMittel / MaxBzWert * DiagrammHoehe) + meinPrint.MeasureString("X", Schrift_Normal).Height * 0.3)
                     End Select
                 End If 'Mittelwert
-            End If 'Differenz
+            End If 'MaxBzWert
         End If 'Datenanzahl
         Stift_Gitter.Dispose() : Stift_Linie.Dispose() : Schrift_Ueberschrift.Dispose() : Schrift_Normal.Dispose() : Schrift_Gross.Dispose() : Pinsel_Ueberschrift_Werte.Dispose() : Pinsel_Punkte.Dispose()
     End Sub
