@@ -18,13 +18,13 @@ Partial Public Class frmAuswertung
         Dim BrushBlack As SolidBrush, BrushGray As SolidBrush
 
         Dim i As Integer
-        Dim MaxWert As Single, Wert As Single
+        Dim MaxWert As Single, PosY As Single
         Dim KraftstMittel As Single, KostenMittel As Single, KostenWert As Single
         'Faktor_Achse: Ganze Maßeinheit der Skalierung
         Dim Faktor_Achse As Single
         Dim Startpunkt As Single
         Dim Hoehe As Single
-        Dim z As Single, y As Single
+        Dim z As Single, SaeulenHoehe As Single
         Dim GesamtKost As Single 'ZwischenWert
         Dim MinWert As Single 'ZwischenWert
 
@@ -93,33 +93,33 @@ Partial Public Class frmAuswertung
                 For i = 1 To 5
                     ' The baseline is at 45 % of the height, and tick i lies i / 5 of Hoehe above
                     ' it. The top tick therefore reaches 20 %.
-                    Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 5 * i)
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 5 * i)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 5 And MaxWert <= 10 Then
                 'Skalierung: 2,5 l je Strich
                 Faktor_Achse = 10
                 For i = 1 To 4
-                    Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 10 * (i * 2.5))
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i * 2.5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 10 * (i * 2.5))
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i * 2.5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.X", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 10 And MaxWert <= 15 Then
                 'Skalierung: 5 l je Strich
                 Faktor_Achse = 15
                 For i = 1 To 3
-                    Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 15 * (i * 5))
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i * 5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("XX", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 15 * (i * 5))
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i * 5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("XX", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 15 And MaxWert <= 20 Then
                 'Skalierung: 5 l je Strich
                 Faktor_Achse = 20
                 For i = 1 To 4
-                    Wert = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 20 * (i * 5))
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i * 5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("XX", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + (Rahmen.Height * 0.45 - Hoehe / 20 * (i * 5))
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i * 5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("XX", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             Else
                 ' Above 20 l / 100 km no ticks are drawn, and the largest value fills the full
@@ -147,14 +147,14 @@ Partial Public Class frmAuswertung
                             If MonatVerbr(0).KmStand > 0 And MonatVerbr(0).Liter > 0 And JahrVerbr(i).KmStand(UBound(JahrVerbr(i).KmStand)) > 0 And MonatVerbr(0).KmStand > JahrVerbr(i).KmStand(UBound(JahrVerbr(i).KmStand)) Then
                                 ' Litres per 100 km over the distance since the previous reading.
                                 ' Example: 45 l after 600 km gives 7.5.
-                                y = 100 * MonatVerbr(0).Liter / (MonatVerbr(0).KmStand - JahrVerbr(i).KmStand(UBound(JahrVerbr(i).KmStand)))
-                                G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
-                                G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
+                                SaeulenHoehe = 100 * MonatVerbr(0).Liter / (MonatVerbr(0).KmStand - JahrVerbr(i).KmStand(UBound(JahrVerbr(i).KmStand)))
+                                G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * Hoehe, Z, SaeulenHoehe / Faktor_Achse * Hoehe)
+                                G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * Hoehe, Z, SaeulenHoehe / Faktor_Achse * Hoehe)
 
                                 ' Values are written on the bars only when a label like "XX.XX"
                                 ' fits within bar plus gap.
                                 If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width <= (2 * Z) Then
-                                    G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height)
+                                    G.DrawString(Format(SaeulenHoehe, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - SaeulenHoehe / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height)
                                 End If
 
                             End If
@@ -174,12 +174,12 @@ Partial Public Class frmAuswertung
                         ' previous reading, because no distance can be computed. Its slot stays
                         ' empty.
                         If MonatVerbr(i).KmStand > 0 And MonatVerbr(i).Liter > 0 And MonatVerbr(i - 1).KmStand > 0 And MonatVerbr(i).KmStand > MonatVerbr(i - 1).KmStand Then
-                            y = 100 * MonatVerbr(i).Liter / (MonatVerbr(i).KmStand - MonatVerbr(i - 1).KmStand)
+                            SaeulenHoehe = 100 * MonatVerbr(i).Liter / (MonatVerbr(i).KmStand - MonatVerbr(i - 1).KmStand)
 
-                            G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
-                            G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - y / Faktor_Achse * Hoehe, Z, y / Faktor_Achse * Hoehe)
+                            G.FillRectangle(BrushGray, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * Hoehe, Z, SaeulenHoehe / Faktor_Achse * Hoehe)
+                            G.DrawRectangle(Stift, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45F - SaeulenHoehe / Faktor_Achse * Hoehe, Z, SaeulenHoehe / Faktor_Achse * Hoehe)
                             If GrafikOptionen.Check_WerteAnzeigen_Kraftst And G.MeasureString("XX.XX", FontStandard).Width <= (2 * Z) Then
-                                G.DrawString(Format(y, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - y / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height)
+                                G.DrawString(Format(SaeulenHoehe, "0.00"), FontStandard, BrushBlack, Startpunkt, Rahmen.Top + Rahmen.Height * 0.45 - SaeulenHoehe / Faktor_Achse * Hoehe - G.MeasureString("X", FontStandard).Height)
                             End If
                         End If
                         Startpunkt += (2 * Z)
@@ -220,25 +220,25 @@ Partial Public Class frmAuswertung
                 'Skalierung: 0.25 je Strich (<=1)
                 Faktor_Achse = 1
                 For i = 1 To 4
-                    Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 1 * i * 0.25
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i * 0.25, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.XX", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 1 * i * 0.25
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i * 0.25, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.XX", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 1 And MaxWert <= 2 Then
                 'Skalierung: 0.5 je Strich (<= 2)
                 Faktor_Achse = 2
                 For i = 1 To 4
-                    Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 2 * (i * 0.5)
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i * 0.5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 2 * (i * 0.5)
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i * 0.5, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X.X", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             ElseIf MaxWert > 2 And MaxWert <= 3 Then
                 'Skalierung: 1 je Strich (<= 3)
                 Faktor_Achse = 3
                 For i = 1 To 3
-                    Wert = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 3 * i
-                    G.DrawLine(Stift, Rahmen.Left + sp_X, Wert, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, Wert)
-                    G.DrawString(i, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X", FontStandard).Width, Wert - G.MeasureString("X", FontStandard).Height / 2)
+                    PosY = Rahmen.Top + Rahmen.Height * 0.9 - Hoehe / 3 * i
+                    G.DrawLine(Stift, Rahmen.Left + sp_X, PosY, Rahmen.Left + sp_X + Rahmen.Width * 0.01F, PosY)
+                    G.DrawString(i, FontStandard, BrushBlack, Rahmen.Left + sp_X - G.MeasureString("X", FontStandard).Width, PosY - G.MeasureString("X", FontStandard).Height / 2)
                 Next
             Else
                 ' Above 3 per litre no ticks are drawn, and the highest price sits at the top of
