@@ -128,7 +128,7 @@ Partial Public Class frmAuswertung
         ' axis and y 60 above the lower one.
         Dim SaeulenHoehe As Single = 30 'Hoehe der Diagrammflaeche
         Dim i As Integer
-        Dim abweichung As Single 'Y-Koordinate des Hilfsstrichs
+        Dim yPos As Single 'Y-Koordinate des Hilfsstrichs
         Dim GesamtKost As Single 'Gesamtkosten
         Dim KostenMittelwert As Single 'Kosten pro Liter Mittelwert
         Dim DurchSchnVerbr As Single
@@ -220,27 +220,27 @@ Partial Public Class frmAuswertung
                 For i = 1 To 5
                     ' The scale top is rounded up to 5, 10, 15 or 20 l/100km; e.g. with a top of
                     ' 10 the 2.5 tick sits at 45 - 30 / 10 * 2.5 = 37.5.
-                    abweichung = 45 - SaeulenHoehe / 5 * i
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
-                    ax.DrawString(CStr(i), SmallFont, BlackBrush, Links - ax.MeasureString("X", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    yPos = 45 - SaeulenHoehe / 5 * i
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
+                    ax.DrawString(CStr(i), SmallFont, BlackBrush, Links - ax.MeasureString("X", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
 
             ElseIf MaxWert_verbrauch > 5 And MaxWert_verbrauch <= 10 Then
                 'Hilfsstrich zeichnen
                 MaxWert_kosten = 10
                 For i = 1 To 4
-                    abweichung = 45 - SaeulenHoehe / 10 * (i * 2.5)
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
-                    ax.DrawString(CStr(i * 2.5), SmallFont, BlackBrush, Links - ax.MeasureString("X.X", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    yPos = 45 - SaeulenHoehe / 10 * (i * 2.5)
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
+                    ax.DrawString(CStr(i * 2.5), SmallFont, BlackBrush, Links - ax.MeasureString("X.X", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
 
             ElseIf MaxWert_verbrauch > 10 And MaxWert_verbrauch <= 15 Then
                 'Hilfsstrich zeichnen
                 MaxWert_kosten = 15
                 For i = 1 To 3
-                    abweichung = 45 - SaeulenHoehe / 15 * (i * 5)
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
-                    ax.DrawString(CStr(i * 5), SmallFont, BlackBrush, Links - ax.MeasureString("XX", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    yPos = 45 - SaeulenHoehe / 15 * (i * 5)
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
+                    ax.DrawString(CStr(i * 5), SmallFont, BlackBrush, Links - ax.MeasureString("XX", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
 
 
@@ -248,9 +248,9 @@ Partial Public Class frmAuswertung
                 'Hilfsstrich zeichnen
                 MaxWert_kosten = 20
                 For i = 1 To 4
-                    abweichung = 45 - SaeulenHoehe / 20 * (i * 5)
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
-                    ax.DrawString(CStr(i * 5), SmallFont, BlackBrush, Links - ax.MeasureString("XX", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    yPos = 45 - SaeulenHoehe / 20 * (i * 5)
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
+                    ax.DrawString(CStr(i * 5), SmallFont, BlackBrush, Links - ax.MeasureString("XX", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
             Else
                 ' Above 20 the highest value itself is the scale top and no ticks are drawn.
@@ -337,26 +337,26 @@ Partial Public Class frmAuswertung
                 For i = 1 To 4
                     ' Scale tops are 1, 2 or 3 per litre; with a top of 1 the 0.25 tick sits at 90
                     ' - 30 * 0.25 = 82.5.
-                    abweichung = 90 - SaeulenHoehe / 1 * i * 0.25
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
+                    yPos = 90 - SaeulenHoehe / 1 * i * 0.25
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
 
-                    ax.DrawString(CStr(i * 0.25), SmallFont, BlackBrush, Links - ax.MeasureString("X.XX", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    ax.DrawString(CStr(i * 0.25), SmallFont, BlackBrush, Links - ax.MeasureString("X.XX", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
             ElseIf MaxWert_verbrauch > 1 And MaxWert_verbrauch <= 2 Then
                 MaxWert_kosten = 2
                 'Hilfsstrich zeichnen
                 For i = 1 To 4
-                    abweichung = 90 - SaeulenHoehe / 2 * (i * 0.5)
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
-                    ax.DrawString(CStr(i * 0.5), SmallFont, BlackBrush, Links - ax.MeasureString("X.X", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    yPos = 90 - SaeulenHoehe / 2 * (i * 0.5)
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
+                    ax.DrawString(CStr(i * 0.5), SmallFont, BlackBrush, Links - ax.MeasureString("X.X", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
             ElseIf MaxWert_verbrauch > 2 And MaxWert_verbrauch <= 3 Then
                 MaxWert_kosten = 3
                 'Hilfsstrich zeichnen
                 For i = 1 To 3
-                    abweichung = 90 - SaeulenHoehe / 3 * i
-                    ax.DrawLine(myPen, Links, abweichung, Links + 1, abweichung)
-                    ax.DrawString(CStr(i), SmallFont, BlackBrush, Links - ax.MeasureString("X", SmallFont).Width, abweichung - ax.MeasureString("X", SmallFont).Height / 2)
+                    yPos = 90 - SaeulenHoehe / 3 * i
+                    ax.DrawLine(myPen, Links, yPos, Links + 1, yPos)
+                    ax.DrawString(CStr(i), SmallFont, BlackBrush, Links - ax.MeasureString("X", SmallFont).Width, yPos - ax.MeasureString("X", SmallFont).Height / 2)
                 Next
             Else
                 ' Above 3 the highest value itself is the scale top and no ticks are drawn.
