@@ -15,7 +15,7 @@ Partial Public Class frmAuswertung
         Dim Winkel_Offset As Single = 0
         Dim Pos_Y, BalkenStart As Single
         Dim BalkenWidth As Single = 17
-        Dim BalkenHoehe(3) As Single
+        Dim Werte(3) As Single
         Dim Farben(3) As Color
         Dim Pinsel_Schwarz As New SolidBrush(Color.Black)
         Dim Pinsel_Gray As New SolidBrush(Color.Gray)
@@ -57,16 +57,16 @@ Partial Public Class frmAuswertung
             GesamtWert = (MonatsUebersicht.SummeTanken + MonatsUebersicht.SummeService + _
                             MonatsUebersicht.SummeFixKosten + MonatsUebersicht.SummeSonstiges) / Optionen.StdWaehrung.Faktor
             ' Amounts are shown in the chosen currency by dividing by its factor.
-            BalkenHoehe(0) = MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
-            BalkenHoehe(1) = MonatsUebersicht.SummeService / Optionen.StdWaehrung.Faktor
-            BalkenHoehe(2) = MonatsUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor
-            BalkenHoehe(3) = MonatsUebersicht.SummeSonstiges / Optionen.StdWaehrung.Faktor
+            Werte(0) = MonatsUebersicht.SummeTanken / Optionen.StdWaehrung.Faktor
+            Werte(1) = MonatsUebersicht.SummeService / Optionen.StdWaehrung.Faktor
+            Werte(2) = MonatsUebersicht.SummeFixKosten / Optionen.StdWaehrung.Faktor
+            Werte(3) = MonatsUebersicht.SummeSonstiges / Optionen.StdWaehrung.Faktor
 
             ' Ermitteln des größten Balkenwerts
-            MaxWert = BalkenHoehe(0)
+            MaxWert = Werte(0)
             For j = 0 To 3
-                If MaxWert < BalkenHoehe(j) Then
-                    MaxWert = BalkenHoehe(j)
+                If MaxWert < Werte(j) Then
+                    MaxWert = Werte(j)
                 End If
             Next
             If GrafikOptionen.Saeulendiagramm = False Then
@@ -79,7 +79,7 @@ Partial Public Class frmAuswertung
                         ' Each slice starts where the previous one ended, so the angles add up
                         ' around the circle. For sums of 100, 50, 50 and 0 with a factor of 1, the
                         ' total is 200 and the slices are 180°, 90°, 90° and 0°.
-                        Winkel = Winkel_Offset + BalkenHoehe(j) / GesamtWert * 360
+                        Winkel = Winkel_Offset + Werte(j) / GesamtWert * 360
                         grafik.FillPie(Pinsel_Gray, 10, 20, 60, 60, _
                                 Winkel_Offset, Winkel - Winkel_Offset)
                         grafik.DrawPie(Stift_Schwarz, 10, 20, 60, 60, _
@@ -107,15 +107,15 @@ Partial Public Class frmAuswertung
                                         BalkenStart + 12, Pos_Y)
                         End Select
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
-                            Text = Format(BalkenHoehe(j), "0.00") & " " & Optionen.StdWaehrung.Name
+                            Text = Format(Werte(j), "0.00") & " " & Optionen.StdWaehrung.Name
                             grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
                                     BalkenStart + 48 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Pos_Y)
-                            Text = " (" & Format(BalkenHoehe(j) / GesamtWert * 100, "0") & _
+                            Text = " (" & Format(Werte(j) / GesamtWert * 100, "0") & _
                                     " %)"
                             grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
                                     133 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Pos_Y)
                         Else
-                            Text = Format(BalkenHoehe(j) / GesamtWert * 100, "0") & " %"
+                            Text = Format(Werte(j) / GesamtWert * 100, "0") & " %"
                             grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
                                     BalkenStart + 48 - grafik.MeasureString(Text, f_SaeulenBeschriftung).Width, Pos_Y)
 
@@ -150,14 +150,14 @@ Partial Public Class frmAuswertung
                         ' Bars scale against the largest value. The tallest one fills the height
                         ' above the baseline at y = 90, less the title line and a margin. With a
                         ' title height of 3, it spans 72 units and its top sits at y = 18.
-                        Pos_Y = 90 - (BalkenHoehe(j) / MaxWert * (85 - grafik.MeasureString("X", f_Zeichnen).Height - 10))
+                        Pos_Y = 90 - (Werte(j) / MaxWert * (85 - grafik.MeasureString("X", f_Zeichnen).Height - 10))
                         grafik.FillRectangle(Pinsel_Gray, BalkenStart, Pos_Y, BalkenWidth, 90 - Pos_Y)
                         grafik.DrawRectangle(Stift_Schwarz, BalkenStart, Pos_Y, BalkenWidth, 90 - Pos_Y)
                         If GrafikOptionen.Check_WerteAnzeigen_Gesamt = True Then
-                            Text = Format(BalkenHoehe(j), "0.00") & " (" & Format(BalkenHoehe(j) / GesamtWert * 100, _
+                            Text = Format(Werte(j), "0.00") & " (" & Format(Werte(j) / GesamtWert * 100, _
                                     "0") & " %)"
                         Else
-                            Text = Format(BalkenHoehe(j) / GesamtWert * 100, "0") & " %"
+                            Text = Format(Werte(j) / GesamtWert * 100, "0") & " %"
                         End If
                         ' The value label sits one text line plus 1 unit above the top of the bar.
                         grafik.DrawString(Text, f_SaeulenBeschriftung, Pinsel_Schwarz, _
